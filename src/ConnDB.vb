@@ -74,7 +74,7 @@ Module ConnDB
                 End If
             End If
 
-            If AccessDbpath = Nothing Then AccessDbpath = Application.StartupPath & "\data\mydata.mdb"
+            If AccessDbpath = Nothing Then AccessDbpath = Application.StartupPath & "\data\Mydata.mdb"
             ConnDB.constr = "provider=Microsoft.Jet.OLEDB.4.0;data source=" & AccessDbpath & ""
         End If
 

@@ -14,8 +14,8 @@ Module CreatAccessDB
         System.Threading.Thread.CurrentThread.CurrentUICulture = cultureInfos
         Dim cnName As String
 
-        If Dir(Application.StartupPath & "\Data", FileAttribute.Directory) = "" Then
-            MkDir(Application.StartupPath & "\Data")
+        If Dir(Application.StartupPath & "\data", FileAttribute.Directory) = "" Then
+            MkDir(Application.StartupPath & "\data")
 
         End If
 
@@ -259,15 +259,15 @@ ErrHandler:
         Dim fileto As String
 
         Dim myfilename As String = Format(Now, "yyyy-MM-dd-HH-mm-ss") & ".bak"
-        If Dir(Application.StartupPath & "\Data\backup", FileAttribute.Directory) = "" Then
-            MkDir(Application.StartupPath & "\Data\backup")
+        If Dir(Application.StartupPath & "\data\backup", FileAttribute.Directory) = "" Then
+            MkDir(Application.StartupPath & "\data\backup")
         End If
 
         If ConnDB.MySql = "SQL" Then
             Dim backupfilename As String
 
 
-            backupfilename = Application.StartupPath & "\Data\backup\" & myfilename
+            backupfilename = Application.StartupPath & "\data\backup\" & myfilename
             filefrom = ""
             fileto = ConnDB.GetConfigInfo("system", "SQLDBName", filefrom, "myconfig.xml")
             ' BACKUP DATABASE writes to the disk of the machine running SQL Server, so this path

@@ -57,7 +57,7 @@ Public Class FrmDbSet
         ' In VB an empty string equals Nothing, so a missing or empty config value also falls back
         ' to the default file.
         If txtDBpath.Text = Nothing Then
-            txtDBpath.Text = Application.StartupPath & "\data\mydata.mdb" '默认数据库
+            txtDBpath.Text = Application.StartupPath & "\data\Mydata.mdb" '默认数据库
         End If
 
 

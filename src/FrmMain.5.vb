@@ -280,7 +280,7 @@ Partial Public Class FrmMain
             ' still open.
             ConnDB.DisconnMyDB()
             If ConnDB.AccessDbpath = Nothing Then
-                ConnDB.AccessDbpath = System.Windows.Forms.Application.StartupPath & "\data\mydata.mdb"
+                ConnDB.AccessDbpath = System.Windows.Forms.Application.StartupPath & "\data\Mydata.mdb"
             End If
             myDb = ConnDB.AccessDbpath   '要压缩文件的路径 
 

@@ -7,7 +7,6 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' These are Win32 LCTYPE values passed to SetLocaleInfo.
     ''' </summary>
-    Private Const LOCALE_SSHORTDATE = 31
     Private Const LOCALE_STIMEFORMAT = &H1003
 
 
@@ -240,7 +239,7 @@ Partial Public Class FrmMain
             Dim sqldbname As String
             sqlservername = ConnDB.GetConfigInfo("system", "SQLServerName", myfile, "myconfig.xml")
             sqldbname = ConnDB.GetConfigInfo("system", "SQLDBName", myfile, "myconfig.xml")
-            Me.StatusStrip1.Items(8).Text = " SQLServerName:" & ConnDB.Chan(sqlservername) & "   SQLDBName:" & ConnDB.Chan(sqldbname)
+            Me.StatusStrip1.Items(8).Text = " SQLServerName:" & ConnDB.Chan(sqlservername, False) & "   SQLDBName:" & ConnDB.Chan(sqldbname, False)
 
         Else
             sLocation = ConnDB.GetConfigInfo("system", "AccessDbPath", myfile, "myconfig.xml")
@@ -248,7 +247,7 @@ Partial Public Class FrmMain
 
                 ' With no configured path the default database location is shown, and no tooltip
                 ' is set.
-                Me.StatusStrip1.Items(8).Text = String.Concat(Application.StartupPath, "\data\mydata.mdb")
+                Me.StatusStrip1.Items(8).Text = String.Concat(Application.StartupPath, "\data\Mydata.mdb")
             Else
 
                 Me.StatusStrip1.Items(8).Text = sLocation
@@ -384,11 +383,11 @@ errhand:
         'Backup the dbase file that is located in the app path
         strBackupFile = Format(Now(), "yyyy-MM-dd-HH-mm-ss") + ".bak"
         ' Creates the backup folder on first use, because both branches write into it.
-        If Dir(Application.StartupPath + "\Data\backup", vbDirectory) = vbNullString Then
-            MkDir(Application.StartupPath + "\Data\backup")
+        If Dir(Application.StartupPath + "\data\backup", vbDirectory) = vbNullString Then
+            MkDir(Application.StartupPath + "\data\backup")
         End If
         If ConnDB.MySql = "SQL" Then
-            strMydbase = Application.StartupPath + "\Data\backup\" + strBackupFile
+            strMydbase = Application.StartupPath + "\data\backup\" + strBackupFile
 
             strMyServer = ConnDB.Chan(ConnDB.GetConfigInfo("system", "SQLDBName", myfile, "myconfig.xml"), False)
             ' BACKUP runs on the SQL Server machine, so this disk path is resolved there, not on
