@@ -1,0 +1,72 @@
+Imports System.Reflection
+' Shared set-up of the tests: a fresh database made by the program's own code, and answers to
+' the modal forms and message boxes the program opens.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module TestSupport
+    ''' <summary>Deletes data\ and creates data\Mydata.mdb again through CreatAccessDB.Creattable.</summary>
+    Sub FreshDatabase()
+        If ConnDB.isConnDb Then ConnDB.DisconnMyDB()
+        ConnDB.isConnDb = False
+        Dim dataDir = IO.Path.Combine(Application.StartupPath, "data")
+        If IO.Directory.Exists(dataDir) Then IO.Directory.Delete(dataDir, True)
+        ConnDB.WriteConfigInfo("system", "Language", "zh-CN", "myconfig.xml")
+        ConnDB.WriteConfigInfo("system", "DBType", "ACCESS", "myconfig.xml")
+        ConnDB.WriteConfigInfo("system", "AccessDbPath", "", "myconfig.xml")
+        Assert.True(CreatAccessDB.Creattable())
+        Assert.True(ConnDB.connMyDb())
+    End Sub
+
+    ''' <summary>Runs action; each modal form it opens is handed once to answer, which fills or closes it.</summary>
+    Sub WithModal(action As Action, answer As Action(Of Form))
+        Dim seen As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal AndAlso f.Visible AndAlso seen.Add(f) Then answer(f)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Runs action, closes every message box it shows and returns their texts.</summary>
+    Function MessagesOf(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        WithModal(action, Sub(f)
+                              texts.Add(MessageText(f))
+                              f.Close()
+                          End Sub)
+        Return texts
+    End Function
+
+    ''' <summary>The text of a message box form (Mono's MessageBoxForm keeps it in msgbox_text).</summary>
+    Function MessageText(f As Form) As String
+        Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(fld Is Nothing, f.Text, CStr(fld.GetValue(f)))
+    End Function
+
+    ''' <summary>A string of the program's resources, as its forms read them.</summary>
+    Function Res(baseName As String, key As String) As String
+        Return New Resources.ResourceManager(baseName, GetType(FrmMain).Assembly).GetString(key)
+    End Function
+
+    ''' <summary>Calls a private event handler of a form, as the control's event would.</summary>
+    Sub Raise(target As Object, handler As String)
+        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, {target, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>One value of the database, through the program's own connection.</summary>
+    Function Scalar(sql As String) As Object
+        Dim rs As New ADODB.Recordset
+        rs.Open(sql, ConnDB.conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Dim v = If(rs.EOF, Nothing, rs.Fields(0).Value)
+        rs.Close()
+        Return v
+    End Function
+End Module
