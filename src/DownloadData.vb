@@ -1012,8 +1012,8 @@ L0:
             hh = Month(Now()) \ 10
             ' hh * 16 + v - hh * 10 produces BCD: 47 becomes 4*16+7 = &H47.
             st(2) = hh * 16 + Month(Now()) - hh * 10
-            hh = Day(Now()) \ 10
-            st(3) = hh * 16 + Day(Now()) - hh * 10
+            hh = DateAndTime.Day(Now()) \ 10
+            st(3) = hh * 16 + DateAndTime.Day(Now()) - hh * 10
             hh = Hour(Now()) \ 10
             st(4) = hh * 16 + Hour(Now()) - hh * 10
             hh = Minute(Now()) \ 10
@@ -1029,8 +1029,8 @@ L0:
             st(2) = CByte("&H" & hh * 16 + Val(Mid(Str(Year(Now)), 4, 2)) - hh * 10)
             hh = Month(Now()) \ 10
             st(3) = hh * 16 + Month(Now()) - hh * 10
-            hh = Day(Now()) \ 10
-            st(4) = hh * 16 + Day(Now()) - hh * 10
+            hh = DateAndTime.Day(Now()) \ 10
+            st(4) = hh * 16 + DateAndTime.Day(Now()) - hh * 10
             SerialPort1.Write(st, 0, 5)
             Threading.Thread.Sleep(200)
             ReDim st(7)
@@ -1074,8 +1074,8 @@ L0:
             st(1) = CByte("&H" & hh * 16 + Val(Mid(Str(Year(Now)), 4, 2)) - hh * 10)
             hh = Month(Now()) \ 10
             st(2) = hh * 16 + Month(Now()) - hh * 10
-            hh = Day(Now()) \ 10
-            st(3) = hh * 16 + Day(Now()) - hh * 10
+            hh = DateAndTime.Day(Now()) \ 10
+            st(3) = hh * 16 + DateAndTime.Day(Now()) - hh * 10
             hh = Hour(Now()) \ 10
             st(4) = hh * 16 + Hour(Now()) - hh * 10
             hh = Minute(Now()) \ 10
@@ -1092,8 +1092,8 @@ L0:
             st(2) = CByte("&H" & hh * 16 + Val(Mid(Str(Year(Now)), 4, 2)) - hh * 10)
             hh = Month(Now()) \ 10
             st(3) = hh * 16 + Month(Now()) - hh * 10
-            hh = Day(Now()) \ 10
-            st(4) = hh * 16 + Day(Now()) - hh * 10
+            hh = DateAndTime.Day(Now()) \ 10
+            st(4) = hh * 16 + DateAndTime.Day(Now()) - hh * 10
             SerialPort1.Write(st, 0, 5)
             Threading.Thread.Sleep(200)
             ReDim st(7)

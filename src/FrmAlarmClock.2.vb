@@ -2,8 +2,8 @@ Imports ADODB
 Partial Public Class FrmAlarmClock
     Inherits System.Windows.Forms.Form
 
-    Dim mDtp As ArrayList
-    Dim mChk As ArrayList
+    Dim mDtp As New ArrayList
+    Dim mChk As New ArrayList
 
     Private Sub Button3_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles Button3.Click

@@ -48,7 +48,7 @@ Err1:
         Exit Sub
     End Sub
 
-    Private Sub FrmAlarmClock_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub FrmAlarmClock_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Centers the form on the primary screen.
         Me.Top = (My.Computer.Screen.Bounds.Height - Me.Height) / 2
         Me.Left = (My.Computer.Screen.Bounds.Width - Me.Width) / 2

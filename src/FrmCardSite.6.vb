@@ -3,7 +3,7 @@ Imports System.IO.Ports
 Partial Public Class FrmCardsite
     Inherits System.Windows.Forms.Form
 
-    Dim rm As Object
+    Dim rm As Object = New System.Resources.ResourceManager("quadano.FrmCardsite", System.Reflection.Assembly.GetExecutingAssembly())
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
@@ -260,6 +260,7 @@ Partial Public Class FrmCardsite
         End If
         ' Every card inserted in this call gets the lowest RouteId.
         strsql = "select min(RouteId) as RouteId from Route "
+        rs = New ADODB.Recordset
         rs.Open(strsql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         GRID = rs.Fields("RouteId").Value.ToString
         rs.Close()

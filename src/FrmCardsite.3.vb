@@ -14,6 +14,7 @@ Partial Public Class FrmCardsite
 
         ' Only a card still in cardinfo with grid 0 and a number other than Admin may be moved.
         strSQL = "select cardnum from cardinfo  where [cardnum]='" & SqlText(DataGridView1.Rows(mySelRow).Cells(2).Value) & "' and cardnum<> 'Admin'  and grid=" & 0
+        rs = New ADODB.Recordset
         rs.Open(strSQL, conn, 1, 1)
         If rs.RecordCount > 0 Then
             rs.Close()

@@ -133,6 +133,7 @@ Partial Public Class FrmCardsite
 
 
             ToolStrip1.Enabled = mycardset
+            ToolStrip2.Enabled = mycardset
 
             DataGVBcolor()
 

@@ -414,7 +414,7 @@ Partial Public Class FrmDownData
     Private Sub SaveTxtV3(ByVal sn As String)
         Dim strFilesavePath As String = ""
         On Error GoTo e
-        strFilesavePath = GetConfigInfo("system", "DownLoadDataFileSavePath", "", "myconfig.xml")
+        strFilesavePath = GetConfigInfo("system", "DownloadDataFileSavePath", "", "myconfig.xml")
         ' An empty setting also matches Nothing here, so it falls back to the data folder under
         ' the startup path.
         If strFilesavePath = Nothing Then strFilesavePath = Application.StartupPath & "\data"

@@ -12,7 +12,7 @@ Partial Public Class FrmDownData
     Private SerialPort1 As SerialPort
     Private machnums As String
     Private cslng1 As Long
-    Private Jla() As String
+    Private Jla(60000) As String
 
     Friend WithEvents Label6 As System.Windows.Forms.Label
 
@@ -468,6 +468,34 @@ err_Program:
         Flog = NJ
         ProgressBar1.Visible = False : Label6.Visible = False
         Return True
+    End Function
+
+    ''' <summary>
+    ''' A wand that reports number 0000 has none yet: it is given the next number after the highest
+    ''' in MachineInfo (command 37), and newNum returns it. Any other number leaves newNum "".
+    ''' </summary>
+    Private Sub SetDeviecNum(ByVal deviceNum As String, ByRef newNum As String)
+        newNum = ""
+        If deviceNum <> "0000" Then Exit Sub
+        Dim rs As New ADODB.Recordset
+        Dim num As Long = 1
+        rs.Open("select max(MachineNumber) as mn from MachineInfo", conn, 1, 1)
+        If rs.RecordCount > 0 Then
+            If Not IsDBNull(rs.Fields("mn").Value) Then num = rs.Fields("mn").Value + 1
+        End If
+        rs.Close()
+        If num > 9999 Then Exit Sub
+        If SetDevicenum(SerialPort1, CStr(usbport.Tag), CStr(num)) Then newNum = CStr(num)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the wand clock to the PC time, then reads it back: True when the two are within
+    ''' 120 seconds (gettimeS).
+    ''' </summary>
+    Private Function CheckdeviceTime() As Boolean
+        Dim deviceTime As String = ""
+        If Not setTime(SerialPort1, CStr(usbport.Tag)) Then Return False
+        Return gettimeS(SerialPort1, CStr(usbport.Tag), deviceTime)
     End Function
 
     ''' <summary>

@@ -6,7 +6,7 @@ Imports System.Threading
 Partial Public Class FrmDownData
     Inherits System.Windows.Forms.Form
 
-    Dim rm As Object
+    Dim rm As Object = New System.Resources.ResourceManager("quadano.FrmDownData", System.Reflection.Assembly.GetExecutingAssembly())
 
     Private Sub Readtxt()
 

@@ -347,7 +347,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub 跌落撞击查询ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 跌落撞击查询ToolStripMenuItem.Click
-        Dim fg As New FrmAlarmClock1
+        Dim fg As New FrmAlarmClock
         fg.ShowDialog()
     End Sub
 End Class

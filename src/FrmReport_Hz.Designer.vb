@@ -45,7 +45,7 @@ Partial Class FrmReport_Hz
         'ReportViewer1
         '
         Me.ReportViewer1.Dock = System.Windows.Forms.DockStyle.Fill
-        ReportDataSource1.Name = "DataSet1"
+        ReportDataSource1.Name = "DataSet_hz1"
         ReportDataSource1.Value = Me.mytble_hz1BindingSource
         Me.ReportViewer1.LocalReport.DataSources.Add(ReportDataSource1)
         Me.ReportViewer1.LocalReport.ReportEmbeddedResource = "quadano.Rpt_hz.rdlc"

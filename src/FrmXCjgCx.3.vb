@@ -1,7 +1,7 @@
 Partial Public Class FrmXCjgCx
     Inherits System.Windows.Forms.Form
 
-    Dim rm As Object
+    Dim rm As Object = New Resources.ResourceManager("quadano.FrmXCjgCx", System.Reflection.Assembly.GetExecutingAssembly)
 
     ''' <summary>
     ''' Merges runs of equal column 1 values across columns 1 and 2, and colours columns 3 to 9 by

@@ -85,7 +85,7 @@ Partial Public Class FrmXCjgCx
             conn.Execute(sjnumber)
             Me.Enabled = True
             If Err.Number <> 0 Then
-                MsgBox(Err.Description, 64, rm.gestring("str30")) : Exit Sub
+                MsgBox(Err.Description, 64, rm.getstring("str30")) : Exit Sub
             End If
         End If
 

@@ -123,6 +123,8 @@ Partial Public Class FrmXCjgCx
     End Sub
 
     Private Sub btnExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportExcel.Click
+        Dim grid As DataGridView = Choose(TabControl1.SelectedIndex + 1, DataGridView1, DataGridView2, DataGridView6, DataGridView4)
+        ExportXLsD.myExportXLsD(grid, TabControl1.SelectedTab.Text, CmbRoute.Text)
     End Sub
     ''' <summary>
     ''' Chkhege and ChkAddress exclude each other, as do ChkPman and ChkPmanSj. Clearing the partner
