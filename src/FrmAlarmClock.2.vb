@@ -4,6 +4,7 @@ Partial Public Class FrmAlarmClock
 
     Dim mDtp As New ArrayList
     Dim mChk As New ArrayList
+    Dim sEnd() As Byte
 
     Private Sub Button3_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles Button3.Click

@@ -258,11 +258,12 @@ Partial Public Class FrmCardsite
             MessageBox.Show(rm.getstring("str29"), rm.getstring("str11"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        ' Every card inserted in this call gets the lowest RouteId.
+        ' Every card inserted in this call gets the lowest RouteId, or 0 (free) when there is none.
         strsql = "select min(RouteId) as RouteId from Route "
         rs = New ADODB.Recordset
         rs.Open(strsql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         GRID = rs.Fields("RouteId").Value.ToString
+        If GRID = "" Then GRID = "0"
         rs.Close()
         ' The last element is the spare slot and is skipped.
         For ic = 0 To UBound(v) - 1

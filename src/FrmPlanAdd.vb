@@ -175,7 +175,7 @@ Public Class FrmPlanAdd
                 If k = 0 Then
                     STime = kstime  '第一行
                     e = DateAdd("n", CInt(TxtPlanTime.Text), kstime)
-                    Dgindex += 1
+                    Dgindex = DataGridView1.Rows.Count + 1
                     DataGridView1.Rows.Add()
                     DataGridView1.Rows(Dgindex - 1).Cells(0).Value = Dgindex
                     DataGridView1.Rows(Dgindex - 1).Cells(1).Value = Format(STime, "HH:mm")

@@ -1,4 +1,3 @@
-Imports ADODB.DataTypeEnum
 Imports ADOX
 Imports JRO
 Imports Microsoft.VisualBasic
@@ -15,7 +14,7 @@ Partial Public Class FrmXCjgCx
         Dim dtbegin As Date, dtSec As Date
         Dim nn%, rr2&, sjnumber$
         Dim sPatrolTime As Date
-        Dim DayTypeNumber%, intGLid%, rsTemp As New ADODB.RecordsetClass
+        Dim rsTemp As New ADODB.RecordsetClass, DayTypeNumber%, intGLid%
         Dim jj5%, iiiii&
         nn = 0
         rr2 = 0
@@ -96,7 +95,7 @@ Partial Public Class FrmXCjgCx
         Dim dtbegin As Date, dtSec As Date
         Dim nn%, rr2&, sjnumber$
         Dim sPatrolTime As Date
-        Dim DayTypeNumber%, intGLid%, rsTemp As New ADODB.RecordsetClass
+        Dim rsTemp As New ADODB.RecordsetClass, DayTypeNumber%, intGLid%
         Dim jj5%, iiiii&
         nn = 0
         rr2 = 0
@@ -184,7 +183,7 @@ Partial Public Class FrmXCjgCx
         Dim dtbegin As Date, dtSec As Date
         Dim nn%, rr2&, sjnumber$
         Dim sPatrolTime As Date
-        Dim DayTypeNumber%, intGLid%, rsTemp As New ADODB.RecordsetClass
+        Dim rsTemp As New ADODB.RecordsetClass, DayTypeNumber%, intGLid%
         Dim jj5%, iiiii&
         nn = 0
         rr2 = 0

@@ -34,7 +34,7 @@ Public Class FrmInitDb
         Me.ChkPlan.Text = rm.GetString("str5")
         Me.Chkptime.Text = rm.GetString("str6")
         Me.Chckusers.Text = rm.GetString("str7")
-        Me.Chkdevice.Text = rm.GetString("srt8")
+        Me.Chkdevice.Text = rm.GetString("str8")
         Me.Button1.Text = rm.GetString("str9")
         Me.Button2.Text = rm.GetString("str11")
 

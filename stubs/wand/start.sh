@@ -6,6 +6,7 @@
 #   start.sh [--v3|--old] [--version 668899|668898] [--device N] [--records FILE] [--counter N]
 #            [--clock-offset SECONDS] [--state FILE]      start (stops a running one first)
 #   start.sh stop                                         stop it
+#   start.sh build                                        only build; prints the shim's path
 # Env: WAND_PORT (default /dev/ttyUSB0), WAND_BUILD (default /tmp/quadano-wand).
 set -e
 HERE="$(cd "$(dirname "$0")" && pwd)"
@@ -30,6 +31,7 @@ if [ ! -f "$B/bin/wandsim.exe" ] || [ "$HERE/WandSim.vb" -nt "$B/bin/wandsim.exe
     cp "$HERE/WandSim.vb" "$HERE/wandsim.vbproj" "$B/src/"
     dotnet build "$B/src/wandsim.vbproj" -nologo -v q -o "$B/bin" >"$B/build.log" 2>&1 || { cat "$B/build.log"; exit 1; }
 fi
+if [ "$1" = "build" ]; then echo "$B/ptyshim.so"; exit 0; fi
 
 ARGS=()
 while [ $# -gt 0 ]; do

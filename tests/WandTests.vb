@@ -1,0 +1,286 @@
+Imports System.IO
+' J12, J14-J18: the patrol wand, driven from FrmMain against the wand simulator (stubs/wand), and
+' the decoding rules the download rests on. The test runner must run with stubs/wand's ptyshim.so
+' preloaded (tests/run.sh does so), or Mono's SerialPort cannot open the simulator's pty.
+Public Class WandTests
+    Implements IDisposable
+
+    Private ReadOnly root As String = FindRoot()
+    Private ReadOnly state As String = Path.Combine(Path.GetTempPath(), "quadano-wand-test.state")
+
+    Private Shared Function FindRoot() As String
+        Dim d = Application.StartupPath
+        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d, "stubs/wand/start.sh"))
+            d = Path.GetDirectoryName(d)
+        End While
+        Return d
+    End Function
+
+    ''' <summary>Starts the simulator (start.sh) holding the given records ("yyyy-MM-dd HH:mm:ss CARD").</summary>
+    Private Sub StartWand(records As String(), ParamArray args As String())
+        Dim recs = Path.Combine(Path.GetTempPath(), "quadano-wand-test.rcd")
+        File.WriteAllLines(recs, records)
+        Dim all = {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args)
+        Assert.Equal(0, Shell(String.Join(" ", all)))
+    End Sub
+
+    Private Function Shell(cmd As String) As Integer
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & """ >/dev/null 2>&1") With {.WorkingDirectory = root, .UseShellExecute = False})
+        p.WaitForExit()
+        Return p.ExitCode
+    End Function
+
+    ''' <summary>The simulator's lines "key=value" (record=, alarm=, device=, counter=, clock=).</summary>
+    Private Function Wand(key As String) As List(Of String)
+        Return File.ReadAllLines(state).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToList()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Shell("stubs/wand/start.sh stop")
+    End Sub
+
+    ''' <summary>A fresh database with a route, staff button 00A10001 (张三) and address buttons 00B20001-3.</summary>
+    Private Function StartMain() As FrmMain
+        FreshDatabase()
+        ConnDB.conn.Execute("insert into route (RouteName) values ('一号线')")
+        ConnDB.conn.Execute("insert into pmaninfo (CardNum, CardName, CardType) values ('00A10001', '张三', 2)")
+        For i = 1 To 3
+            ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, CardType) values ('00B2000" & i & "', '地点" & i & "', 1)")
+        Next
+        Dim main As FrmMain = Nothing
+        WithModal(Sub() main = New FrmMain(),
+                  Sub(f)
+                      If TypeOf f Is LoginForm1 Then
+                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
+                          MessagesOf(Sub() Raise(f, "OK_Click"))
+                      End If
+                  End Sub)
+        Return main
+    End Function
+
+    ''' <summary>Runs action; message boxes are confirmed (OK/Yes, unless yes says no) and their texts returned, other modal forms go to answer.</summary>
+    Private Function Run(action As Action, Optional answer As Action(Of Form) = Nothing, Optional yes As Func(Of String, Boolean) = Nothing) As List(Of String)
+        Dim texts As New List(Of String)
+        WithModal(action, Sub(f)
+                              If f.GetType().Name = "MessageBoxForm" Then
+                                  texts.Add(MessageText(f))
+                                  Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK Or b.DialogResult = DialogResult.Yes)
+                                  If ok IsNot Nothing AndAlso (yes Is Nothing OrElse yes(texts.Last())) Then ok.PerformClick() Else f.Close()
+                              ElseIf answer IsNot Nothing Then
+                                  answer(f)
+                              End If
+                          End Sub)
+        Return texts
+    End Function
+
+    ''' <summary>Opens FrmDownData from the toolbar as FrmMain does and runs use on it; FrmMachineAdd saves the wand as name.</summary>
+    Private Function WithDownData(main As FrmMain, use As Action(Of FrmDownData), Optional name As String = "一号巡检器") As List(Of String)
+        Return Run(Sub() Raise(main, "tsptnDownData_Click"),
+                   Sub(f)
+                       If TypeOf f Is FrmDownData Then
+                           use(DirectCast(f, FrmDownData))
+                           f.Close()
+                       ElseIf TypeOf f Is FrmMachineAdd Then
+                           DirectCast(f, FrmMachineAdd).TxtMachineName.Text = name
+                           Raise(f, "btnAdd_Click")
+                       End If
+                   End Sub)
+    End Function
+
+    Private Shared Function Rows(d As FrmDownData) As List(Of String)
+        Return d.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value & "|" & r.Cells(2).Value & "|" & r.Cells(4).Value)).ToList()
+    End Function
+
+    Private ReadOnly records As String() = {"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00B20001", "2024-05-06 08:05:40 00B20002", "2024-05-06 08:09:15 00B20003"}
+
+    <Fact>
+    Sub J12_ConnectionTestFindsTheWandOrShowsStr42()
+        Dim main = StartMain()
+        Dim str42 = Res("quadano.Frmmain", "str42")
+        Dim texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"), Nothing, Function(t) t <> str42)
+        Assert.Equal(str42, texts.Last())
+        StartWand(records, "--v3")
+        texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"))
+        Assert.Equal(Res("quadano.Frmmain", "str43"), texts.Last())
+        Assert.Equal("v/ttyUSB0", ConnDB.GetConfigInfo("system", "USBPort", "", "myconfig.xml"))
+        main.Close()
+    End Sub
+
+    <Fact>
+    Sub J14_DownloadFromV3WandSavesRecordsAndOnlyNewOnesNextTime()
+        Dim main = StartMain()
+        StartWand(records, "--v3", "--device", "7")
+        Dim first As List(Of String) = Nothing, second As List(Of String) = Nothing
+        WithDownData(main, Sub(d)
+                               Raise(d, "Button1_Click")
+                               first = Rows(d)
+                               File.WriteAllLines(state & ".add", {"2024-05-07 09:00:00 00A10001", "2024-05-07 09:01:00 00B20003"})
+                               Threading.Thread.Sleep(300)
+                               Raise(d, "Button1_Click")
+                               second = Rows(d)
+                           End Sub)
+        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, first)
+        Assert.Equal({"地点3|00B20003|张三"}, second)
+        Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=7")))
+        Assert.Equal("6", Wand("counter").Single())
+        Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=7"))
+        main.Close()
+    End Sub
+
+    <Fact>
+    Sub J14_DownloadFromOlderWandNumbersItAndSetsItsClock()
+        Dim main = StartMain()
+        StartWand(records, "--old", "--device", "0", "--clock-offset", "-3600")
+        Dim rows As List(Of String) = Nothing
+        WithDownData(main, Sub(d)
+                               Raise(d, "Button1_Click")
+                               rows = WandTests.Rows(d)
+                           End Sub)
+        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, rows)
+        Assert.Equal("1", Wand("device").Single())
+        Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=1")))
+        Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=1"))
+        Assert.InRange(Math.Abs((CDate(Wand("clock").Single()) - Now).TotalSeconds), 0, 10)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Sub J15_ClearEmptiesTheWand()
+        Dim main = StartMain()
+        StartWand(records, "--v3")
+        Dim texts = WithDownData(main, Sub(d) Raise(d, "Button2_Click"))
+        Assert.Equal(Res("quadano.FrmDownData", "str25"), texts.Last())
+        Assert.Empty(Wand("record"))
+    End Sub
+
+    <Fact>
+    Sub J16_ImportReadsARecordFile()
+        Dim main = StartMain()
+        Dim file = Path.Combine(Application.StartupPath, "R240506.rcd")
+        Dim shift = Function(s As String) New String(s.Select(Function(c) ChrW(AscW(c) + 2)).ToArray())
+        IO.File.WriteAllText(file, String.Join(vbCrLf, {"4", "0003"}.Concat(records.Select(Function(r) r.Substring(0, 19) & r.Substring(20))).Select(shift)) & vbCrLf)
+        Dim rows As List(Of String) = Nothing
+        Run(Sub() Raise(main, "tsptnDownData_Click"),
+            Sub(f)
+                If TypeOf f Is FrmDownData Then
+                    Raise(f, "Button3_Click")
+                    rows = WandTests.Rows(DirectCast(f, FrmDownData))
+                    f.Close()
+                ElseIf TypeOf f Is FrmMachineAdd Then
+                    Raise(f, "btnAdd_Click")
+                ElseIf f.Controls.OfType(Of ComboBox).Any() Then ' the file dialog
+                    ChooseFile(f, file)
+                End If
+            End Sub)
+        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, rows)
+        Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=3")))
+    End Sub
+
+    ''' <summary>Types a path into Mono's file dialog and presses its open button.</summary>
+    Private Shared Sub ChooseFile(f As Form, file As String)
+        Dim all = New List(Of Control)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             all.Add(c)
+                                             For Each k As Control In c.Controls : walk(k) : Next
+                                         End Sub
+        walk(f)
+        Dim name = all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+        name.Text = file
+        all.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.None AndAlso b.Text.Contains("Open")).PerformClick()
+    End Sub
+
+    <Fact>
+    Sub J17_PrintAndGridTools()
+        Dim main = StartMain()
+        StartWand(records, "--v3", "--device", "7")
+        Dim printed As DataTable = Nothing, time As Object = Nothing
+        WithDownData(main, Sub(d)
+                               Raise(d, "Button1_Click")
+                               Run(Sub() Raise(d, "Button8_Click"), Sub(r)
+                                                                        printed = CType(r, FrmReport_DownData).ReportViewer1.LocalReport.DataSources(0).Value
+                                                                        r.Close()
+                                                                    End Sub)
+                               d.TextBox1.Text = "2024-06-01"
+                               d.DataGridView1.ClearSelection()
+                               d.DataGridView1.Rows(0).Selected = True
+                               Raise(d, "Button9_Click")
+                               time = d.DataGridView1.Rows(0).Cells(3).Value
+                               Raise(d, "Button10_Click")
+                               d.TextBox4.Text = "7"
+                               d.TextBox1.Text = "2024-05-31"
+                               Raise(d, "Button11_Click")
+                           End Sub)
+        Assert.Equal(3, printed.Rows.Count)
+        Assert.Equal("00B20001", printed.Rows(0)(2))
+        Assert.Equal("2024-06-01 08:02:10", time)
+        Assert.Equal(6, CInt(Scalar("select count(*) from PatrolTime")))
+        Assert.Equal(5, CInt(Scalar("select count(*) from PatrolTime where patroltime < #2024-05-06 00:00:00#")))
+    End Sub
+
+    <Fact>
+    Sub J18_AlarmClockWritesReadsAndFillsFromPlans()
+        Dim main = StartMain()
+        ConnDB.conn.Execute("insert into [plan] (Stime, Etime, PmanId, RouteId) values (#1899-12-30 08:30:00#, #1899-12-30 09:00:00#, 1, 1)")
+        StartWand(records, "--v3")
+        Dim readBack As String = Nothing, filled As String = Nothing
+        Run(Sub() Raise(main, "跌落撞击查询ToolStripMenuItem_Click"),
+            Sub(f)
+                Dim a = TryCast(f, FrmAlarmClock)
+                If a Is Nothing Then Return
+                a.CheckBox1.Checked = True
+                a.DateTimePicker1.Value = Today.AddHours(7.5)
+                a.CheckBox72.Checked = True
+                a.DateTimePicker72.Value = Today.AddHours(13.75)
+                Raise(a, "Button1_Click")
+                a.CheckBox1.Checked = False
+                a.DateTimePicker1.Value = Today
+                Raise(a, "Button2_Click")
+                readBack = a.CheckBox1.Checked & " " & a.DateTimePicker1.Text
+                a.TextBox1.Text = "10"
+                Raise(a, "Button3_Click")
+                filled = a.DateTimePicker1.Text
+                a.Close()
+            End Sub)
+        Assert.Equal({"1 1 07:30", "72 1 13:45"}, Wand("alarm"))
+        Assert.Equal("True 07:30", readBack)
+        Assert.Equal("08:20", filled)
+    End Sub
+
+    ' ---- the decoding rules the download rests on ----
+
+    <Fact>
+    Sub CrcIsXmodemSentLowByteFirst()
+        Assert.Equal(&H31C3L, DownloadData.CRC_CCITT(Text.Encoding.ASCII.GetBytes("123456789")))
+        ' The reply check leaves out the two CRC bytes at the end.
+        Assert.Equal(&H31C3L, DownloadData.CRC_CCITT_YZ(Text.Encoding.ASCII.GetBytes("123456789xx")))
+    End Sub
+
+    <Fact>
+    Sub V3TimesAreLocalSecondsSince1970()
+        Assert.Equal(New Date(2024, 5, 6, 8, 0, 5), DownloadData.UTC_to_TRC("66388E05"))
+        Assert.InRange(Convert.ToInt64(DownloadData.TRC_to_UTC(), 16) - CLng((Now - New Date(1970, 1, 1)).TotalSeconds), -2, 2)
+    End Sub
+
+    <Fact>
+    Sub OlderRecordsAreBcdTimesWithTheCardAndEndAt3D()
+        ' Bytes 3-7 month day hour minute second (BCD), 8-11 the card; a later month is last year.
+        Dim rec As Byte() = {0, 0, 0, &H1, &H2, &H8, &H5, &H9, &H0, &HB2, &H0, &H1}
+        Assert.Equal(Now.Year & "-01-02 08:05:09" & "00B20001", DownloadData.Rec1(rec))
+        rec(3) = &H12
+        Assert.StartsWith(If(Now.Month = 12, Now.Year, Now.Year - 1) & "-12-02", DownloadData.Rec1(rec))
+        Assert.Equal("3D", DownloadData.Bar1({0, &H3D}))
+        Assert.Equal("668899", DownloadData.VerC1({0, 11, 66, 88, 99, 0, 0, 0}))
+    End Sub
+
+    <Fact>
+    Sub StaffCardNamesTheFollowingAddressRecords()
+        StartMain().Close()
+        Dim d As New FrmDownData
+        d.LoadCardInfo()
+        Dim name = "", type = "", id = ""
+        Assert.Equal(1, d.getCardInfo("00A10001", name, type, id))
+        Assert.Equal("张三 2", name & " " & type)
+        Assert.Equal(0, d.getCardInfo("00C30001", name, type, id))
+        d.Dispose()
+    End Sub
+End Class
