@@ -58,7 +58,7 @@ Partial Public Class FrmCardsite
         DataGridView1.Columns(3).Width = 80
         DataGridView1.Columns(4).Width = 150
         ' This collapses cardid, which stays in the row data but is not meant to be seen.
-        DataGridView1.Columns(5).Width = 0
+        DataGridView1.Columns(5).Visible = False
         ' Only the name and note columns are left editable.
         DataGridView1.Columns(5).ReadOnly = True
 
@@ -107,7 +107,7 @@ Partial Public Class FrmCardsite
         DataGridView1.Columns(2).Width = 100
         DataGridView1.Columns(3).Width = 80
         DataGridView1.Columns(4).Width = 150
-        DataGridView1.Columns(5).Width = 0
+        DataGridView1.Columns(5).Visible = False
         DataGridView1.Columns(5).ReadOnly = True
 
         DataGridView1.Columns(3).ReadOnly = True
@@ -155,7 +155,7 @@ Partial Public Class FrmCardsite
         DataGridView1.Columns(2).Width = 100
         DataGridView1.Columns(3).Width = 80
         DataGridView1.Columns(4).Width = 150
-        DataGridView1.Columns(5).Width = 0
+        DataGridView1.Columns(5).Visible = False
         DataGridView1.Columns(5).ReadOnly = True
 
         DataGridView1.Columns(3).ReadOnly = True

@@ -76,7 +76,7 @@ Partial Public Class FrmCardsite
             DataGridView1.Columns.Item(2).Width = 100
             DataGridView1.Columns.Item(3).Width = 80
             DataGridView1.Columns.Item(4).Width = 150
-            DataGridView1.Columns.Item(5).Width = 0
+            DataGridView1.Columns.Item(5).Visible = False
             ' Only the name (1) and remark (4) columns stay editable.
             DataGridView1.Columns.Item(5).ReadOnly = True
             DataGridView1.Columns.Item(3).ReadOnly = True
@@ -200,7 +200,7 @@ Partial Public Class FrmCardsite
         DataGridView1.Columns.Item(2).Width = 100
         DataGridView1.Columns.Item(3).Width = 80
         DataGridView1.Columns.Item(4).Width = 150
-        DataGridView1.Columns.Item(5).Width = 0
+        DataGridView1.Columns.Item(5).Visible = False
         DataGridView1.Columns.Item(5).ReadOnly = True
         DataGridView1.Columns.Item(3).ReadOnly = True
         DataGridView1.Columns.Item(2).ReadOnly = True

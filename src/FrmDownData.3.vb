@@ -194,7 +194,7 @@ Partial Public Class FrmDownData
             DataGridView1.Columns(3).Width = 130
             DataGridView1.Columns(4).Width = 80
             DataGridView1.Columns(5).Width = 80
-            DataGridView1.Columns(6).Width = 0
+            DataGridView1.Columns(6).Visible = False
             DataGridView1.Columns(3).ReadOnly = True
             DataGridView1.Columns(2).ReadOnly = True
 

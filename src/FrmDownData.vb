@@ -86,7 +86,6 @@ Partial Public Class FrmDownData
         DataGridView1.Columns(4).Width = 80
         DataGridView1.Columns(5).Width = 80
         ' The Rid column stays in the row data but is never shown.
-        DataGridView1.Columns(6).Width = 0
         DataGridView1.Columns(6).Visible = False
 
 

@@ -71,7 +71,7 @@ Public Class FrmPlan
         DataGridView1.Columns(5).Width = 120
         ' A width of 0 hides the id column but keeps its value available for the update and delete
         ' statements.
-        DataGridView1.Columns(6).Width = 0
+        DataGridView1.Columns(6).Visible = False
 
         DataGridView2.Columns.Add("1", rm.getstring("str15"))
         DataGridView2.Columns.Add("2", rm.getstring("str16"))
@@ -87,7 +87,7 @@ Public Class FrmPlan
         DataGridView2.Columns(3).Width = 80
         DataGridView2.Columns(4).Width = 80
         DataGridView2.Columns(5).Width = 60
-        DataGridView2.Columns(6).Width = 0
+        DataGridView2.Columns(6).Visible = False
 
         Printf = ConnDB.GetConfigInfo("system", "Print", strlanguage, "myconfig.xml")
         ' A Print setting of "0" hides the print button. Any other value leaves it visible.
@@ -428,7 +428,7 @@ lineA:
         DataGridView2.Columns(3).Width = 80
         DataGridView2.Columns(4).Width = 40
         DataGridView2.Columns(5).Width = 100
-        DataGridView2.Columns(6).Width = 0
+        DataGridView2.Columns(6).Visible = False
 
         DataGridView2.Columns(6).ReadOnly = True
         DataGridView2.Columns(4).ReadOnly = True

@@ -47,7 +47,7 @@ Public Class FrmUserGL
         DataGridView1.Columns(1).Width = 100
         DataGridView1.Columns(2).Width = 100
         DataGridView1.Columns(3).Width = 100
-        DataGridView1.Columns(4).Width = 0
+        DataGridView1.Columns(4).Visible = False
 
         DataGridView1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         DataGridView1.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter

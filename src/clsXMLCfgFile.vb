@@ -13,7 +13,7 @@ Public Class clsXMLCfgFile
     Public Function GetConfigInfo(ByVal aSection As String, ByVal aKey As String, ByVal aValue As String) As String()
         Dim result() As String = {aKey.Trim, ""}
         If Not System.IO.File.Exists(mFilePath) Then Return result
-        Dim doc As New XmlDocument
+        Dim doc As New XmlDocument With {.PreserveWhitespace = True}
         doc.Load(mFilePath)
         Dim node As XmlNode = doc.DocumentElement.SelectSingleNode(aSection.Trim & "/" & aKey.Trim)
         If node IsNot Nothing Then result(1) = node.InnerText
@@ -23,7 +23,7 @@ Public Class clsXMLCfgFile
     '写入键值; 文件、节或键不存在时创建
     Public Function WriteConfigInfo(ByVal aSection As String, ByVal aKey As String, ByVal aValue As String) As Boolean
         Try
-            Dim doc As New XmlDocument
+            Dim doc As New XmlDocument With {.PreserveWhitespace = True}
             If System.IO.File.Exists(mFilePath) Then
                 doc.Load(mFilePath)
             Else

@@ -16,7 +16,7 @@ Public Class CardsiteTests
     ''' <summary>Opens FrmCardsite as FrmMain's toolbar button does (an MDI child of the program's FrmMain).</summary>
     Private Shared Function Open(Optional cardSetRight As Boolean = True) As FrmCardsite
         Dim main As FrmMain = Nothing
-        WithModal(Sub() main = My.MyProject.Forms.FrmMain,
+        WithModal(Sub() main = Global.quadano.My.MyProject.Forms.FrmMain,
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
                           DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"

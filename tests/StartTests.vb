@@ -3,6 +3,7 @@ Public Class StartTests
     ''' <summary>Opens FrmMain as the program does, answering the login dialog with account and password.</summary>
     Private Function StartAs(account As String, password As String, Optional messages As List(Of String) = Nothing) As FrmMain
         Dim main As FrmMain = Nothing
+        ConnDB.DisconnMyDB()
         WithModal(Sub() main = New FrmMain(),
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
@@ -12,6 +13,8 @@ Public Class StartTests
                           Dim texts = MessagesOf(Sub() Raise(login, "OK_Click"))
                           If messages IsNot Nothing Then messages.AddRange(texts)
                           If login.Visible Then login.Close()
+                      Else
+                          f.Close()
                       End If
                   End Sub)
         Return main
@@ -19,8 +22,6 @@ Public Class StartTests
 
     <Fact>
     Sub FirstStartCreatesTheDatabaseAndAdminLogsIn()
-        If ConnDB.isConnDb Then ConnDB.DisconnMyDB()
-        ConnDB.isConnDb = False
         Dim dataDir = IO.Path.Combine(Application.StartupPath, "data")
         If IO.Directory.Exists(dataDir) Then IO.Directory.Delete(dataDir, True)
         ConnDB.WriteConfigInfo("system", "DBType", "ACCESS", "myconfig.xml")

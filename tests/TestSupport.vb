@@ -6,14 +6,16 @@ Imports System.Reflection
 Module TestSupport
     ''' <summary>Deletes data\ and creates data\Mydata.mdb again through CreatAccessDB.Creattable.</summary>
     Sub FreshDatabase()
-        If ConnDB.isConnDb Then ConnDB.DisconnMyDB()
-        ConnDB.isConnDb = False
+        ConnDB.DisconnMyDB()
         Dim dataDir = IO.Path.Combine(Application.StartupPath, "data")
         If IO.Directory.Exists(dataDir) Then IO.Directory.Delete(dataDir, True)
         ConnDB.WriteConfigInfo("system", "Language", "zh-CN", "myconfig.xml")
         ConnDB.WriteConfigInfo("system", "DBType", "ACCESS", "myconfig.xml")
         ConnDB.WriteConfigInfo("system", "AccessDbPath", "", "myconfig.xml")
-        Assert.True(CreatAccessDB.Creattable())
+        Dim created As Boolean
+        Dim messages = MessagesOf(Sub() created = CreatAccessDB.Creattable())
+        Assert.True(created, String.Join(" | ", messages))
+        ConnDB.DisconnMyDB()
         Assert.True(ConnDB.connMyDb())
     End Sub
 
@@ -39,6 +41,7 @@ Module TestSupport
     Function MessagesOf(action As Action) As List(Of String)
         Dim texts As New List(Of String)
         WithModal(action, Sub(f)
+                              If f.GetType().Name <> "MessageBoxForm" Then Return
                               texts.Add(MessageText(f))
                               f.Close()
                           End Sub)
