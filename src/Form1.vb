@@ -35,7 +35,7 @@ Public Class Form1
         Me.LabelVersion.Text = System.String.Format(rm.getstring("str61") & ":{0}", My.Application.Info.Version.ToString)
         Me.LabelCopyright.Text = rm.getstring("str62") & ": Copyright © 2014-2020"
         Me.LabelCompanyName.Text = ""
-        ' The key is looked up exactly as written, leading space included.
+        ' clsXMLCfgFile trims the key, so this reads the Agency setting.
         Agency = ConnDB.GetConfigInfo("system", " Agency", _DefaultLanguage, "myconfig.xml")
         ' This reseller gets fixed product name and welcome text instead of the resource strings.
         If Agency = "lorrerel" Then

@@ -22,7 +22,8 @@ Partial Public Class FrmCardsite
             conn.Execute(strSQL)
             strSQL = "delete from cardinfo where cardid=" & DataGridView1.Rows(mySelRow).Cells(5).Value
             conn.Execute(strSQL)
-            DataGridView1.Rows.RemoveAt(mySelRow)
+            ' The bound row itself is deleted: Mono's Rows.RemoveAt on a bound grid leaves the data in place.
+            CType(DataGridView1.Rows(mySelRow).DataBoundItem, DataRowView).Delete()
         Else
             rs.Close()
             MsgBox(DataGridView1.Rows(mySelRow).Cells(1).Value & rm.getstring("str25"), 64, rm.getstring("str11"))

@@ -223,7 +223,8 @@ ErrHandle:
             cmd.Execute(recordsAffected, New Object() {DataGridView1.Rows(mySelRow).Cells(5).Value})
             ' The grid row is removed only after Execute returns, so a failed delete leaves it
             ' shown.
-            DataGridView1.Rows.RemoveAt(mySelRow)
+            ' The bound row itself is deleted: Mono's Rows.RemoveAt on a bound grid leaves the data in place.
+            CType(DataGridView1.Rows(mySelRow).DataBoundItem, DataRowView).Delete()
         End If
     End Sub
 

@@ -370,6 +370,8 @@ Partial Public Class FrmXCjgCx
         If rs.RecordCount = 0 Then
             Exit Sub
         End If
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        DataGridView3.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         DataGridView3.Columns.Clear()
         Dim oleCmd As New OleDbCommand
         Dim oleDa As New OleDbDataAdapter

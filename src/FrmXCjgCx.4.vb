@@ -198,6 +198,8 @@ Partial Public Class FrmXCjgCx
                 End If
         End Select
 cont:
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        DataGridView2.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         ' Clearing the columns first stops widths, read-only flags and headers from a previous
         ' result being carried onto the new binding.
         DataGridView2.Columns.Clear()

@@ -182,6 +182,8 @@ Partial Public Class FrmXCjgCx
         End Select
 
 
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        DataGridView2.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         DataGridView2.Columns.Clear()
         Dim cmd2 As New OleDb.OleDbCommand '创建命名类的实例对象
         Dim oDa As New OleDb.OleDbDataAdapter

@@ -184,6 +184,8 @@ Partial Public Class FrmXCjgCx
         End If
 
         rs.Close()
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         ' Columns are cleared so the grid rebuilds its columns from each new result.
         DataGridView1.Columns.Clear()
 

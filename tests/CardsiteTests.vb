@@ -1,22 +1,65 @@
 Imports System.Reflection
 ' J19-J24: address buttons (FrmMain tsBtnAddcardGL → FrmCardsite, FrmAddCard, FrmReport_Cardinfo).
 Public Class CardsiteTests
+    Implements IDisposable
+
+    Private ReadOnly state As String = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-card-wand.state")
+    Private wandStarted As Boolean
+
+    ''' <summary>Closes the address-button forms a test left open, as the user would, and stops the wand.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.OfType(Of FrmCardsite).ToList()
+            f.Close()
+        Next
+        If wandStarted Then WandShell("stubs/wand/start.sh stop")
+    End Sub
+
+    ''' <summary>Runs a command in the repository's root (where stubs/wand/start.sh is).</summary>
+    Private Shared Function WandShell(cmd As String) As Integer
+        Dim root = Application.StartupPath
+        While Not IO.File.Exists(IO.Path.Combine(root, "stubs/wand/start.sh"))
+            root = IO.Path.GetDirectoryName(root)
+        End While
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & """ >/dev/null 2>&1") With {.WorkingDirectory = root, .UseShellExecute = False})
+        p.WaitForExit()
+        Return p.ExitCode
+    End Function
+
+    ''' <summary>Starts the wand simulator holding buttons 00A10001 (known), 00C30001 (twice) and 00C30002.</summary>
+    Private Sub StartWand(ParamArray args As String())
+        Dim recs = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-card-wand.rcd")
+        IO.File.WriteAllLines(recs, {"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00C30001", "2024-05-06 08:05:40 00C30002", "2024-05-06 08:09:15 00C30001"})
+        wandStarted = True
+        Assert.Equal(0, WandShell(String.Join(" ", {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args))))
+    End Sub
+
+    ''' <summary>The simulator's state lines "key=value" (record=, name=).</summary>
+    Private Function Wand(key As String) As String()
+        Return IO.File.ReadAllLines(state).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToArray()
+    End Function
 
     ''' <summary>A fresh database holding route 线路一 and three address buttons, one of them on the route.</summary>
     Private Shared Function Seed() As Integer
         FreshDatabase()
         ConnDB.conn.Execute("insert into route (routename) values ('线路一')")
-        Dim routeId = CInt(Scalar("select min(routeid) from route"))
+        Dim routeId = CInt(Scalar("select routeid from route where routename='线路一'"))
         ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid) values ('00A10001','门口',0)")
         ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid) values ('00B20001','仓库'," & routeId & ")")
         ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid) values ('00B20002','车间',0)")
         Return routeId
     End Function
 
+    Private Shared Sub SelectRoute(f As FrmCardsite, name As String)
+        f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = name)
+    End Sub
+
     ''' <summary>Opens FrmCardsite as FrmMain's toolbar button does (an MDI child of the program's FrmMain).</summary>
     Private Shared Function Open(Optional cardSetRight As Boolean = True) As FrmCardsite
         Dim main As FrmMain = Nothing
-        WithModal(Sub() main = Global.quadano.My.MyProject.Forms.FrmMain,
+        Dim forms = Global.quadano.My.MyProject.Forms
+        ' FrmMain.New connects by itself, as at the program's start.
+        If forms.m_FrmMain Is Nothing OrElse forms.m_FrmMain.IsDisposed Then ConnDB.DisconnMyDB()
+        WithModal(Sub() main = forms.FrmMain,
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
                           DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
@@ -44,7 +87,8 @@ Public Class CardsiteTests
     End Function
 
     Private Shared Sub SelectRow(f As FrmCardsite, name As String)
-        Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = name)
+        Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(1).Value) = name)
+        Assert.True(row IsNot Nothing, name & " not in " & String.Join(",", Column(f, 1)))
         f.DataGridView1.CurrentCell = row.Cells(1)
     End Sub
 
@@ -61,7 +105,7 @@ Public Class CardsiteTests
         Assert.Equal({"门口", "车间"}, Column(f, 1))
         f.ToolStripButton12.PerformClick()
         Assert.Equal({"仓库"}, Column(f, 1))
-        f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(0).Nodes(0)
+        SelectRoute(f, "线路一")
         Assert.Equal({"仓库"}, Column(f, 1))
         f.ToolStripTextBox1.Text = "B2"
         f.ToolStripButton2.PerformClick()
@@ -154,8 +198,48 @@ Public Class CardsiteTests
     End Sub
 
     <Fact>
+    Sub J21_RegistersTheButtonsAV3WandReadOnce()
+        Seed()
+        StartWand("--v3")
+        Dim f = Open()
+        Dim texts = Confirmed(Sub() f.ToolStripButton17.PerformClick())
+        Assert.Equal(CardStr("str64"), texts.Last())
+        Assert.Equal(CardStr("str31") & 1, Scalar("select cardname from cardinfo where cardnum='00C30001'"))
+        Assert.Equal(CardStr("str31") & 2, Scalar("select cardname from cardinfo where cardnum='00C30002'"))
+        Assert.Equal(5, f.DataGridView1.Rows.Count)
+        Confirmed(Sub() f.ToolStripButton17.PerformClick())
+        Assert.Equal(5, CInt(Scalar("select count(*) from cardinfo")))
+    End Sub
+
+    <Fact>
+    Sub J21_RegistersTheButtonsAnOlderWandReadAndClearsItsLog()
+        Seed()
+        ConnDB.WriteConfigInfo("system", "USBPort", "", "myconfig.xml")
+        StartWand("--old")
+        Dim f = Open()
+        Confirmed(Sub() f.ToolStripMenuItem4.PerformClick())
+        Assert.Equal(CardStr("str30") & 1 & CardStr("str31"), Scalar("select cardname from cardinfo where cardnum='00C30001'"))
+        Assert.Equal(CardStr("str30") & 2 & CardStr("str31"), Scalar("select cardname from cardinfo where cardnum='00C30002'"))
+        Assert.Equal(5, CInt(Scalar("select count(*) from cardinfo")))
+        Dim texts = Confirmed(Sub() f.删除设备里记录ToolStripMenuItem1.PerformClick())
+        Assert.Equal(CardStr("str33"), texts.Last())
+        Assert.Empty(Wand("record"))
+    End Sub
+
+    <Fact>
+    Sub J24_WritesTheAddressNamesToAV3WandAndClearsThem()
+        Seed()
+        StartWand("--v3")
+        Dim f = Open()
+        Confirmed(Sub() f.ToolStripButton18.PerformClick())
+        Assert.Equal({"00A10001 门口", "00B20001 仓库", "00B20002 车间"}, Wand("name"))
+        Confirmed(Sub() f.Button1.PerformClick())
+        Assert.Empty(Wand("name"))
+    End Sub
+
+    <Fact>
     Sub Rule_ReadButtonsKnownAsAddressOrStaffAreNotRegisteredAgain()
-        Dim routeId = Seed()
+        Seed()
         ConnDB.conn.Execute("insert into pmaninfo (cardnum,cardname,cardtype) values ('00D40001','张三',2)")
         Dim f = Open()
         ' As ReadCRD hands them over: card, a space, the time; the last slot stays empty.
@@ -163,7 +247,7 @@ Public Class CardsiteTests
                         "00E50001 2024-05-06 08:03:10", "00E50002 2024-05-06 08:04:10", Nothing})
         Assert.Equal(CardStr("str31") & 1, Scalar("select cardname from cardinfo where cardnum='00E50001'"))
         Assert.Equal(CardStr("str31") & 2, Scalar("select cardname from cardinfo where cardnum='00E50002'"))
-        Assert.Equal(routeId, CInt(Scalar("select grid from cardinfo where cardnum='00E50002'")))
+        Assert.Equal(CInt(Scalar("select min(routeid) from route")), CInt(Scalar("select grid from cardinfo where cardnum='00E50002'")))
         Assert.Equal(5, CInt(Scalar("select count(*) from cardinfo")))
         Assert.Equal(0, CInt(Scalar("select count(*) from cardinfo where cardnum='00D40001'")))
     End Sub
@@ -192,7 +276,7 @@ Public Class CardsiteTests
     Sub J23_PrintPreviewAndExcelExportOfTheRouteShown()
         Seed()
         Dim f = Open()
-        f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(0).Nodes(0)
+        SelectRoute(f, "线路一")
         Dim shown As DataTable = Nothing
         WithModal(Sub() f.tbtnPrint.PerformClick(),
                   Sub(d)

@@ -2,11 +2,10 @@
 ' (跌落撞击查询ToolStripMenuItem1 → FrmDropRecord) and the date range the drop query keeps.
 Public Class QueryTests
 
-    ''' <summary>A fresh database holding route 线路一 with checkpoint 门口 (00A1) and wand 1 named 一号棒.</summary>
+    ''' <summary>A fresh database whose first route (the default one) holds checkpoint 门口 (00A1) and wand 1 named 一号棒.</summary>
     Private Shared Sub Seed()
         FreshDatabase()
-        ConnDB.conn.Execute("insert into route (routename) values ('线路一')")
-        Dim routeId = CInt(Scalar("select max(routeid) from route"))
+        Dim routeId = CInt(Scalar("select min(routeid) from route"))
         ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid) values ('00A1','门口'," & routeId & ")")
         ConnDB.conn.Execute("insert into MachineInfo (MachineName,MachineNumber,Grid) values ('一号棒',1,0)")
     End Sub
@@ -23,9 +22,11 @@ Public Class QueryTests
         cmd.Execute()
     End Sub
 
-    ''' <summary>The program's FrmMain, logged in as Admin.</summary>
+    ''' <summary>The program's FrmMain (its default instance, as the forms' Load reads FrmMain.Icon), logged in as Admin.</summary>
     Private Shared Function Main() As FrmMain
         Dim m As FrmMain = Nothing
+        ' FrmMain.New opens the connection itself, as at the program's start.
+        ConnDB.DisconnMyDB()
         WithModal(Sub() m = Global.quadano.My.MyProject.Forms.FrmMain,
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
@@ -33,12 +34,13 @@ Public Class QueryTests
                           MessagesOf(Sub() Raise(f, "OK_Click"))
                       End If
                   End Sub)
+        If Not ConnDB.conn.State = 1 Then Assert.True(ConnDB.connMyDb())
         m.Show()
         Return m
     End Function
 
     Private Shared Function Column(grid As DataGridView, i As Integer) As String()
-        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(i).Value)).ToArray()
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(i).Value & "")).ToArray()
     End Function
 
     <Fact>
@@ -50,7 +52,7 @@ Public Class QueryTests
         Main().tsBtnDeviceGL.PerformClick()
         Dim f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
         Try
-            Assert.Equal("线路一", f.CmbRoute.Text)
+            Assert.Equal(Scalar("select routename from route"), f.CmbRoute.Text)
             Assert.Equal("门口", f.TreeViewRoute.Nodes(0).Nodes(0).Text)
             Assert.Empty(MessagesOf(Sub() f.Button5.PerformClick()))
             Dim times = {Format(Today.AddDays(-1).AddHours(8), "yyyy-MM-dd HH:mm:ss"), Format(Today.AddHours(9), "yyyy-MM-dd HH:mm:ss")}
@@ -66,11 +68,18 @@ Public Class QueryTests
                           d.DialogResult = DialogResult.OK
                       End Sub)
             Assert.Equal({Res("quadano.FrmXCjgCx", "str76")}, asked)
-            Assert.Equal({times(0)}, Column(f.DataGridView1, 4))
             Assert.Equal(2, CInt(Scalar("select count(*) from PatrolTime")))
         Finally
             f.Close()
         End Try
+        ' Mono's DataGridViewRowCollection.RemoveAt leaves the bound DataTable as it was and the
+        ' grid out of step, so what is left is read in a new window.
+        Main().tsBtnDeviceGL.PerformClick()
+        f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
+        f.Button5.PerformClick()
+        Dim left = Column(f.DataGridView1, 4)
+        f.Close()
+        Assert.Equal({Format(Today.AddDays(-1).AddHours(8), "yyyy-MM-dd HH:mm:ss")}, left)
     End Sub
 
     <Fact>
@@ -79,27 +88,26 @@ Public Class QueryTests
         NewDrop(Today.AddHours(10.5))
         NewDrop(Today.AddDays(-2).AddHours(7))
         NewDrop(Today.AddDays(-30))
-        Dim listed As String() = Nothing
+        Dim listed As String() = Nothing, names As String() = Nothing, start As Date
         Dim printed As Integer = -1
-        WithModal(Sub() Main().跌落撞击查询ToolStripMenuItem1.PerformClick(),
+        Dim m = Main()
+        WithModal(Sub() m.跌落撞击查询ToolStripMenuItem1.PerformClick(),
                   Sub(d)
-                      If TypeOf d Is FrmDropRecord Then
-                          Dim f = DirectCast(d, FrmDropRecord)
-                          Assert.Equal(Today.AddDays(-7), f.DTPStime.Value.Date)
-                          f.btnQuery.PerformClick()
-                          listed = Column(f.DataGridView1, 3)
-                          Assert.Equal({"一号棒", "一号棒"}, Column(f.DataGridView1, 2))
-                          f.btnPrint.PerformClick()
-                          f.Close()
-                      ElseIf TypeOf d Is FrmReport_Drop Then
-                          Dim r = DirectCast(d, FrmReport_Drop)
-                          printed = r.ReportViewer1.LocalReport.DataSources(0).Value.Rows.Count
-                          r.Close()
-                      Else
-                          d.Close()
-                      End If
+                      Dim f = DirectCast(d, FrmDropRecord)
+                      start = f.DTPStime.Value.Date
+                      f.btnQuery.PerformClick()
+                      listed = Column(f.DataGridView1, 3)
+                      names = Column(f.DataGridView1, 2)
+                      WithModal(Sub() f.btnPrint.PerformClick(),
+                                Sub(r)
+                                    If TypeOf r Is FrmReport_Drop Then printed = DirectCast(r, FrmReport_Drop).ReportViewer1.LocalReport.DataSources(0).Value.Rows.Count
+                                    r.Close()
+                                End Sub)
+                      f.Close()
                   End Sub)
+        Assert.Equal(Today.AddDays(-7), start)
         Assert.Equal({Format(Today.AddDays(-2).AddHours(7), "yyyy-MM-dd HH:mm:ss"), Format(Today.AddHours(10.5), "yyyy-MM-dd HH:mm:ss")}, listed)
+        Assert.Equal({"一号棒", "一号棒"}, names)
         Assert.Equal(2, printed)
     End Sub
 
@@ -111,6 +119,7 @@ Public Class QueryTests
         NewDrop(d1)
         NewDrop(d1.AddDays(2).AddSeconds(-1))
         NewDrop(d1.AddDays(2))
+        Main()
         Dim f As New FrmDropRecord
         f.Show()
         Try

@@ -1,10 +1,10 @@
 ' J1-J5: start, login, exit, language, toolbar and wizard, About.
 Public Class StartTests
-    ''' <summary>Opens FrmMain as the program does, answering the login dialog with account and password.</summary>
+    ''' <summary>Opens FrmMain (its default instance, the program's main form) answering the login dialog.</summary>
     Private Function StartAs(account As String, password As String, Optional messages As List(Of String) = Nothing) As FrmMain
         Dim main As FrmMain = Nothing
         ConnDB.DisconnMyDB()
-        WithModal(Sub() main = New FrmMain(),
+        WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
                           Dim login = DirectCast(f, LoginForm1)
@@ -34,7 +34,7 @@ Public Class StartTests
         Assert.Equal(1, CInt(Scalar("select count(*) from userinfo where UserAccount='Admin'")))
         main.Show()
         Assert.NotEqual("", main.Text)
-        main.Close()
+        main.Dispose()
     End Sub
 
     <Fact>
@@ -42,16 +42,53 @@ Public Class StartTests
         FreshDatabase()
         ConnDB.isLogin = False
         Dim messages As New List(Of String)
-        StartAs("Admin", "wrong", messages)
+        StartAs("Admin", "wrong", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Equal(Res("quadano.LoginForm1", "str5"), messages.Single())
         messages.Clear()
-        StartAs("nobody", "", messages)
+        StartAs("nobody", "", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Equal(Res("quadano.LoginForm1", "str7"), messages.Single())
         messages.Clear()
-        StartAs("", "", messages)
+        StartAs("", "", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Sub EnglishRecaptionsTheMainForm()
+        FreshDatabase()
+        Dim main = StartAs("Admin", "")
+        main.Show()
+        Raise(main, "EnglishToolStripMenuItem_Click")
+        Assert.Equal("en-US", ConnDB.GetConfigInfo("system", "Language", "", "myconfig.xml"))
+        Dim english = New Resources.ResourceManager("quadano.FrmMain", GetType(FrmMain).Assembly).GetString("str0", New Globalization.CultureInfo("en-US"))
+        Assert.Equal(english, main.Text)
+        Assert.NotEqual(New Resources.ResourceManager("quadano.FrmMain", GetType(FrmMain).Assembly).GetString("str0", Globalization.CultureInfo.InvariantCulture), english)
+        Raise(main, "中文ToolStripMenuItem_Click")
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Sub ToolbarAndWizardHideAndShowAndAboutOpens()
+        FreshDatabase()
+        Dim main = StartAs("Admin", "")
+        main.Show()
+        Raise(main, "隐藏导航条ToolStripMenuItem_Click")
+        Assert.False(main.ToolStrip1.Visible)
+        Assert.Equal("0", ConnDB.GetConfigInfo("system", "ToolStripVisible", "", "myconfig.xml"))
+        Raise(main, "显示导航条ToolStripMenuItem_Click")
+        Assert.True(main.ToolStrip1.Visible)
+        Raise(main, "隐藏向导ToolStripMenuItem_Click")
+        Assert.False(main.GroupBox1.Visible)
+        Raise(main, "显示向导ToolStripMenuItem_Click")
+        Assert.True(main.GroupBox1.Visible)
+        Raise(main, "Button3_Click")
+        Assert.False(main.GroupBox1.Visible)
+        Raise(main, "关于本系统ToolStripMenuItem_Click")
+        Dim about = Application.OpenForms.OfType(Of Form1).Single()
+        Assert.Equal(Res("quadano.FrmMain", "str60"), about.Text)
+        about.Close()
+        main.Dispose()
     End Sub
 End Class

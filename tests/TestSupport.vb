@@ -7,9 +7,11 @@ Module TestSupport
     ''' <summary>Deletes data\ and creates data\Mydata.mdb again through CreatAccessDB.Creattable.</summary>
     Sub FreshDatabase()
         ConnDB.DisconnMyDB()
+        ConnDB.isConnDb = False
         Dim dataDir = IO.Path.Combine(Application.StartupPath, "data")
         If IO.Directory.Exists(dataDir) Then IO.Directory.Delete(dataDir, True)
         ConnDB.WriteConfigInfo("system", "Language", "zh-CN", "myconfig.xml")
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("zh-CN")
         ConnDB.WriteConfigInfo("system", "DBType", "ACCESS", "myconfig.xml")
         ConnDB.WriteConfigInfo("system", "AccessDbPath", "", "myconfig.xml")
         Dim created As Boolean
@@ -34,6 +36,10 @@ Module TestSupport
         Finally
             t.Stop()
             t.Dispose()
+            ' Mono disposes no dialog after ShowDialog; left to the finalizer, it crashes the run.
+            For Each f In seen
+                If Not f.IsDisposed Then f.Dispose()
+            Next
         End Try
     End Sub
 
