@@ -47,6 +47,7 @@ Module DownloadData
                 Return ssub
             End If
         Next
+        firmware = ""
         For Each ssub In allPort
             If ConnectDivce(SerialPort1, ssub) Then
                 temp(0) = &HED

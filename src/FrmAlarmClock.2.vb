@@ -34,7 +34,7 @@ Partial Public Class FrmAlarmClock
             ' A departure at 08:30 with "15" entered gives 08:15.
             stime = DateAdd("n", -CInt(TextBox1.Text), CDate(rs.Fields("stime").Value))
             mChk(i).Checked = True
-            mDtp(i).text = stime
+            mDtp(i).text = Format(stime, "HH:mm")
             rs.MoveNext()
         Next
         rs.Close()

@@ -433,7 +433,8 @@ Err1:
                         ' The slot byte must be 1 to 72, since one less indexes mDtp and mChk.
                         mChk(HexToDec(strNum) - 1).Checked = True
                         ' Hour 13 and minute 45 give "13:45" for CDate.
-                        mDtp(HexToDec(strNum) - 1).text = CDate(HexToDec(strqty) & ":" & HexToDec(strtime))
+                        ' The text is given in the pickers' own HH:mm format, the one Mono parses.
+                        mDtp(HexToDec(strNum) - 1).text = Format(CDate(HexToDec(strqty) & ":" & HexToDec(strtime)), "HH:mm")
                     End If
                 Else
                     ' A CRC mismatch only shows a message, and the loop carries on with the next

@@ -57,6 +57,30 @@ Public Class PlanTests
         Exec("insert into PatrolTime (PatrolTime,AddCardId,Pmanid,AddCardNum,PmanName,MachineNumber,Routeid) values (?,0,0,?,?,?,0)", at, cardNum, pmanName, wand)
     End Sub
 
+    ''' <summary>The program's main window, logged in as Admin, on the fresh database.</summary>
+    Private Shared Function Main() As FrmMain
+        Dim m As FrmMain = Nothing
+        ConnDB.DisconnMyDB()
+        Dim forms = GetType(FrmMain).Assembly.GetType("quadano.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        WithModal(Sub() m = forms.FrmMain,
+                  Sub(f)
+                      If TypeOf f Is LoginForm1 Then
+                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
+                          MessagesOf(Sub() Raise(f, "OK_Click"))
+                      End If
+                  End Sub)
+        If ConnDB.conn.State = 0 Then Assert.True(ConnDB.connMyDb())
+        m.Show()
+        Return m
+    End Function
+
+    ''' <summary>FrmRoute or FrmPlan, opened from FrmMain's toolbar.</summary>
+    Private Shared Function Open(Of T As Form)(button As Func(Of FrmMain, ToolStripItem)) As T
+        Dim m = Main()
+        button(m).PerformClick()
+        Return m.MdiChildren.OfType(Of T).Single()
+    End Function
+
     ''' <summary>Calls a private handler with its own event arguments.</summary>
     Private Shared Sub Handle(target As Object, handler As String, e As EventArgs)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, {target, e})
@@ -92,10 +116,8 @@ Public Class PlanTests
     <Fact>
     Sub J27_RouteIsAddedRenamedFilledReorderedEmptiedAndDeleted()
         FreshDatabase()
-        ConnDB.myRouteSet = True
         Dim a = NewCard("00A1", "Gate"), b = NewCard("00A2", "Store"), c = NewCard("00A3", "Yard")
-        Dim f As New FrmRoute
-        f.Show()
+        Dim f = Open(Of FrmRoute)(Function(m) m.tsBtnRouteGL)
         WithModal(Sub() f.btnAddRoute.PerformClick(), Sub(d) Answer(d, "North"))
         Dim node = f.TreeViewRoute.Nodes(f.TreeViewRoute.Nodes.Count - 1)
         Dim id = CInt(node.ToolTipText)
@@ -139,8 +161,6 @@ Public Class PlanTests
     <Fact>
     Sub J28_PlanViewsEditAssignDeletePrintAndExport()
         FreshDatabase()
-        ConnDB.myPlanDelorAdd = True
-        ConnDB.LoginJiBie = "A"
         Dim daily = NewRoute("East"), weekly = NewRoute("South")
         Dim li = NewStaff("0P01", "Li")
         NewPlan(daily, 1, "08:00", "09:00")
@@ -149,8 +169,7 @@ Public Class PlanTests
         NewPlan(weekly, 1, "07:00", "07:30", "W", 2)
         NewPlan(weekly, 1, "19:00", "19:30", "W", 4)
 
-        Dim f As New FrmPlan
-        f.Show()
+        Dim f = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
         f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(1)
         Dim g = f.DataGridView1
         Assert.Equal({"08:00", "10:00", "23:00"}, Column(g, 1))
@@ -209,11 +228,11 @@ Public Class PlanTests
     <Fact>
     Sub J29_DailySequenceAndWeeklyPlansAreSavedAndShown()
         FreshDatabase()
-        ConnDB.myPlanDelorAdd = True
         Dim r = NewRoute("West")
         NewCard("00B1", "Gate", r, 1)
         NewCard("00B2", "Store", r, 2)
         Dim s1 = NewStaff("0P01", "Li"), s2 = NewStaff("0P02", "Wang")
+        Main()
         ConnDB.myGrid = CStr(r)
 
         ' daily: one slot, then slots of 50 minutes with 10 minutes' rest from 22:00 to 02:00
@@ -252,8 +271,7 @@ Public Class PlanTests
         add.btnPlanOk.PerformClick()
         Assert.Equal({"08:00", "08:30"}, Values("select stime from sequencePlan where routeid=? order by id", r).Select(Function(v) Format(v, "HH:mm")))
 
-        Dim plans As New FrmPlan
-        plans.Show()
+        Dim plans = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
         plans.TreeViewRoute.SelectedNode = plans.TreeViewRoute.Nodes(1)
         Assert.Equal({"08:00", "22:00", "23:00", "00:01", "01:00"}, Column(plans.DataGridView1, 1))
         plans.ChkShunxu.Checked = True
@@ -282,8 +300,7 @@ Public Class PlanTests
         Assert.Equal({"07:00", "19:00", "07:00", "19:00"}, saved("stime").Select(Function(v) Format(v, "HH:mm")))
         Assert.Equal({s1, s2, s1, s2}, saved("pmanid").Select(Function(v) CInt(v)))
 
-        plans = New FrmPlan
-        plans.Show()
+        plans = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
         plans.TreeViewRoute.SelectedNode = plans.TreeViewRoute.Nodes(1)
         plans.btnAll.PerformClick()
         Assert.Equal({"1", "1", "3", "3"}, Column(plans.DataGridView2, 0))
@@ -306,6 +323,7 @@ Public Class PlanTests
     End Function
 
     Private Shared Function Check(Optional first As Date = Nothing, Optional last As Date = Nothing) As FrmPlanCheck
+        Main()
         Dim f As New FrmPlanCheck
         f.Show()
         f.CmbRoute.Text = "West"

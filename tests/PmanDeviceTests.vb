@@ -1,119 +1,207 @@
-' J25 staff buttons (FrmPmanSet, FrmRpt_Pmaninfo) and J26 wands (FrmDeviceGL).
+Imports System.IO
+' J25 staff buttons (FrmMain tsBtnPmanGL → FrmPmanSet, FrmRpt_Pmaninfo) and J26 wands (wizard
+' Button9 → FrmDeviceGL), with downloads and queries reading what they keep. Wand jobs run against
+' the simulator (stubs/wand; the runner needs ptyshim.so preloaded, as tests/run.sh does).
 Public Class PmanDeviceTests
-    ''' <summary>Runs action, pressing OK on each message box it shows; returns their texts.</summary>
-    Private Function Confirmed(action As Action) As List(Of String)
+    Implements IDisposable
+
+    Private ReadOnly root As String = FindRoot()
+    Private machineAddShown As Boolean
+
+    Private Shared Function FindRoot() As String
+        Dim d = Application.StartupPath
+        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d, "stubs/wand/start.sh"))
+            d = Path.GetDirectoryName(d)
+        End While
+        Return d
+    End Function
+
+    Private Function Shell(cmd As String) As Integer
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
+        p.WaitForExit()
+        Return p.ExitCode
+    End Function
+
+    Private Sub StartWand(ParamArray args As String())
+        Dim recs = Path.Combine(Path.GetTempPath(), "quadano-pman-wand.rcd")
+        File.WriteAllLines(recs, {"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00B20001", "2024-05-06 08:05:40 00C30001", "2024-05-06 08:09:15 00C30002"})
+        Assert.Equal(0, Shell(String.Join(" ", {"stubs/wand/start.sh", "--records", recs}.Concat(args))))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is FrmPmanSet OrElse TypeOf x Is FrmDeviceGL).ToList()
+            f.Close()
+        Next
+        Shell("stubs/wand/start.sh stop")
+    End Sub
+
+    ''' <summary>A fresh database (route 一号线, staff 00A10001 张三, address 00B20001 on the route), logged in as Admin.</summary>
+    Private Function StartMain() As FrmMain
+        FreshDatabase()
+        ConnDB.conn.Execute("insert into route (RouteName) values ('一号线')")
+        ConnDB.conn.Execute("insert into pmaninfo (CardNum, CardName, CardType) values ('00A10001', '张三', 2)")
+        ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, Grid) values ('00B20001', '大门', " & CInt(Scalar("select RouteId from route where RouteName='一号线'")) & ")")
+        Dim main As FrmMain = Nothing
+        Dim forms = quadano.My.MyProject.Forms
+        ' FrmMain.New connects by itself, as at the program's start; a FrmMain left open is reused.
+        If forms.m_FrmMain Is Nothing OrElse forms.m_FrmMain.IsDisposed Then ConnDB.DisconnMyDB()
+        WithModal(Sub() main = forms.FrmMain,
+                  Sub(f)
+                      If TypeOf f Is LoginForm1 Then
+                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
+                          MessagesOf(Sub() Raise(f, "OK_Click"))
+                      End If
+                  End Sub)
+        ' A dialog that an earlier test closed from a timer tick leaves Mono's main form disabled.
+        main.Enabled = True
+        main.Show()
+        Return main
+    End Function
+
+    Private Shared Function OpenPman(main As FrmMain) As FrmPmanSet
+        ' The one the click makes: Mono leaves children another test closed in MdiChildren.
+        Dim before = main.MdiChildren.ToList()
+        main.tsBtnPmanGL.PerformClick()
+        Return main.MdiChildren.Except(before).OfType(Of FrmPmanSet).Single()
+    End Function
+
+    Private Shared Function OpenDevices(main As FrmMain) As FrmDeviceGL
+        Raise(main, "Button9_Click")
+        Return Application.OpenForms.OfType(Of FrmDeviceGL).Last()
+    End Function
+
+    ''' <summary>
+    ''' Runs action answering its modal forms: message boxes with OK/Yes (texts returned), the file
+    ''' dialog with file, FrmMachineAdd noted and closed, any other form handed to other.
+    ''' </summary>
+    Private Function Run(action As Action, Optional file As String = Nothing, Optional other As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         WithModal(action, Sub(f)
-                              texts.Add(MessageText(f))
-                              f.DialogResult = DialogResult.OK
+                              If f.GetType().Name = "MessageBoxForm" Then
+                                  texts.Add(MessageText(f))
+                                  f.Controls.OfType(Of Button).First(Function(b) {"OK", "Yes"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                              ElseIf TypeOf f Is FrmMachineAdd Then
+                                  machineAddShown = True
+                                  f.Close()
+                              ElseIf file IsNot Nothing AndAlso f.Controls.OfType(Of ComboBox).Any() Then
+                                  ChooseFile(f, file)
+                              ElseIf other IsNot Nothing Then
+                                  other(f)
+                              End If
                           End Sub)
         Return texts
     End Function
 
-    Private Function OpenPman() As FrmPmanSet
-        Dim f As New FrmPmanSet
-        f.Show()
-        Return f
+    ''' <summary>Types a path into Mono's file dialog and presses its accept button.</summary>
+    Private Shared Sub ChooseFile(f As Form, file As String)
+        Dim all As New List(Of Control)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             all.Add(c)
+                                             For Each k As Control In c.Controls : walk(k) : Next
+                                         End Sub
+        walk(f)
+        all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        all.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.None AndAlso (b.Text.Contains("Save") OrElse b.Text.Contains("Open"))).PerformClick()
+    End Sub
+
+    Private Shared Function Column(grid As DataGridView, i As Integer) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(i).Value)).ToArray()
     End Function
 
-    Private Function Names(grid As DataGridView, col As Integer) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(col).Value)).ToList()
-    End Function
-
-    <Fact>
-    Sub StaffButtonsAreAddedEditedAndDeleted()
-        FreshDatabase()
-        Dim f = OpenPman()
-        Assert.Empty(Names(f.DataGridView1, 1))   ' Admin stays, unlisted
-        f.TxtCardName.Text = "张三" : f.TxtCardNumber.Text = "00A10001"
-        Raise(f, "btnAdd_Click")
-        Assert.Equal({"张三"}, Names(f.DataGridView1, 1))
-        f.TxtCardName.Text = "李四"
-        Dim refused = MessagesOf(Sub() Raise(f, "btnAdd_Click"))
-        Assert.Equal("00A10001" & Res("quadano.FrmPmanset", "str10"), refused.Single())
-        Assert.Equal(1, CInt(Scalar("select count(*) from pmaninfo where cardnum='00A10001'")))
-        f.TxtCardName.Text = "张三丰"
-        Raise(f, "btnXG_Click")
-        Assert.Equal("张三丰", CStr(Scalar("select cardname from pmaninfo where cardnum='00A10001' and cardtype=2")))
-        Confirmed(Sub() Raise(f, "btnDel_Click"))
-        Assert.Empty(Names(f.DataGridView1, 1))
-        Assert.Equal(1, CInt(Scalar("select count(*) from pmaninfo where cardnum='Admin'")))
-        f.Close()
+    Private Shared Sub SelectRow(grid As DataGridView, name As String)
+        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = name).Cells(1)
     End Sub
 
     <Fact>
-    Sub AnEditedStaffNameIsWhatTheNextDownloadFinds()
-        FreshDatabase()
-        Dim f = OpenPman()
-        f.TxtCardName.Text = "张三" : f.TxtCardNumber.Text = "00A10001"
-        Raise(f, "btnAdd_Click")
-        f.TxtCardName.Text = "王五"
-        Raise(f, "btnXG_Click")
-        f.Close()
-        Dim name = "", type = "", id = ""
-        Dim d As New FrmDownData
-        d.getCardInfo("00A10001", name, type, id)
-        Assert.Equal("王五", name)
-        Assert.Equal("2", type)
+    Sub J25_StaffButtonsAreListedAddedEditedAndDeleted()
+        Dim p = OpenPman(StartMain())
+        Assert.Equal({"张三"}, Column(p.DataGridView1, 1))
+        p.TxtCardName.Text = "李四" : p.TxtCardNumber.Text = "00A10002"
+        p.btnAdd.PerformClick()
+        Assert.Equal({"张三", "李四"}, Column(p.DataGridView1, 1))
+        p.TxtCardName.Text = "王五" : p.TxtCardNumber.Text = "00A10001"
+        Assert.Equal({"00A10001" & Res("quadano.FrmPmanset", "str10")}, Run(Sub() p.btnAdd.PerformClick()))
+        Assert.Equal(2, CInt(Scalar("select count(*) from pmaninfo where cardnum<>'Admin'")))
+        SelectRow(p.DataGridView1, "李四")
+        p.TxtCardName.Text = "李四娘"
+        p.btnXG.PerformClick()
+        Assert.Equal("李四娘", CStr(Scalar("select CardName from pmaninfo where CardNum='00A10002' and CardType=2")))
+        SelectRow(p.DataGridView1, "张三")
+        Run(Sub() p.btnDel.PerformClick())
+        Assert.Equal({"李四娘"}, Column(p.DataGridView1, 1))
+        Assert.Equal(1, CInt(Scalar("select count(*) from pmaninfo where CardNum='Admin'")))
     End Sub
 
     <Fact>
-    Sub StaffReportShowsAndExportsTheList()
-        FreshDatabase()
-        Dim f = OpenPman()
-        f.TxtCardName.Text = "张三" : f.TxtCardNumber.Text = "00A10001"
-        Raise(f, "btnAdd_Click")
-        Dim r As New FrmRpt_Pmaninfo(f)
-        r.RefreshReport()
-        Dim table = DirectCast(r.ReportViewer1.Controls("Table"), DataGridView)
-        Assert.Equal({"1", "张三", "00A10001", ""}, table.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray())
-        Dim bytes = r.ReportViewer1.LocalReport.Render("Excel", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        Assert.Contains("张三", Text.Encoding.UTF8.GetString(bytes))
-        r.Close()
-        f.Close()
+    Sub J25_StaffButtonsReadByTheWandAreRegistered()
+        Dim p = OpenPman(StartMain())
+        StartWand("--old")
+        Dim texts = Run(Sub() p.tsbtnRead.PerformClick())
+        Assert.Equal(Res("quadano.FrmPmanset", "str14") & "2" & Res("quadano.FrmPmanset", "str15"), texts.Last())
+        Dim staff = Res("quadano.FrmPmanset", "str19")
+        Assert.Equal({"张三", staff & "1", staff & "2"}, Column(p.DataGridView1, 1))
+        Assert.Equal({"00A10001", "00C30001", "00C30002"}, Column(p.DataGridView1, 2))
     End Sub
 
     <Fact>
-    Sub WandsAreAddedRenamedRoutedAndDeleted()
-        FreshDatabase()
-        ConnDB.conn.Execute("insert into Route(RouteName) values('东区')")
-        Dim f As New FrmDeviceGL
-        f.Show()
-        f.TxtMachineName.Text = "1号棒" : f.TxtMachineNumber.Text = "1234"
-        Raise(f, "btnAdd_Click")
-        Assert.Equal({"1号棒"}, Names(f.DataGridView1, 1))
-        f.TxtMachineName.Text = "北门棒"
-        f.CmbRoute.SelectedIndex = 1
-        Raise(f, "btnXG_Click")
-        Assert.Equal("北门棒", CStr(Scalar("select MachineName from MachineInfo where MachineNumber=1234")))
-        Assert.Equal("东区", CStr(f.DataGridView1.Rows(0).Cells(3).Value))
-        Confirmed(Sub() Raise(f, "btnDel_Click"))
+    Sub J25_StaffListIsPrintedAndExported()
+        Dim p = OpenPman(StartMain())
+        Dim shown As DataTable = Nothing
+        Run(Sub() p.tsbtnPrint.PerformClick(), other:=Sub(f)
+                                                          shown = DirectCast(f, FrmRpt_Pmaninfo).ReportViewer1.LocalReport.DataSources(0).Value
+                                                          f.Close()
+                                                      End Sub)
+        Assert.Equal("张三", shown.Rows(0)("cname"))
+        Dim xls = Path.Combine(Path.GetTempPath(), "quadano-pman.xls")
+        File.Delete(xls)
+        Run(Sub() p.tsbtnExcel.PerformClick(), xls)
+        Assert.Contains("00A10001", File.ReadAllText(xls))
+    End Sub
+
+    <Fact>
+    Sub J25_AnEditedStaffNameShowsInTheNextDownload()
+        Dim main = StartMain()
+        Dim p = OpenPman(main)
+        SelectRow(p.DataGridView1, "张三")
+        p.TxtCardName.Text = "张三丰"
+        p.btnXG.PerformClick()
+        StartWand("--v3", "--device", "7")
+        Run(Sub() Raise(main, "tsptnDownData_Click"), other:=Sub(f) If TypeOf f Is FrmDownData Then Run(Sub() Raise(f, "Button1_Click")) : f.Close())
+        Assert.Equal("张三丰", CStr(Scalar("select PmanName from PatrolTime where AddCardNum='00B20001'")))
+    End Sub
+
+    <Fact>
+    Sub J26_WandsAreListedAddedRenamedRoutedAndDeleted()
+        Dim main = StartMain()
+        ConnDB.conn.Execute("insert into route (RouteName) values ('二号线')")
+        Dim d = OpenDevices(main)
+        d.TxtMachineName.Text = "一号棒" : d.TxtMachineNumber.Text = "7"
+        d.btnAdd.PerformClick()
+        Assert.Equal({"一号棒"}, Column(d.DataGridView1, 1))
+        d.TxtMachineName.Text = "北门棒"
+        d.CmbRoute.SelectedIndex = d.CmbRoute.FindStringExact("二号线")
+        d.btnXG.PerformClick()
+        Assert.Equal({"北门棒"}, Column(d.DataGridView1, 1))
+        Assert.Equal({"二号线"}, Column(d.DataGridView1, 3))
+        Run(Sub() d.btnDel.PerformClick())
+        Assert.Empty(Column(d.DataGridView1, 1))
         Assert.Equal(0, CInt(Scalar("select count(*) from MachineInfo")))
-        f.Close()
     End Sub
 
     <Fact>
-    Sub AnAddedWandIsKnownToDownloadsAndNamedInRecordQueries()
-        FreshDatabase()
-        Dim f As New FrmDeviceGL
-        f.Show()
-        f.TxtMachineName.Text = "北门棒" : f.TxtMachineNumber.Text = "1234"
-        Raise(f, "btnAdd_Click")
-        f.Close()
-        ' FrmDownData looks the wand up by its number; a row found means no FrmMachineAdd prompt.
-        Dim rs As New ADODB.Recordset
-        Dim d As New FrmDownData
-        d.GetType().GetMethod("OpenMachineInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(ADODB.Recordset), GetType(String)}, Nothing).Invoke(d, {rs, "1234"})
-        Assert.Equal("北门棒", CStr(rs.Fields("MachineName").Value))
-        rs.Close()
-        ' A record read by that wand shows the wand's name in FrmRecordList.
-        Dim routeId = CInt(Scalar("select min(RouteId) from Route"))
-        ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid) values ('00B20001','大门'," & routeId & ")")
-        ConnDB.conn.Execute("insert into patroltime (patroltime,addcardid,pmanid,addcardnum,pmanname,machinenumber,statusnameid,routeid) values (#" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "#,1,0,'00B20001','张三',1234,1,1)")
+    Sub J26_AnAddedWandIsKnownToTheNextDownloadAndNamedInRecordQueries()
+        Dim main = StartMain()
+        Dim d = OpenDevices(main)
+        d.TxtMachineName.Text = "北门棒" : d.TxtMachineNumber.Text = "7"
+        d.btnAdd.PerformClick()
+        d.Close()
+        StartWand("--v3", "--device", "7")
+        Run(Sub() Raise(main, "tsptnDownData_Click"), other:=Sub(f) If TypeOf f Is FrmDownData Then Run(Sub() Raise(f, "Button1_Click")) : f.Close())
+        Assert.False(machineAddShown)
         Dim q As New FrmRecordList
         q.Show()
-        q.CmbRoute.Text = CStr(Scalar("select RouteName from Route where RouteId=" & routeId))
-        q.DTPStime.Value = Today : q.DTPEtime.Value = Today
+        q.CmbRoute.Text = "一号线"
+        q.DTPStime.Value = #5/1/2024# : q.DTPEtime.Value = #5/31/2024#
         q.OldRecordCX_Cardinfo()
         Assert.Equal("北门棒", CStr(q.DataGridView2.Rows(0).Cells(3).Value))
         q.Close()

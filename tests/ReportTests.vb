@@ -31,7 +31,7 @@ Public Class ReportTests
                       End If
                       f.Close()
                   End Sub)
-        Assert.Empty(messages)
+        Assert.True(messages.Count = 0, String.Join(" | ", messages))
         Return result
     End Function
 
@@ -69,51 +69,132 @@ Public Class ReportTests
     Private Shared Sub Exec(sql As String, ParamArray values As Object())
         Dim cmd As New ADODB.Command With {.ActiveConnection = ConnDB.conn, .CommandText = sql}
         For Each v In values
-            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 50, v))
+            Dim t = If(TypeOf v Is Date, ADODB.DataTypeEnum.adDate, If(TypeOf v Is String, ADODB.DataTypeEnum.adVarWChar, ADODB.DataTypeEnum.adInteger))
+            cmd.Parameters.Append(cmd.CreateParameter("", t, ADODB.ParameterDirectionEnum.adParamInput, 0, v))
         Next
         cmd.Execute()
     End Sub
 
-    <Fact>
-    Sub DropRecordsPrintWithTheirPeriod()
+    ''' <summary>The program's FrmMain (its default instance, which the forms' Load reads), logged in as Admin.</summary>
+    Private Shared Function Main() As FrmMain
+        Dim m As FrmMain = Nothing
+        ConnDB.DisconnMyDB()
+        WithModal(Sub() m = Global.quadano.My.MyProject.Forms.FrmMain,
+                  Sub(f)
+                      If TypeOf f Is LoginForm1 Then
+                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
+                          MessagesOf(Sub() Raise(f, "OK_Click"))
+                      End If
+                  End Sub)
+        If Not ConnDB.conn.State = 1 Then Assert.True(ConnDB.connMyDb())
+        m.Show()
+        Return m
+    End Function
+
+    ''' <summary>The default route with checkpoints 门口 and 后院, staff 张三 with a daily plan
+    ''' 08:00-09:00 and wand 1; 张三 read 门口 at 08:30 yesterday.</summary>
+    Private Shared Sub Seed()
         FreshDatabase()
-        Exec("insert into DropInfo(DropTime, machinenumber) values(?, ?)", Format(Now.AddDays(-1), "yyyy-MM-dd HH:mm:ss"), "7")
-        Dim f As New FrmDropRecord
-        f.Show()
-        Raise(f, "btnQuery_Click")
-        Dim s = Preview(f, "btnPrint_Click").Single()
-        Assert.Equal(Res("quadano.FrmDropRecord", "str0"), s.Titles(0))
-        Assert.StartsWith(Res("quadano.FrmDropRecord", "str41"), s.Titles(2))
-        Assert.Equal(Res("quadano.FrmDropRecord", "str6"), s.Table(0)(1))
-        Assert.Equal("7", s.Table(1)(1))
-        f.Close()
+        Dim route = CInt(Scalar("select min(routeid) from route"))
+        Exec("insert into cardinfo (CardNum,CardName,CardType,Grid,[Order]) values (?,?,1,?,1)", "00A1", "门口", route)
+        Exec("insert into cardinfo (CardNum,CardName,CardType,Grid,[Order]) values (?,?,1,?,2)", "00A2", "后院", route)
+        Exec("insert into pmaninfo (CardNum,CardName,CardType,Grid,[Order]) values (?,?,2,0,0)", "0P01", "张三")
+        Dim pman = CInt(Scalar("select max(cardid) from pmaninfo"))
+        Exec("insert into MachineInfo (MachineName,MachineNumber,Grid) values (?,1,0)", "一号棒")
+        Exec("insert into [plan] (Stime,Etime,PmanId,RouteId,ForType,ForTypeNum,NextDay) values (?,?,?,?,'D',0,0)",
+             New Date(1899, 12, 30, 8, 0, 0), New Date(1899, 12, 30, 9, 0, 0), pman, route)
+        Exec("insert into PatrolTime (PatrolTime,AddCardId,Pmanid,AddCardNum,PmanName,MachineNumber,Routeid) values (?,0,0,?,?,1,0)",
+             Today.AddDays(-1).AddHours(8.5), "00A1", "张三")
     End Sub
 
     <Fact>
-    Sub AddressButtonsPrintAndExport()
-        FreshDatabase()
-        Exec("insert into CardInfo(CardNum, CardName, CardAddMs) values(?, ?, ?)", "0001234567", "东门", "gate")
-        Dim f As New FrmCardsite
-        f.Show()
-        f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(0)
-        Dim s = Preview(f, "tbtnPrint_Click").Single()
-        Assert.Equal(f.TreeViewRoute.Nodes(0).Text, s.Titles(0))
-        Assert.Contains(s.Table, Function(r) r.Contains("东门") AndAlso r.Contains("0001234567"))
-        Assert.Contains("东门", Export(f, "ToolStripButton16_Click", ".xls"))
+    Sub PatrolQueryTabsPrintTheirGrids()
+        Seed()
+        Main().tsBtnDeviceGL.PerformClick()
+        Dim f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
+        Dim read = Format(Today.AddDays(-1).AddHours(8.5), "yyyy-MM-dd HH:mm:ss")
+        Dim query = Sub(i As Integer)
+                        f.TabControl1.SelectedIndex = i
+                        Assert.Empty(MessagesOf(Sub() f.Button5.PerformClick()))
+                    End Sub
+        query(0)
+        Dim records = Preview(f, "Button1_Click").Single()
+        Assert.Equal({f.CmbRoute.Text, f.Text}, records.Titles)
+        Assert.Equal(f.DataGridView1.Columns(4).HeaderText, records.Table(0)(4))
+        Assert.Equal({"1", "默认线路", "门口", "00A1", read, "一号棒", "正常", "张三"}, records.Table.Skip(1).Single())
+
+        query(1)
+        Dim check = Preview(f, "Button1_Click").Single()
+        Assert.Equal({f.CmbRoute.Text, f.TabPage2.Text}, check.Titles)
+        Assert.Equal(f.DataGridView2.Rows.Count - 1, check.Table.Count - 1)
+        Assert.Contains(check.Table, Function(r) r(5) = "08:30:00" AndAlso r(3) = "门口")
+
+        query(2)
+        Dim hz = Preview(f, "btnPrint1_Click").Single()
+        Assert.Equal({f.Label5.Text, f.CmbRoute.Text}, hz.Titles)
+        Assert.Equal({"默认线路", "16", "1", "15"}, hz.Table(1))
+        Dim hz1 = Preview(f, "btnPrint2_Click").Single()
+        Assert.Equal({f.Label6.Text, f.CmbRoute.Text}, hz1.Titles)
+        Assert.Equal({"张三", "16", "1", "15"}, hz1.Table(1))
+        Dim hz2 = Preview(f, "btnPrint3_Click").Single()
+        Assert.Equal({f.Label7.Text, f.CmbRoute.Text}, hz2.Titles)
+        Assert.Equal({{"门口", "8", "1", "7"}, {"后院", "8", "0", "8"}}.Cast(Of String).ToArray(), hz2.Table.Skip(1).SelectMany(Function(r) r).ToArray())
+
+        query(3)
+        Dim visits = Preview(f, "Button1_Click").Single()
+        Assert.Equal({f.CmbRoute.Text, f.TabPage4.Text}, visits.Titles)
+        Assert.Contains(visits.Table, Function(r) r(1) = "门口" AndAlso r(5) = "08:30:00")
         f.Close()
+    End Sub
+    <Fact>
+    Sub SummaryReportShowsItsThreeTabsAndExportsOne()
+        Seed()
+        Dim tabs As List(Of Shown) = Nothing, titles As String() = Nothing
+        Dim xls = "", pdf = ""
+        WithModal(Sub() Main().ToolStripButton5.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmSummaryreport Then Return
+                      Dim f = DirectCast(d, FrmSummaryreport)
+                      f.DTPStime.Value = Today.AddDays(-7)
+                      Assert.Empty(MessagesOf(Sub() f.ToolStripButton1.PerformClick()))
+                      tabs = Preview(f, "ToolStripButton3_Click", "ReportViewer1", "ReportViewer2", "ReportViewer3")
+                      titles = {f.TabPage1.Text, f.TabPage2.Text, f.TabPage3.Text, f.CmbRoute.Text}
+                      f.TabControl1.SelectedIndex = 2
+                      xls = Export(f, "ToolStripButton2_Click", ".xls")
+                      pdf = Export(f, "ToolStripButton5_Click", ".pdf")
+                      f.Close()
+                  End Sub)
+        For i = 0 To 2
+            Assert.Equal({titles(i), titles(3)}, tabs(i).Titles)
+        Next
+        Assert.Equal({"16", "1", "15"}, tabs(0).Table(1).Skip(3))
+        Assert.Equal({"默认线路", "张三", "16", "1", "15"}, tabs(1).Table(1))
+        Assert.Equal({"默认线路", "后院", "8", "0", "8"}, tabs(2).Table(2))
+        Assert.Contains("<ss:Data ss:Type=""String"">后院</ss:Data>", xls)
+        Assert.Contains("后院", pdf)
     End Sub
 
     <Fact>
-    Sub StaffButtonsPrintAndExport()
-        FreshDatabase()
-        Exec("insert into pmaninfo(CardNum, CardName, CardType) values(?, ?, 2)", "0007654321", "张三")
-        Dim f As New FrmPmanSet
-        f.Show()
-        Dim s = Preview(f, "tsbtnPrint_Click").Single()
-        Assert.Equal(f.Text, s.Titles(0))
-        Assert.Equal(Res("quadano.FrmPmanset", "str17"), s.Table(0)(1))
-        Assert.Equal({"1", "张三", "0007654321", ""}, s.Table(1))
-        Assert.Contains("张三", Export(f, "tsbtnExcel_Click", ".xls"))
-        f.Close()
+    Sub RecordListPrintsAndExportsTheRecords()
+        Seed()
+        Dim shown As Shown = Nothing, titles As String() = Nothing
+        Dim xls = "", pdf = ""
+        WithModal(Sub() Main().ToolStripButton3.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmRecordList Then Return
+                      Dim f = DirectCast(d, FrmRecordList)
+                      f.DTPStime.Value = Today.AddDays(-7)
+                      Assert.Empty(MessagesOf(Sub() f.ToolStripButton1.PerformClick()))
+                      shown = Preview(f, "ToolStripButton3_Click").Single()
+                      titles = {f.CmbRoute.Text, f.Text, f.Label2.Text, Format(f.DTPStime.Value, "yyyy-MM-dd") & "   -   " & Format(f.DTPEtime.Value, "yyyy-MM-dd")}
+                      xls = Export(f, "ToolStripButton5_Click", ".xls")
+                      pdf = Export(f, "ToolStripButton2_Click", ".pdf")
+                      f.Close()
+                  End Sub)
+        Assert.Equal(titles, shown.Titles.Take(4))
+        Dim read = Format(Today.AddDays(-1).AddHours(8.5), "yyyy-MM-dd HH:mm:ss")
+        Assert.Equal({"1", "门口", read, "一号棒", "已巡检", "张三"}, shown.Table.Skip(1).Single())
+        Assert.Contains(read, xls)
+        Assert.Contains(read, pdf)
     End Sub
 End Class

@@ -25,7 +25,7 @@ Public Class WandTests
     End Sub
 
     Private Function Shell(cmd As String) As Integer
-        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & """ >/dev/null 2>&1") With {.WorkingDirectory = root, .UseShellExecute = False})
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
         p.WaitForExit()
         Return p.ExitCode
     End Function
@@ -48,43 +48,62 @@ Public Class WandTests
             ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, CardType) values ('00B2000" & i & "', '地点" & i & "', 1)")
         Next
         Dim main As FrmMain = Nothing
-        WithModal(Sub() main = New FrmMain(),
+        ConnDB.DisconnMyDB()
+        WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
                   Sub(f)
                       If TypeOf f Is LoginForm1 Then
                           DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
                           MessagesOf(Sub() Raise(f, "OK_Click"))
+                      Else
+                          f.Close()
                       End If
                   End Sub)
         Return main
     End Function
 
-    ''' <summary>Runs action; message boxes are confirmed (OK/Yes, unless yes says no) and their texts returned, other modal forms go to answer.</summary>
-    Private Function Run(action As Action, Optional answer As Action(Of Form) = Nothing, Optional yes As Func(Of String, Boolean) = Nothing) As List(Of String)
+    Private printed As DataTable
+    Private chosenFile As String
+
+    ''' <summary>
+    ''' Runs action answering the modal forms it opens: message boxes are confirmed (OK/Yes, unless yes
+    ''' says no) and their texts returned, FrmMachineAdd saves the wand as 一号巡检器, the print preview
+    ''' is kept in printed and closed, the file dialog opens chosenFile. Timers do not tick inside
+    ''' their own tick, so a form opened from an answer is answered by a Run of its own.
+    ''' </summary>
+    Private Function Run(action As Action, Optional yes As Func(Of String, Boolean) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         WithModal(action, Sub(f)
                               If f.GetType().Name = "MessageBoxForm" Then
                                   texts.Add(MessageText(f))
-                                  Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK Or b.DialogResult = DialogResult.Yes)
+                                  Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"OK", "Yes"}.Contains(b.Text.Replace("&", "")))
                                   If ok IsNot Nothing AndAlso (yes Is Nothing OrElse yes(texts.Last())) Then ok.PerformClick() Else f.Close()
-                              ElseIf answer IsNot Nothing Then
-                                  answer(f)
+                              ElseIf TypeOf f Is FrmMachineAdd Then
+                                  DirectCast(f, FrmMachineAdd).TxtMachineName.Text = "一号巡检器"
+                                  Raise(f, "btnAdd_Click")
+                              ElseIf TypeOf f Is FrmReport_DownData Then
+                                  printed = DirectCast(f, FrmReport_DownData).ReportViewer1.LocalReport.DataSources(0).Value
+                                  f.Close()
+                              ElseIf f.Controls.OfType(Of ComboBox).Any() AndAlso chosenFile IsNot Nothing Then
+                                  ChooseFile(f, chosenFile)
                               End If
                           End Sub)
         Return texts
     End Function
 
-    ''' <summary>Opens FrmDownData from the toolbar as FrmMain does and runs use on it; FrmMachineAdd saves the wand as name.</summary>
-    Private Function WithDownData(main As FrmMain, use As Action(Of FrmDownData), Optional name As String = "一号巡检器") As List(Of String)
-        Return Run(Sub() Raise(main, "tsptnDownData_Click"),
-                   Sub(f)
-                       If TypeOf f Is FrmDownData Then
-                           use(DirectCast(f, FrmDownData))
-                           f.Close()
-                       ElseIf TypeOf f Is FrmMachineAdd Then
-                           DirectCast(f, FrmMachineAdd).TxtMachineName.Text = name
-                           Raise(f, "btnAdd_Click")
-                       End If
-                   End Sub)
+    ''' <summary>Opens form T from FrmMain's handler as FrmMain does, runs use on it (see Run) and closes it.</summary>
+    Private Function Opening(Of T As Form)(main As FrmMain, handler As String, use As Action(Of T)) As List(Of String)
+        Dim texts As New List(Of String)
+        WithModal(Sub() Raise(main, handler), Sub(f)
+                                                  If TypeOf f Is T Then
+                                                      texts = Run(Sub() use(DirectCast(f, T)))
+                                                      f.Close()
+                                                  End If
+                                              End Sub)
+        Return texts
+    End Function
+
+    Private Function WithDownData(main As FrmMain, use As Action(Of FrmDownData)) As List(Of String)
+        Return Opening(main, "tsptnDownData_Click", use)
     End Function
 
     Private Shared Function Rows(d As FrmDownData) As List(Of String)
@@ -97,13 +116,13 @@ Public Class WandTests
     Sub J12_ConnectionTestFindsTheWandOrShowsStr42()
         Dim main = StartMain()
         Dim str42 = Res("quadano.Frmmain", "str42")
-        Dim texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"), Nothing, Function(t) t <> str42)
+        Dim texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"), Function(t) t <> str42)
         Assert.Equal(str42, texts.Last())
         StartWand(records, "--v3")
         texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"))
         Assert.Equal(Res("quadano.Frmmain", "str43"), texts.Last())
         Assert.Equal("v/ttyUSB0", ConnDB.GetConfigInfo("system", "USBPort", "", "myconfig.xml"))
-        main.Close()
+        main.Dispose()
     End Sub
 
     <Fact>
@@ -124,7 +143,7 @@ Public Class WandTests
         Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=7")))
         Assert.Equal("6", Wand("counter").Single())
         Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=7"))
-        main.Close()
+        main.Dispose()
     End Sub
 
     <Fact>
@@ -141,7 +160,7 @@ Public Class WandTests
         Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=1")))
         Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=1"))
         Assert.InRange(Math.Abs((CDate(Wand("clock").Single()) - Now).TotalSeconds), 0, 10)
-        main.Close()
+        main.Dispose()
     End Sub
 
     <Fact>
@@ -160,18 +179,11 @@ Public Class WandTests
         Dim shift = Function(s As String) New String(s.Select(Function(c) ChrW(AscW(c) + 2)).ToArray())
         IO.File.WriteAllText(file, String.Join(vbCrLf, {"4", "0003"}.Concat(records.Select(Function(r) r.Substring(0, 19) & r.Substring(20))).Select(shift)) & vbCrLf)
         Dim rows As List(Of String) = Nothing
-        Run(Sub() Raise(main, "tsptnDownData_Click"),
-            Sub(f)
-                If TypeOf f Is FrmDownData Then
-                    Raise(f, "Button3_Click")
-                    rows = WandTests.Rows(DirectCast(f, FrmDownData))
-                    f.Close()
-                ElseIf TypeOf f Is FrmMachineAdd Then
-                    Raise(f, "btnAdd_Click")
-                ElseIf f.Controls.OfType(Of ComboBox).Any() Then ' the file dialog
-                    ChooseFile(f, file)
-                End If
-            End Sub)
+        chosenFile = file
+        WithDownData(main, Sub(d)
+                               Raise(d, "Button3_Click")
+                               rows = WandTests.Rows(d)
+                           End Sub)
         Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, rows)
         Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=3")))
     End Sub
@@ -193,13 +205,10 @@ Public Class WandTests
     Sub J17_PrintAndGridTools()
         Dim main = StartMain()
         StartWand(records, "--v3", "--device", "7")
-        Dim printed As DataTable = Nothing, time As Object = Nothing
+        Dim time As Object = Nothing
         WithDownData(main, Sub(d)
                                Raise(d, "Button1_Click")
-                               Run(Sub() Raise(d, "Button8_Click"), Sub(r)
-                                                                        printed = CType(r, FrmReport_DownData).ReportViewer1.LocalReport.DataSources(0).Value
-                                                                        r.Close()
-                                                                    End Sub)
+                               Raise(d, "Button8_Click")
                                d.TextBox1.Text = "2024-06-01"
                                d.DataGridView1.ClearSelection()
                                d.DataGridView1.Rows(0).Selected = True
@@ -223,24 +232,21 @@ Public Class WandTests
         ConnDB.conn.Execute("insert into [plan] (Stime, Etime, PmanId, RouteId) values (#1899-12-30 08:30:00#, #1899-12-30 09:00:00#, 1, 1)")
         StartWand(records, "--v3")
         Dim readBack As String = Nothing, filled As String = Nothing
-        Run(Sub() Raise(main, "跌落撞击查询ToolStripMenuItem_Click"),
-            Sub(f)
-                Dim a = TryCast(f, FrmAlarmClock)
-                If a Is Nothing Then Return
-                a.CheckBox1.Checked = True
-                a.DateTimePicker1.Value = Today.AddHours(7.5)
-                a.CheckBox72.Checked = True
-                a.DateTimePicker72.Value = Today.AddHours(13.75)
-                Raise(a, "Button1_Click")
-                a.CheckBox1.Checked = False
-                a.DateTimePicker1.Value = Today
-                Raise(a, "Button2_Click")
-                readBack = a.CheckBox1.Checked & " " & a.DateTimePicker1.Text
-                a.TextBox1.Text = "10"
-                Raise(a, "Button3_Click")
-                filled = a.DateTimePicker1.Text
-                a.Close()
-            End Sub)
+        Opening(Of FrmAlarmClock)(main, "跌落撞击查询ToolStripMenuItem_Click",
+                                  Sub(a)
+                                      a.CheckBox1.Checked = True
+                                      a.DateTimePicker1.Value = Today.AddHours(7.5)
+                                      a.CheckBox72.Checked = True
+                                      a.DateTimePicker72.Value = Today.AddHours(13.75)
+                                      Raise(a, "Button1_Click")
+                                      a.CheckBox1.Checked = False
+                                      a.DateTimePicker1.Value = Today
+                                      Raise(a, "Button2_Click")
+                                      readBack = a.CheckBox1.Checked & " " & a.DateTimePicker1.Text
+                                      a.TextBox1.Text = "10"
+                                      Raise(a, "Button3_Click")
+                                      filled = a.DateTimePicker1.Text
+                                  End Sub)
         Assert.Equal({"1 1 07:30", "72 1 13:45"}, Wand("alarm"))
         Assert.Equal("True 07:30", readBack)
         Assert.Equal("08:20", filled)
@@ -274,7 +280,7 @@ Public Class WandTests
 
     <Fact>
     Sub StaffCardNamesTheFollowingAddressRecords()
-        StartMain().Close()
+        StartMain().Dispose()
         Dim d As New FrmDownData
         d.LoadCardInfo()
         Dim name = "", type = "", id = ""
