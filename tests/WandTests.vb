@@ -6,7 +6,7 @@ Public Class WandTests
     Implements IDisposable
 
     Private ReadOnly root As String = FindRoot()
-    Private ReadOnly state As String = Path.Combine(Path.GetTempPath(), "quadano-wand-test.state")
+    Private ReadOnly state As String = Path.Combine(Path.GetTempPath(), "quadano-wand-" & Process.GetCurrentProcess().Id & ".state")
 
     Private Shared Function FindRoot() As String
         Dim d = Application.StartupPath
@@ -18,7 +18,7 @@ Public Class WandTests
 
     ''' <summary>Starts the simulator (start.sh) holding the given records ("yyyy-MM-dd HH:mm:ss CARD").</summary>
     Private Sub StartWand(records As String(), ParamArray args As String())
-        Dim recs = Path.Combine(Path.GetTempPath(), "quadano-wand-test.rcd")
+        Dim recs = state & ".rcd"
         File.WriteAllLines(recs, records)
         Dim all = {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args)
         Assert.Equal(0, Shell(String.Join(" ", all)))
@@ -35,19 +35,20 @@ Public Class WandTests
         Return File.ReadAllLines(state).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToList()
     End Function
 
+    Private main As FrmMain
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        If main IsNot Nothing Then main.Dispose()
         Shell("stubs/wand/start.sh stop")
     End Sub
 
-    ''' <summary>A fresh database with a route, staff button 00A10001 (张三) and address buttons 00B20001-3.</summary>
-    Private Function StartMain() As FrmMain
+    ''' <summary>Starts FrmMain as Admin on a fresh database with staff button 00A10001 (张三) and address buttons 00B20001-3.</summary>
+    Private Sub StartMain()
         FreshDatabase()
-        ConnDB.conn.Execute("insert into route (RouteName) values ('一号线')")
         ConnDB.conn.Execute("insert into pmaninfo (CardNum, CardName, CardType) values ('00A10001', '张三', 2)")
         For i = 1 To 3
             ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, CardType) values ('00B2000" & i & "', '地点" & i & "', 1)")
         Next
-        Dim main As FrmMain = Nothing
         ConnDB.DisconnMyDB()
         WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
                   Sub(f)
@@ -58,8 +59,7 @@ Public Class WandTests
                           f.Close()
                       End If
                   End Sub)
-        Return main
-    End Function
+    End Sub
 
     Private printed As DataTable
     Private chosenFile As String
@@ -91,7 +91,7 @@ Public Class WandTests
     End Function
 
     ''' <summary>Opens form T from FrmMain's handler as FrmMain does, runs use on it (see Run) and closes it.</summary>
-    Private Function Opening(Of T As Form)(main As FrmMain, handler As String, use As Action(Of T)) As List(Of String)
+    Private Function Opening(Of T As Form)(handler As String, use As Action(Of T)) As List(Of String)
         Dim texts As New List(Of String)
         WithModal(Sub() Raise(main, handler), Sub(f)
                                                   If TypeOf f Is T Then
@@ -102,8 +102,8 @@ Public Class WandTests
         Return texts
     End Function
 
-    Private Function WithDownData(main As FrmMain, use As Action(Of FrmDownData)) As List(Of String)
-        Return Opening(main, "tsptnDownData_Click", use)
+    Private Function WithDownData(use As Action(Of FrmDownData)) As List(Of String)
+        Return Opening("tsptnDownData_Click", use)
     End Function
 
     Private Shared Function Rows(d As FrmDownData) As List(Of String)
@@ -114,7 +114,7 @@ Public Class WandTests
 
     <Fact>
     Sub J12_ConnectionTestFindsTheWandOrShowsStr42()
-        Dim main = StartMain()
+        StartMain()
         Dim str42 = Res("quadano.Frmmain", "str42")
         Dim texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"), Function(t) t <> str42)
         Assert.Equal(str42, texts.Last())
@@ -122,15 +122,14 @@ Public Class WandTests
         texts = Run(Sub() Raise(main, "测试设备连接状态ToolStripMenuItem_Click"))
         Assert.Equal(Res("quadano.Frmmain", "str43"), texts.Last())
         Assert.Equal("v/ttyUSB0", ConnDB.GetConfigInfo("system", "USBPort", "", "myconfig.xml"))
-        main.Dispose()
     End Sub
 
     <Fact>
     Sub J14_DownloadFromV3WandSavesRecordsAndOnlyNewOnesNextTime()
-        Dim main = StartMain()
+        StartMain()
         StartWand(records, "--v3", "--device", "7")
         Dim first As List(Of String) = Nothing, second As List(Of String) = Nothing
-        WithDownData(main, Sub(d)
+        WithDownData(Sub(d)
                                Raise(d, "Button1_Click")
                                first = Rows(d)
                                File.WriteAllLines(state & ".add", {"2024-05-07 09:00:00 00A10001", "2024-05-07 09:01:00 00B20003"})
@@ -143,15 +142,14 @@ Public Class WandTests
         Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=7")))
         Assert.Equal("6", Wand("counter").Single())
         Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=7"))
-        main.Dispose()
     End Sub
 
     <Fact>
     Sub J14_DownloadFromOlderWandNumbersItAndSetsItsClock()
-        Dim main = StartMain()
+        StartMain()
         StartWand(records, "--old", "--device", "0", "--clock-offset", "-3600")
         Dim rows As List(Of String) = Nothing
-        WithDownData(main, Sub(d)
+        WithDownData(Sub(d)
                                Raise(d, "Button1_Click")
                                rows = WandTests.Rows(d)
                            End Sub)
@@ -160,27 +158,26 @@ Public Class WandTests
         Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=1")))
         Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=1"))
         Assert.InRange(Math.Abs((CDate(Wand("clock").Single()) - Now).TotalSeconds), 0, 10)
-        main.Dispose()
     End Sub
 
     <Fact>
     Sub J15_ClearEmptiesTheWand()
-        Dim main = StartMain()
+        StartMain()
         StartWand(records, "--v3")
-        Dim texts = WithDownData(main, Sub(d) Raise(d, "Button2_Click"))
+        Dim texts = WithDownData(Sub(d) Raise(d, "Button2_Click"))
         Assert.Equal(Res("quadano.FrmDownData", "str25"), texts.Last())
         Assert.Empty(Wand("record"))
     End Sub
 
     <Fact>
     Sub J16_ImportReadsARecordFile()
-        Dim main = StartMain()
+        StartMain()
         Dim file = Path.Combine(Application.StartupPath, "R240506.rcd")
         Dim shift = Function(s As String) New String(s.Select(Function(c) ChrW(AscW(c) + 2)).ToArray())
         IO.File.WriteAllText(file, String.Join(vbCrLf, {"4", "0003"}.Concat(records.Select(Function(r) r.Substring(0, 19) & r.Substring(20))).Select(shift)) & vbCrLf)
         Dim rows As List(Of String) = Nothing
         chosenFile = file
-        WithDownData(main, Sub(d)
+        WithDownData(Sub(d)
                                Raise(d, "Button3_Click")
                                rows = WandTests.Rows(d)
                            End Sub)
@@ -203,10 +200,10 @@ Public Class WandTests
 
     <Fact>
     Sub J17_PrintAndGridTools()
-        Dim main = StartMain()
+        StartMain()
         StartWand(records, "--v3", "--device", "7")
         Dim time As Object = Nothing
-        WithDownData(main, Sub(d)
+        WithDownData(Sub(d)
                                Raise(d, "Button1_Click")
                                Raise(d, "Button8_Click")
                                d.TextBox1.Text = "2024-06-01"
@@ -228,11 +225,11 @@ Public Class WandTests
 
     <Fact>
     Sub J18_AlarmClockWritesReadsAndFillsFromPlans()
-        Dim main = StartMain()
+        StartMain()
         ConnDB.conn.Execute("insert into [plan] (Stime, Etime, PmanId, RouteId) values (#1899-12-30 08:30:00#, #1899-12-30 09:00:00#, 1, 1)")
         StartWand(records, "--v3")
         Dim readBack As String = Nothing, filled As String = Nothing
-        Opening(Of FrmAlarmClock)(main, "跌落撞击查询ToolStripMenuItem_Click",
+        Opening(Of FrmAlarmClock)("跌落撞击查询ToolStripMenuItem_Click",
                                   Sub(a)
                                       a.CheckBox1.Checked = True
                                       a.DateTimePicker1.Value = Today.AddHours(7.5)
@@ -280,7 +277,7 @@ Public Class WandTests
 
     <Fact>
     Sub StaffCardNamesTheFollowingAddressRecords()
-        StartMain().Dispose()
+        StartMain()
         Dim d As New FrmDownData
         d.LoadCardInfo()
         Dim name = "", type = "", id = ""
