@@ -183,7 +183,7 @@ Public Class FrmPlan
         Else
             ' A route with no plan rows empties both grids.
             DataGridView1.Rows.Clear()
-            DataGridView2.DataSource = ""
+            DataGridView2.DataSource = Nothing
         End If
         rs.Close()
 
@@ -260,10 +260,10 @@ err:
                 ' formatted as HH:mm, such as 07:05.
                 If MySql = "SQL" Then
                     stime = rs.Fields("Stime").Value
-                    etime = rs.Fields("etime").Value
+                    etime = rs.Fields("etime").Value & ""
                 Else
                     stime = Format(rs.Fields("Stime").Value, "HH:mm")
-                    etime = Format(rs.Fields("Etime").Value, "HH:mm")
+                    etime = If(IsDBNull(rs.Fields("Etime").Value), "", Format(rs.Fields("Etime").Value, "HH:mm"))
                 End If
                 i = i + 1
                 DataGridView1.Rows.Add()

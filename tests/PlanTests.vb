@@ -102,7 +102,7 @@ Public Class PlanTests
     End Sub
 
     Private Shared Function Column(grid As DataGridView, i As Integer) As String()
-        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) If(IsDBNull(r.Cells(i).Value), "", CStr(r.Cells(i).Value))).ToArray()
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) If(r.Cells(i).Value Is Nothing OrElse IsDBNull(r.Cells(i).Value), "", CStr(r.Cells(i).Value))).ToArray()
     End Function
 
     Private Shared Function Temp(name As String) As String
@@ -274,7 +274,7 @@ Public Class PlanTests
         Dim plans = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
         plans.TreeViewRoute.SelectedNode = plans.TreeViewRoute.Nodes(1)
         Assert.Equal({"08:00", "22:00", "23:00", "00:01", "01:00"}, Column(plans.DataGridView1, 1))
-        plans.ChkShunxu.Checked = True
+        Assert.Empty(MessagesOf(Sub() plans.ChkShunxu.Checked = True))
         Assert.Equal({"08:00", "08:30"}, Column(plans.DataGridView1, 1))
         Assert.Equal({"", ""}, Column(plans.DataGridView1, 2))
         plans.Close()
@@ -348,6 +348,7 @@ Public Class PlanTests
         Assert.Equal({"Wang", ""}, Column(g, 6))
         Assert.Equal({ok, missed}, Column(g, 7))
         Assert.Equal({"Wand-7", ""}, Column(g, 8))
+        Assert.Equal({Color.AliceBlue, Color.Pink}, {g.Rows(0).Cells(3).Style.BackColor, g.Rows(1).Cells(3).Style.BackColor})
         Assert.Equal("1", g.Rows(0).Cells(0).Value.ToString())
         Assert.Equal("2024-01-01 08:00", g.Rows(0).Cells(1).Value)
 
@@ -388,7 +389,7 @@ Public Class PlanTests
     Private Shared Function Windows() As String()
         Return Values("select addname from linshi1 order by id").Zip(
                Values("select planstime from linshi1 order by id").Zip(Values("select planetime from linshi1 order by id"), Function(s, e) Format(s, "yyyy-MM-dd HH:mm") & "-" & Format(e, "yyyy-MM-dd HH:mm")),
-               Function(a, w) a & " " & w).ToArray()
+               Function(a, w) CStr(a) & " " & w).ToArray()
     End Function
 
     <Theory, InlineData("ACCESS"), InlineData("SQL")>

@@ -1,5 +1,6 @@
-' J17, J23, J25, J28, J30-J34: each report form opens from its caller with the caller's rows and
-' titles, and its Excel/PDF export writes the file.
+' J31-J33: the report forms of the patrol query (FrmXCjgCx), the summary (FrmSummaryreport) and
+' the record list (FrmRecordList) open from their callers and show the callers' rows and titles.
+' (The other report forms and the Excel/PDF exports are tested with their jobs' tests.)
 Public Class ReportTests
     ''' <summary>What a report viewer shows: its title lines and its table (headings first).</summary>
     Private Class Shown
@@ -22,8 +23,10 @@ Public Class ReportTests
         If viewers.Length = 0 Then viewers = {"ReportViewer1"}
         Dim result As New List(Of Shown)
         Dim messages As New List(Of String)
+        Dim open = Application.OpenForms.Cast(Of Form).ToList()
         WithModal(Sub() Raise(caller, handler),
                   Sub(f)
+                      If open.Contains(f) Then Return
                       If f.Controls.Find(viewers(0), True).Length = 0 Then
                           messages.Add(MessageText(f))
                       Else
@@ -33,37 +36,6 @@ Public Class ReportTests
                   End Sub)
         Assert.True(messages.Count = 0, String.Join(" | ", messages))
         Return result
-    End Function
-
-    ''' <summary>Runs an export handler, answering its save dialog with a new file; returns the file's text.</summary>
-    Private Shared Function Export(caller As Object, handler As String, ext As String) As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ext)
-        Dim messages As New List(Of String)
-        WithModal(Sub() Raise(caller, handler),
-                  Sub(f)
-                      Dim save = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Save")
-                      If save Is Nothing Then
-                          messages.Add(MessageText(f))
-                          f.Close()
-                      Else
-                          f.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = path
-                          save.PerformClick()
-                      End If
-                  End Sub)
-        Assert.True(IO.File.Exists(path), String.Join(" / ", messages))
-        Dim text = If(ext = ".pdf", PdfText(path), IO.File.ReadAllText(path))
-        IO.File.Delete(path)
-        Return text
-    End Function
-
-    ''' <summary>The text a PDF shows, by Ghostscript (which also proves the file is a PDF).</summary>
-    Private Shared Function PdfText(path As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & path & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Assert.Equal(0, p.ExitCode)
-        Return text
     End Function
 
     Private Shared Sub Exec(sql As String, ParamArray values As Object())
@@ -147,11 +119,11 @@ Public Class ReportTests
         f.Close()
     End Sub
     <Fact>
-    Sub SummaryReportShowsItsThreeTabsAndExportsOne()
+    Sub SummaryReportShowsItsThreeTabs()
         Seed()
         Dim tabs As List(Of Shown) = Nothing, titles As String() = Nothing
-        Dim xls = "", pdf = ""
-        WithModal(Sub() Main().ToolStripButton5.PerformClick(),
+        Dim m = Main()
+        WithModal(Sub() m.ToolStripButton5.PerformClick(),
                   Sub(d)
                       If Not TypeOf d Is FrmSummaryreport Then Return
                       Dim f = DirectCast(d, FrmSummaryreport)
@@ -159,9 +131,6 @@ Public Class ReportTests
                       Assert.Empty(MessagesOf(Sub() f.ToolStripButton1.PerformClick()))
                       tabs = Preview(f, "ToolStripButton3_Click", "ReportViewer1", "ReportViewer2", "ReportViewer3")
                       titles = {f.TabPage1.Text, f.TabPage2.Text, f.TabPage3.Text, f.CmbRoute.Text}
-                      f.TabControl1.SelectedIndex = 2
-                      xls = Export(f, "ToolStripButton2_Click", ".xls")
-                      pdf = Export(f, "ToolStripButton5_Click", ".pdf")
                       f.Close()
                   End Sub)
         For i = 0 To 2
@@ -170,16 +139,14 @@ Public Class ReportTests
         Assert.Equal({"16", "1", "15"}, tabs(0).Table(1).Skip(3))
         Assert.Equal({"默认线路", "张三", "16", "1", "15"}, tabs(1).Table(1))
         Assert.Equal({"默认线路", "后院", "8", "0", "8"}, tabs(2).Table(2))
-        Assert.Contains("<ss:Data ss:Type=""String"">后院</ss:Data>", xls)
-        Assert.Contains("后院", pdf)
     End Sub
 
     <Fact>
-    Sub RecordListPrintsAndExportsTheRecords()
+    Sub RecordListPrintsTheRecords()
         Seed()
         Dim shown As Shown = Nothing, titles As String() = Nothing
-        Dim xls = "", pdf = ""
-        WithModal(Sub() Main().ToolStripButton3.PerformClick(),
+        Dim m = Main()
+        WithModal(Sub() m.ToolStripButton3.PerformClick(),
                   Sub(d)
                       If Not TypeOf d Is FrmRecordList Then Return
                       Dim f = DirectCast(d, FrmRecordList)
@@ -187,14 +154,10 @@ Public Class ReportTests
                       Assert.Empty(MessagesOf(Sub() f.ToolStripButton1.PerformClick()))
                       shown = Preview(f, "ToolStripButton3_Click").Single()
                       titles = {f.CmbRoute.Text, f.Text, f.Label2.Text, Format(f.DTPStime.Value, "yyyy-MM-dd") & "   -   " & Format(f.DTPEtime.Value, "yyyy-MM-dd")}
-                      xls = Export(f, "ToolStripButton5_Click", ".xls")
-                      pdf = Export(f, "ToolStripButton2_Click", ".pdf")
                       f.Close()
                   End Sub)
         Assert.Equal(titles, shown.Titles.Take(4))
         Dim read = Format(Today.AddDays(-1).AddHours(8.5), "yyyy-MM-dd HH:mm:ss")
         Assert.Equal({"1", "门口", read, "一号棒", "已巡检", "张三"}, shown.Table.Skip(1).Single())
-        Assert.Contains(read, xls)
-        Assert.Contains(read, pdf)
     End Sub
 End Class

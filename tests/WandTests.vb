@@ -40,6 +40,9 @@ Public Class WandTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If main IsNot Nothing Then main.Dispose()
         Shell("stubs/wand/start.sh stop")
+        For Each f In {state, state & ".rcd"}
+            If File.Exists(f) Then File.Delete(f)
+        Next
     End Sub
 
     ''' <summary>Starts FrmMain as Admin on a fresh database with staff button 00A10001 (张三) and address buttons 00B20001-3.</summary>
