@@ -78,9 +78,9 @@ Public Class FrmDbSet
     Private Sub btnCreatAccessDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreatAccessDB.Click
         ' On success a new instance is started and every open form is closed, which ends this one.
         If CreatAccessDB.Creattable Then
-            Shell(Application.StartupPath & "\quadano.exe", AppWinStyle.MinimizedFocus)
+            Shell(IO.Path.Combine(Application.StartupPath, "quadano.exe"), AppWinStyle.MinimizedFocus)
             Dim frm As Form
-            For Each frm In Application.OpenForms
+            For Each frm In Application.OpenForms.Cast(Of Form).ToList()
                 frm.Close()
             Next
         End If
@@ -111,9 +111,9 @@ Public Class FrmDbSet
             WriteConfigInfo("system", "SQLDBName", Chan(txtSQLDBName.Text.ToString().Trim(), True), "myconfig.xml")
 
 
-            Shell(Application.StartupPath & "\quadano.exe", AppWinStyle.MinimizedFocus)
+            Shell(IO.Path.Combine(Application.StartupPath, "quadano.exe"), AppWinStyle.MinimizedFocus)
             Dim frm As Form
-            For Each frm In Application.OpenForms
+            For Each frm In Application.OpenForms.Cast(Of Form).ToList()
                 frm.Close()
             Next
         End If
@@ -257,9 +257,9 @@ ErrExit:
         WriteConfigInfo("system", "SQLUser", Chan(txtSQLUser.Text.ToString().Trim(), True), "myconfig.xml")
         WriteConfigInfo("system", "SQLpws", Chan(txtSQLpws.Text.ToString().Trim(), True), "myconfig.xml")
         WriteConfigInfo("system", "SQLDBName", Chan(txtSQLDBName.Text.ToString().Trim(), True), "myconfig.xml")
-        Shell(Application.StartupPath & "\quadano.exe", AppWinStyle.MinimizedFocus)
+        Shell(IO.Path.Combine(Application.StartupPath, "quadano.exe"), AppWinStyle.MinimizedFocus)
         Dim frm As Form
-        For Each frm In Application.OpenForms
+        For Each frm In Application.OpenForms.Cast(Of Form).ToList()
             frm.Close()
         Next
         Exit Sub
