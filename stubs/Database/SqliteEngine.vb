@@ -416,7 +416,8 @@ Namespace Global.SqliteStandIn
                         i += 1
                     End While
                     i += 1
-                    list.Add(New Token(Tk.Str, sb.ToString()))
+                    ' A date between quotes, as T-SQL reads it against a datetime: ' 2024-01-08 00:00:01' loses its spaces.
+                    list.Add(New Token(Tk.Str, If(IsCanonDate(sb.ToString().Trim()), sb.ToString().Trim(), sb.ToString())))
                 ElseIf c = "#"c Then
                     ' Jet date literal: #2024-01-05#, #1/5/2024 8:30:00#, # 8:30:00#.
                     Dim j As Integer = sql.IndexOf("#"c, i + 1)
