@@ -24,6 +24,7 @@ Namespace Global.SqliteStandIn
         Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
         Private ReadOnly ZeroDay As New Date(1899, 12, 30)
         Private ReadOnly CanonRx As New Regex("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$")
+        Private ReadOnly DateTextRx As New Regex("^\s*\d{1,4}[/-]\d{1,2}[/-]\d{1,4}(\s+\d{1,2}:\d\d(:\d\d)?(\s*[AP]M)?)?\s*$", RegexOptions.IgnoreCase)
         Private functionsRegistered As Boolean
 
         ' ---------------------------------------------------------------- files and connections
@@ -416,8 +417,11 @@ Namespace Global.SqliteStandIn
                         i += 1
                     End While
                     i += 1
-                    ' A date between quotes, as T-SQL reads it against a datetime: ' 2024-01-08 00:00:01' loses its spaces.
-                    list.Add(New Token(Tk.Str, If(IsCanonDate(sb.ToString().Trim()), sb.ToString().Trim(), sb.ToString())))
+                    ' A date between quotes, as T-SQL reads it against a datetime: ' 2024-01-08 00:00:01' loses its spaces,
+                    ' '1/8/2024 ' or '1/8/2024 8:30:00' (a VB Date turned into text) reads as that date.
+                    Dim ds As Date
+                    list.Add(New Token(Tk.Str, If(IsCanonDate(sb.ToString().Trim()), sb.ToString().Trim(),
+                             If(DateTextRx.IsMatch(sb.ToString()) AndAlso ParseDate(sb.ToString(), ds), Canon(ds), sb.ToString()))))
                 ElseIf c = "#"c Then
                     ' Jet date literal: #2024-01-05#, #1/5/2024 8:30:00#, # 8:30:00#.
                     Dim j As Integer = sql.IndexOf("#"c, i + 1)
@@ -589,6 +593,15 @@ Namespace Global.SqliteStandIn
                     ' Jet index names belong to their table; SQLite's to the database.
                     t(k + 1) = New Token(Tk.Word, "[" & t(k + 3).Text.Trim("["c, "]"c) & "_" & t(k + 1).Text.Trim("["c, "]"c) & "]")
                 End If
+            End If
+
+            ' UPDATE [plan] SET [plan].pmanid = ..: SQLite takes the column without its table.
+            If t(0).Is_("update") Then
+                Dim k As Integer = t.FindIndex(Function(x) x.Is_("set"))
+                While k >= 0 AndAlso k + 3 < t.Count AndAlso Not t(k).Is_("where")
+                    If (t(k).Is_("set") OrElse t(k).Is_(",")) AndAlso t(k + 1).Kind = Tk.Word AndAlso t(k + 2).Is_(".") Then t.RemoveRange(k + 1, 2)
+                    k += 1
+                End While
             End If
 
             Dim i As Integer = 0
