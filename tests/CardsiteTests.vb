@@ -55,19 +55,8 @@ Public Class CardsiteTests
 
     ''' <summary>Opens FrmCardsite as FrmMain's toolbar button does (an MDI child of the program's FrmMain).</summary>
     Private Shared Function Open(Optional cardSetRight As Boolean = True) As FrmCardsite
-        Dim main As FrmMain = Nothing
-        Dim forms = Global.quadano.My.MyProject.Forms
-        ' FrmMain.New connects by itself, as at the program's start.
-        If forms.m_FrmMain Is Nothing OrElse forms.m_FrmMain.IsDisposed Then ConnDB.DisconnMyDB()
-        WithModal(Sub() main = forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      End If
-                  End Sub)
+        Dim main = StartMain()
         ConnDB.mycardset = cardSetRight
-        main.Show()
         main.tsBtnAddcardGL.PerformClick()
         Return main.MdiChildren.OfType(Of FrmCardsite).Single()
     End Function

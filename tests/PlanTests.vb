@@ -57,26 +57,9 @@ Public Class PlanTests
         Exec("insert into PatrolTime (PatrolTime,AddCardId,Pmanid,AddCardNum,PmanName,MachineNumber,Routeid) values (?,0,0,?,?,?,0)", at, cardNum, pmanName, wand)
     End Sub
 
-    ''' <summary>The program's main window, logged in as Admin, on the fresh database.</summary>
-    Private Shared Function Main() As FrmMain
-        Dim m As FrmMain = Nothing
-        ConnDB.DisconnMyDB()
-        Dim forms = GetType(FrmMain).Assembly.GetType("quadano.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        WithModal(Sub() m = forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      End If
-                  End Sub)
-        If ConnDB.conn.State = 0 Then Assert.True(ConnDB.connMyDb())
-        m.Show()
-        Return m
-    End Function
-
     ''' <summary>FrmRoute or FrmPlan, opened from FrmMain's toolbar.</summary>
     Private Shared Function Open(Of T As Form)(button As Func(Of FrmMain, ToolStripItem)) As T
-        Dim m = Main()
+        Dim m = StartMain()
         button(m).PerformClick()
         Return m.MdiChildren.OfType(Of T).Single()
     End Function
@@ -232,7 +215,7 @@ Public Class PlanTests
         NewCard("00B1", "Gate", r, 1)
         NewCard("00B2", "Store", r, 2)
         Dim s1 = NewStaff("0P01", "Li"), s2 = NewStaff("0P02", "Wang")
-        Main()
+        StartMain()
         ConnDB.myGrid = CStr(r)
 
         ' daily: one slot, then slots of 50 minutes with 10 minutes' rest from 22:00 to 02:00
@@ -323,7 +306,7 @@ Public Class PlanTests
     End Function
 
     Private Shared Function Check(Optional first As Date = Nothing, Optional last As Date = Nothing) As FrmPlanCheck
-        Main()
+        StartMain()
         Dim f As New FrmPlanCheck
         f.Show()
         f.CmbRoute.Text = "West"

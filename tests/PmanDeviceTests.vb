@@ -41,21 +41,7 @@ Public Class PmanDeviceTests
         ConnDB.conn.Execute("insert into route (RouteName) values ('一号线')")
         ConnDB.conn.Execute("insert into pmaninfo (CardNum, CardName, CardType) values ('00A10001', '张三', 2)")
         ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, Grid) values ('00B20001', '大门', " & CInt(Scalar("select RouteId from route where RouteName='一号线'")) & ")")
-        Dim main As FrmMain = Nothing
-        Dim forms = quadano.My.MyProject.Forms
-        ' FrmMain.New connects by itself, as at the program's start; a FrmMain left open is reused.
-        If forms.m_FrmMain Is Nothing OrElse forms.m_FrmMain.IsDisposed Then ConnDB.DisconnMyDB()
-        WithModal(Sub() main = forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      End If
-                  End Sub)
-        ' A dialog that an earlier test closed from a timer tick leaves Mono's main form disabled.
-        main.Enabled = True
-        main.Show()
-        Return main
+        Return TestSupport.StartMain()
     End Function
 
     Private Shared Function OpenPman(main As FrmMain) As FrmPmanSet

@@ -22,23 +22,6 @@ Public Class QueryTests
         cmd.Execute()
     End Sub
 
-    ''' <summary>The program's FrmMain (its default instance, as the forms' Load reads FrmMain.Icon), logged in as Admin.</summary>
-    Private Shared Function Main() As FrmMain
-        Dim m As FrmMain = Nothing
-        ' FrmMain.New opens the connection itself, as at the program's start.
-        ConnDB.DisconnMyDB()
-        WithModal(Sub() m = Global.quadano.My.MyProject.Forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      End If
-                  End Sub)
-        If Not ConnDB.conn.State = 1 Then Assert.True(ConnDB.connMyDb())
-        m.Show()
-        Return m
-    End Function
-
     Private Shared Function Column(grid As DataGridView, i As Integer) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(i).Value & "")).ToArray()
     End Function
@@ -49,7 +32,7 @@ Public Class QueryTests
         NewRead(Today.AddDays(-1).AddHours(8))
         NewRead(Today.AddHours(9))
         NewRead(Today.AddDays(-9))
-        Main().tsBtnDeviceGL.PerformClick()
+        StartMain().tsBtnDeviceGL.PerformClick()
         Dim f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
         Try
             Assert.Equal(Scalar("select routename from route"), f.CmbRoute.Text)
@@ -74,7 +57,7 @@ Public Class QueryTests
         End Try
         ' Mono's DataGridViewRowCollection.RemoveAt leaves the bound DataTable as it was and the
         ' grid out of step, so what is left is read in a new window.
-        Main().tsBtnDeviceGL.PerformClick()
+        StartMain().tsBtnDeviceGL.PerformClick()
         f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
         f.Button5.PerformClick()
         Dim left = Column(f.DataGridView1, 4)
@@ -90,7 +73,7 @@ Public Class QueryTests
         NewDrop(Today.AddDays(-30))
         Dim listed As String() = Nothing, names As String() = Nothing, start As Date
         Dim printed As Integer = -1
-        Dim m = Main()
+        Dim m = StartMain()
         WithModal(Sub() m.跌落撞击查询ToolStripMenuItem1.PerformClick(),
                   Sub(d)
                       Dim f = DirectCast(d, FrmDropRecord)
@@ -119,7 +102,7 @@ Public Class QueryTests
         NewDrop(d1)
         NewDrop(d1.AddDays(2).AddSeconds(-1))
         NewDrop(d1.AddDays(2))
-        Main()
+        StartMain()
         Dim f As New FrmDropRecord
         f.Show()
         Try

@@ -47,22 +47,6 @@ Public Class ReportTests
         cmd.Execute()
     End Sub
 
-    ''' <summary>The program's FrmMain (its default instance, which the forms' Load reads), logged in as Admin.</summary>
-    Private Shared Function Main() As FrmMain
-        Dim m As FrmMain = Nothing
-        ConnDB.DisconnMyDB()
-        WithModal(Sub() m = Global.quadano.My.MyProject.Forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      End If
-                  End Sub)
-        If Not ConnDB.conn.State = 1 Then Assert.True(ConnDB.connMyDb())
-        m.Show()
-        Return m
-    End Function
-
     ''' <summary>The default route with checkpoints 门口 and 后院, staff 张三 with a daily plan
     ''' 08:00-09:00 and wand 1; 张三 read 门口 at 08:30 yesterday.</summary>
     Private Shared Sub Seed()
@@ -82,7 +66,7 @@ Public Class ReportTests
     <Fact>
     Sub PatrolQueryTabsPrintTheirGrids()
         Seed()
-        Main().tsBtnDeviceGL.PerformClick()
+        StartMain().tsBtnDeviceGL.PerformClick()
         Dim f = Application.OpenForms.OfType(Of FrmXCjgCx).Last()
         Dim read = Format(Today.AddDays(-1).AddHours(8.5), "yyyy-MM-dd HH:mm:ss")
         Dim query = Sub(i As Integer)
@@ -122,7 +106,7 @@ Public Class ReportTests
     Sub SummaryReportShowsItsThreeTabs()
         Seed()
         Dim tabs As List(Of Shown) = Nothing, titles As String() = Nothing
-        Dim m = Main()
+        Dim m = StartMain()
         WithModal(Sub() m.ToolStripButton5.PerformClick(),
                   Sub(d)
                       If Not TypeOf d Is FrmSummaryreport Then Return
@@ -145,7 +129,7 @@ Public Class ReportTests
     Sub RecordListPrintsTheRecords()
         Seed()
         Dim shown As Shown = Nothing, titles As String() = Nothing
-        Dim m = Main()
+        Dim m = StartMain()
         WithModal(Sub() m.ToolStripButton3.PerformClick(),
                   Sub(d)
                       If Not TypeOf d Is FrmRecordList Then Return

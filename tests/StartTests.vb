@@ -1,25 +1,5 @@
 ' J1-J5: start, login, exit, language, toolbar and wizard, About.
 Public Class StartTests
-    ''' <summary>Opens FrmMain (its default instance, the program's main form) answering the login dialog.</summary>
-    Private Function StartAs(account As String, password As String, Optional messages As List(Of String) = Nothing) As FrmMain
-        Dim main As FrmMain = Nothing
-        ConnDB.DisconnMyDB()
-        WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          Dim login = DirectCast(f, LoginForm1)
-                          login.TxtUserAccount.Text = account
-                          login.TxtPassWord.Text = password
-                          Dim texts = MessagesOf(Sub() Raise(login, "OK_Click"))
-                          If messages IsNot Nothing Then messages.AddRange(texts)
-                          If login.Visible Then login.Close()
-                      Else
-                          f.Close()
-                      End If
-                  End Sub)
-        Return main
-    End Function
-
     <Fact>
     Sub FirstStartCreatesTheDatabaseAndAdminLogsIn()
         Dim dataDir = IO.Path.Combine(Application.StartupPath, "data")
@@ -27,7 +7,7 @@ Public Class StartTests
         ConnDB.WriteConfigInfo("system", "DBType", "ACCESS", "myconfig.xml")
         ConnDB.WriteConfigInfo("system", "AccessDbPath", "", "myconfig.xml")
         ConnDB.isLogin = False
-        Dim main = StartAs("Admin", "")
+        Dim main = StartMain("Admin", "")
         Assert.True(IO.File.Exists(IO.Path.Combine(dataDir, "Mydata.mdb")))
         Assert.True(ConnDB.isLogin)
         Assert.Equal("Admin", ConnDB.LoginUserAccount)
@@ -42,15 +22,15 @@ Public Class StartTests
         FreshDatabase()
         ConnDB.isLogin = False
         Dim messages As New List(Of String)
-        StartAs("Admin", "wrong", messages).Dispose()
+        StartMain("Admin", "wrong", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Equal(Res("quadano.LoginForm1", "str5"), messages.Single())
         messages.Clear()
-        StartAs("nobody", "", messages).Dispose()
+        StartMain("nobody", "", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Equal(Res("quadano.LoginForm1", "str7"), messages.Single())
         messages.Clear()
-        StartAs("", "", messages).Dispose()
+        StartMain("", "", messages).Dispose()
         Assert.False(ConnDB.isLogin)
         Assert.Empty(messages)
     End Sub
@@ -58,7 +38,7 @@ Public Class StartTests
     <Fact>
     Sub EnglishRecaptionsTheMainForm()
         FreshDatabase()
-        Dim main = StartAs("Admin", "")
+        Dim main = StartMain("Admin", "")
         main.Show()
         Raise(main, "EnglishToolStripMenuItem_Click")
         Assert.Equal("en-US", ConnDB.GetConfigInfo("system", "Language", "", "myconfig.xml"))
@@ -72,7 +52,7 @@ Public Class StartTests
     <Fact>
     Sub ToolbarAndWizardHideAndShowAndAboutOpens()
         FreshDatabase()
-        Dim main = StartAs("Admin", "")
+        Dim main = StartMain("Admin", "")
         main.Show()
         Raise(main, "隐藏导航条ToolStripMenuItem_Click")
         Assert.False(main.ToolStrip1.Visible)

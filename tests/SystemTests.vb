@@ -27,24 +27,6 @@ Public Class SystemTests
         IO.File.WriteAllText(IO.Path.Combine(Bin, "myconfig.xml"), Config)
     End Sub
 
-    ''' <summary>The program's main window as it starts (FrmMain's default instance), logged in.</summary>
-    Friend Shared Function Start(Optional account As String = "Admin", Optional password As String = "") As FrmMain
-        Dim main As FrmMain = Nothing
-        ConnDB.DisconnMyDB()
-        ConnDB.isLogin = False
-        WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          Dim login = DirectCast(f, LoginForm1)
-                          login.TxtUserAccount.Text = account
-                          login.TxtPassWord.Text = password
-                          MessagesOf(Sub() Raise(login, "OK_Click"))
-                      End If
-                  End Sub)
-        main.Show()
-        Return main
-    End Function
-
     ''' <summary>Clicks a menu item and returns the one form of type T it opened.</summary>
     Private Shared Function Open(Of T As Form)(item As ToolStripItem) As T
         item.PerformClick()
@@ -91,7 +73,7 @@ Public Class SystemTests
 
     <Fact>
     Sub J6_BackupCopiesTheAccessFileAndNotesTheTime()
-        Dim main = Start()
+        Dim main = StartMain()
         Dim msgs = Answered(Sub() main.备份数据库ToolStripMenuItem.PerformClick())
         Dim made = Backups().Single()
         Assert.Matches("\d{4}-\d\d-\d\d-\d\d-\d\d-\d\d\.mdb$", made)
@@ -103,7 +85,7 @@ Public Class SystemTests
     <Fact>
     Sub J7_CompactKeepsTheDataAndReconnects()
         NewRead(New Date(2024, 1, 8, 8, 30, 0))
-        Dim main = Start()
+        Dim main = StartMain()
         Dim msgs = Answered(Sub() main.压缩数据库ToolStripMenuItem.PerformClick())
         Assert.Equal(Res("str95"), msgs.Last())
         Assert.False(IO.File.Exists(IO.Path.Combine(Bin, "data", "ts_temp.mdb")))
@@ -116,7 +98,7 @@ Public Class SystemTests
 
     <Fact>
     Sub J8_SettingsAreSavedAndReadBack()
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = Open(Of FrmSysTemset)(main.系统设置ToolStripMenuItem)
         f.txtGuestLtd.Text = "ACME"
         f.cmbDay.Text = "3"
@@ -136,7 +118,7 @@ Public Class SystemTests
         For Each at In {day.AddSeconds(-1), day, day.AddSeconds(1), day.AddSeconds(2), day.AddDays(3)}
             NewRead(at)
         Next
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = Open(Of FrmSysTemset)(main.清除过期数据ToolStripMenuItem)
         f.DTPDay.Value = day.AddHours(15)
         ConnDB.MySql = db
@@ -175,7 +157,7 @@ Public Class SystemTests
     <Theory, InlineData(6, False), InlineData(7, True), InlineData(30, True)>
     Sub Rule_ClosingTheWindowBacksUpOnceBackupDayDaysHavePassed(daysAgo As Integer, due As Boolean)
         ConnDB.WriteConfigInfo("system", "Backuptime", Now.AddDays(-daysAgo).ToString, "myconfig.xml")
-        Dim main = Start()
+        Dim main = StartMain()
         Dim msgs = Answered(Sub() main.Close())
         Assert.Equal(If(due, 1, 0), Backups().Length)
         Assert.Equal(If(due, 1, 0), msgs.Count)
@@ -246,12 +228,12 @@ Public Class SystemTests
         IO.File.Copy(IO.Path.Combine(Bin, "data", "Mydata.mdb"), other)
         Assert.True(ConnDB.connMyDb())
         Exec("delete from MachineInfo")
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = DbSet(main)
         Assert.Equal({Res("str13", "quadano.FrmDbSet")}, PickAccessFile(f, other))
         Assert.Equal(other, ConnDB.GetConfigInfo("system", "AccessDbPath", "", "myconfig.xml"))
         main.Dispose()
-        main = Start()
+        main = StartMain()
         Assert.Equal(other, main.StatusStrip1.Items(8).Text)
         Assert.Equal("Other", Scalar("select MachineName from MachineInfo"))
         main.Dispose()
@@ -259,7 +241,7 @@ Public Class SystemTests
 
     <Fact>
     Sub J9_ANewAccessDatabaseIsCreatedAndTheProgramRestarts()
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = DbSet(main)
         Dim mydata = IO.Path.Combine(Bin, "data", "Mydata.mdb")
         Assert.Equal({mydata.Replace("/data/", "\data\") & Res("str29", "quadano.FrmDbSet")}, Answered(Sub() f.btnCreatAccessDB.PerformClick()))
@@ -272,7 +254,7 @@ Public Class SystemTests
         Assert.Empty(Application.OpenForms)
         Assert.True(IO.File.Exists(mydata))
         Assert.Equal(mydata.Replace("/data/", "\data\"), ConnDB.GetConfigInfo("system", "AccessDbPath", "", "myconfig.xml"))
-        main = Start()
+        main = StartMain()
         Assert.True(ConnDB.isLogin)
         Assert.Equal(1, Count("userinfo"))
         main.Dispose()
@@ -282,7 +264,7 @@ Public Class SystemTests
     Sub J9_ASqlServerDatabaseIsCreatedUsedAndLeftForAccessAgain()
         Dim catalog = IO.Path.Combine(Bin, "data", "sql", "Patrol9.db")
         If IO.File.Exists(catalog) Then IO.File.Delete(catalog)
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = DbSet(main)
         FillSql(f, "Patrol9")
         Assert.Equal({Res("str25", "quadano.FrmDbSet")}, Answered(Sub() f.btnCreatSQL.PerformClick()))
@@ -290,7 +272,7 @@ Public Class SystemTests
         Assert.Equal("SQL", ConnDB.GetConfigInfo("system", "DBType", "", "myconfig.xml"))
         Assert.Equal("Patrol9", ConnDB.Chan(ConnDB.GetConfigInfo("system", "SQLDBName", "", "myconfig.xml"), False))
         ' the program starts on it, logs in, and its jobs run on SQL Server
-        main = Start()
+        main = StartMain()
         Assert.True(ConnDB.isLogin)
         Assert.Equal("SQL", ConnDB.MySql)
         Assert.Contains("Patrol9", main.StatusStrip1.Items(8).Text)
@@ -307,7 +289,7 @@ Public Class SystemTests
         f = DbSet(main)
         PickAccessFile(f, IO.Path.Combine(Bin, "data", "Mydata.mdb"))
         main.Dispose()
-        main = Start()
+        main = StartMain()
         Assert.Equal("ACCESS", ConnDB.MySql)
         Assert.Equal(4, Count("Status"))
         main.Dispose()
@@ -317,7 +299,7 @@ Public Class SystemTests
     Sub J9_AnExistingSqlServerDatabaseIsConnected()
         Dim catalog = IO.Path.Combine(Bin, "data", "sql", "Patrol9b.db")
         If IO.File.Exists(catalog) Then IO.File.Delete(catalog)
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = DbSet(main)
         FillSql(f, "Patrol9b")
         Assert.Equal({Res("str28", "quadano.FrmDbSet")}, Answered(Sub() f.btnselectSql.PerformClick()))
@@ -326,7 +308,7 @@ Public Class SystemTests
         Assert.Equal({Res("str27", "quadano.FrmDbSet")}, Answered(Sub() f.btnselectSql.PerformClick()))
         AssertRestarted()
         Assert.Equal("SQL", ConnDB.GetConfigInfo("system", "DBType", "", "myconfig.xml"))
-        main = Start()
+        main = StartMain()
         Assert.Equal("SQL", ConnDB.MySql)
         Assert.Contains("Patrol9b", main.StatusStrip1.Items(8).Text)
         main.Dispose()
@@ -338,7 +320,7 @@ Public Class SystemTests
         NewRead(New Date(2024, 1, 8))
         ConnDB.DisconnMyDB()
         IO.File.Copy(IO.Path.Combine(Bin, "data", "Mydata.mdb"), accdb, True)
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = DbSet(main)
         f.txtDBpath.Text = accdb
         Assert.Equal({"压缩成功!!"}, Answered(Sub() f.Button1.PerformClick()))
@@ -359,7 +341,7 @@ Public Class SystemTests
         Exec("insert into MachineInfo (MachineName,MachineNumber,Grid) values ('W1',1,0)")
         Exec("update userinfo set UserPassWord='pw'")
         NewRead(New Date(2024, 1, 8))
-        Dim main = Start("Admin", "pw")
+        Dim main = StartMain("Admin", "pw")
         Dim f = Open(Of FrmInitDb)(main.初始化系统ToolStripMenuItem)
         f.ChkRoute.Checked = True
         f.Chkptime.Checked = True
@@ -406,7 +388,7 @@ Public Class SystemTests
 
     <Fact>
     Sub J11_UsersAreListedAddedChangedAndDeleted()
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = Users(main)
         Assert.Equal({"Admin"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
         Assert.Empty(AddUser(f, "boss", 0))
@@ -434,7 +416,7 @@ Public Class SystemTests
 
     <Theory, InlineData("ACCESS"), InlineData("SQL")>
     Sub J11_RightsAreChangedInTheTree(db As String)
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = Users(main)
         AddUser(f, "op", 1)
         PickUser(f, "op")
@@ -452,7 +434,7 @@ Public Class SystemTests
 
     <Fact>
     Sub Rule_LoginAppliesTheUsersLevelAndRightsToTheSystemMenu()
-        Dim main = Start()
+        Dim main = StartMain()
         Dim f = Users(main)
         AddUser(f, "boss", 0)
         AddUser(f, "op", 1)
@@ -460,14 +442,14 @@ Public Class SystemTests
         Exec("update userinfo set BackUpData=0 where UserAccount='boss'")
         main.Dispose()
         Dim menu = Function(m As FrmMain) String.Concat(New ToolStripItem() {m.系统ToolStripMenuItem, m.系统设置ToolStripMenuItem, m.数据库设置ToolStripMenuItem, m.备份数据库ToolStripMenuItem, m.清除过期数据ToolStripMenuItem, m.初始化系统ToolStripMenuItem, m.登陆用户设置ToolStripMenuItem}.Select(Function(i) If(i.Enabled, "1", "0")))
-        main = Start("boss", "bosspw")
+        main = StartMain("boss", "bosspw")
         Assert.Equal("1110111", menu(main))
         main.Dispose()
-        main = Start("op", "oppw")
+        main = StartMain("op", "oppw")
         Assert.False(main.系统ToolStripMenuItem.Enabled)
         Assert.Equal(Res("str45"), main.StatusStrip1.Items(4).Text)
         main.Dispose()
-        main = Start("guest", "guestpw")
+        main = StartMain("guest", "guestpw")
         Assert.False(main.系统ToolStripMenuItem.Enabled)
         main.Dispose()
     End Sub
@@ -477,7 +459,7 @@ End Class
 Module SystemDriver
     <STAThread>
     Function Main() As Integer
-        Dim window = SystemTests.Start()
+        Dim window = StartMain()
         MessagesOf(Sub() window.tsBtnClose.PerformClick())
         Return 1
     End Function

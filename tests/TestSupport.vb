@@ -21,6 +21,38 @@ Module TestSupport
         Assert.True(ConnDB.connMyDb())
     End Sub
 
+    ''' <summary>
+    ''' Starts the program's main window afresh (FrmMain's default instance, which the forms read),
+    ''' answering its login with account and password; the login's message boxes go to messages.
+    ''' Forms of an earlier test are disposed first.
+    ''' </summary>
+    Function StartMain(Optional account As String = "Admin", Optional password As String = "", Optional messages As List(Of String) = Nothing) As FrmMain
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Dim forms = quadano.My.MyProject.Forms
+        If forms.m_FrmMain IsNot Nothing Then forms.m_FrmMain.Dispose()
+        ' FrmMain.New opens the connection itself, as at the program's start.
+        ConnDB.DisconnMyDB()
+        ConnDB.isLogin = False
+        Dim main As FrmMain = Nothing
+        WithModal(Sub() main = forms.FrmMain,
+                  Sub(f)
+                      If TypeOf f Is LoginForm1 Then
+                          Dim login = DirectCast(f, LoginForm1)
+                          login.TxtUserAccount.Text = account
+                          login.TxtPassWord.Text = password
+                          Dim texts = MessagesOf(Sub() Raise(login, "OK_Click"))
+                          If messages IsNot Nothing Then messages.AddRange(texts)
+                          If login.Visible Then login.Close()
+                      Else
+                          f.Close()
+                      End If
+                  End Sub)
+        If ConnDB.isLogin Then main.Show()
+        Return main
+    End Function
+
     ''' <summary>Runs action; each modal form it opens is handed once to answer, which fills or closes it.</summary>
     Sub WithModal(action As Action, answer As Action(Of Form))
         Dim seen As New HashSet(Of Form)

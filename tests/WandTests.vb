@@ -18,6 +18,7 @@ Public Class WandTests
 
     ''' <summary>Starts the simulator (start.sh) holding the given records ("yyyy-MM-dd HH:mm:ss CARD").</summary>
     Private Sub StartWand(records As String(), ParamArray args As String())
+        Assert.True(CStr(Environment.GetEnvironmentVariable("LD_PRELOAD")).Contains("ptyshim"), "run the tests with stubs/wand's ptyshim.so in LD_PRELOAD")
         Dim recs = state & ".rcd"
         File.WriteAllLines(recs, records)
         Dim all = {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args)
@@ -52,16 +53,7 @@ Public Class WandTests
         For i = 1 To 3
             ConnDB.conn.Execute("insert into cardinfo (CardNum, CardName, CardType) values ('00B2000" & i & "', '地点" & i & "', 1)")
         Next
-        ConnDB.DisconnMyDB()
-        WithModal(Sub() main = quadano.My.MyProject.Forms.FrmMain,
-                  Sub(f)
-                      If TypeOf f Is LoginForm1 Then
-                          DirectCast(f, LoginForm1).TxtUserAccount.Text = "Admin"
-                          MessagesOf(Sub() Raise(f, "OK_Click"))
-                      Else
-                          f.Close()
-                      End If
-                  End Sub)
+        main = TestSupport.StartMain()
     End Sub
 
     Private printed As DataTable

@@ -5,6 +5,8 @@ cd "$(dirname "$0")/.."
 dotnet build tests/quadano.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 out=tests/bin/Debug/net48
 export MONO_IOMAP=all
+# the wand tests talk to the simulator through a pty, which Mono's SerialPort opens with this shim
+export LD_PRELOAD="$(bash stubs/wand/start.sh build)"
 status=0
 xvfb-run -a mono "$out/xunit.console.exe" "$out/quadano.Tests.dll" -appdomains denied -noshadow -parallel none -xml "$out/results.xml" "$@" || status=$?
 python3 - "$out/results.xml" <<'PY'
