@@ -3,7 +3,6 @@ Imports System.Reflection
 Public Class CardsiteTests
     Implements IDisposable
 
-    Private ReadOnly state As String = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-card-wand.state")
     Private wandStarted As Boolean
 
     ''' <summary>Closes the address-button forms a test left open, as the user would, and stops the wand.</summary>
@@ -11,32 +10,14 @@ Public Class CardsiteTests
         For Each f In Application.OpenForms.OfType(Of FrmCardsite).ToList()
             f.Close()
         Next
-        If wandStarted Then WandShell("stubs/wand/start.sh stop")
+        If wandStarted Then StopWand()
     End Sub
-
-    ''' <summary>Runs a command in the repository's root (where stubs/wand/start.sh is).</summary>
-    Private Shared Function WandShell(cmd As String) As Integer
-        Dim root = Application.StartupPath
-        While Not IO.File.Exists(IO.Path.Combine(root, "stubs/wand/start.sh"))
-            root = IO.Path.GetDirectoryName(root)
-        End While
-        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
-        p.WaitForExit()
-        Return p.ExitCode
-    End Function
 
     ''' <summary>Starts the wand simulator holding buttons 00A10001 (known), 00C30001 (twice) and 00C30002.</summary>
     Private Sub StartWand(ParamArray args As String())
-        Dim recs = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-card-wand.rcd")
-        IO.File.WriteAllLines(recs, {"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00C30001", "2024-05-06 08:05:40 00C30002", "2024-05-06 08:09:15 00C30001"})
         wandStarted = True
-        Assert.Equal(0, WandShell(String.Join(" ", {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args))))
+        TestSupport.StartWand({"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00C30001", "2024-05-06 08:05:40 00C30002", "2024-05-06 08:09:15 00C30001"}, args)
     End Sub
-
-    ''' <summary>The simulator's state lines "key=value" (record=, name=).</summary>
-    Private Function Wand(key As String) As String()
-        Return IO.File.ReadAllLines(state).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToArray()
-    End Function
 
     ''' <summary>A fresh database holding route 线路一 and three address buttons, one of them on the route.</summary>
     Private Shared Function Seed() As Integer

@@ -5,34 +5,17 @@ Imports System.IO
 Public Class PmanDeviceTests
     Implements IDisposable
 
-    Private ReadOnly root As String = FindRoot()
     Private machineAddShown As Boolean
 
-    Private Shared Function FindRoot() As String
-        Dim d = Application.StartupPath
-        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d, "stubs/wand/start.sh"))
-            d = Path.GetDirectoryName(d)
-        End While
-        Return d
-    End Function
-
-    Private Function Shell(cmd As String) As Integer
-        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
-        p.WaitForExit()
-        Return p.ExitCode
-    End Function
-
     Private Sub StartWand(ParamArray args As String())
-        Dim recs = Path.Combine(Path.GetTempPath(), "quadano-pman-wand.rcd")
-        File.WriteAllLines(recs, {"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00B20001", "2024-05-06 08:05:40 00C30001", "2024-05-06 08:09:15 00C30002"})
-        Assert.Equal(0, Shell(String.Join(" ", {"stubs/wand/start.sh", "--records", recs}.Concat(args))))
+        TestSupport.StartWand({"2024-05-06 08:00:05 00A10001", "2024-05-06 08:02:10 00B20001", "2024-05-06 08:05:40 00C30001", "2024-05-06 08:09:15 00C30002"}, args)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is FrmPmanSet OrElse TypeOf x Is FrmDeviceGL).ToList()
             f.Close()
         Next
-        Shell("stubs/wand/start.sh stop")
+        StopWand()
     End Sub
 
     ''' <summary>A fresh database (route 一号线, staff 00A10001 张三, address 00B20001 on the route), logged in as Admin.</summary>

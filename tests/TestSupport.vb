@@ -102,6 +102,41 @@ Module TestSupport
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, {target, EventArgs.Empty})
     End Sub
 
+    ''' <summary>The wand simulator's state file of this run (its records, names, counter, clock, alarms).</summary>
+    Friend ReadOnly WandState As String = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-wand-" & Process.GetCurrentProcess().Id & ".state")
+
+    ''' <summary>Runs a command in the repository's root (where stubs/wand/start.sh is); returns its exit code.</summary>
+    Function RepoShell(cmd As String) As Integer
+        Dim root = Application.StartupPath
+        While root IsNot Nothing AndAlso Not IO.File.Exists(IO.Path.Combine(root, "stubs/wand/start.sh"))
+            root = IO.Path.GetDirectoryName(root)
+        End While
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
+        p.WaitForExit()
+        Return p.ExitCode
+    End Function
+
+    ''' <summary>Starts the wand simulator (start.sh) holding records ("yyyy-MM-dd HH:mm:ss CARD").</summary>
+    Sub StartWand(records As String(), ParamArray args As String())
+        Assert.True(CStr(Environment.GetEnvironmentVariable("LD_PRELOAD")).Contains("ptyshim"), "run the tests with stubs/wand's ptyshim.so in LD_PRELOAD")
+        Dim recs = WandState & ".rcd"
+        IO.File.WriteAllLines(recs, records)
+        Assert.Equal(0, RepoShell(String.Join(" ", {"stubs/wand/start.sh", "--records", recs, "--state", WandState}.Concat(args))))
+    End Sub
+
+    ''' <summary>Stops the simulator and removes its files.</summary>
+    Sub StopWand()
+        RepoShell("stubs/wand/start.sh stop")
+        For Each f In {WandState, WandState & ".rcd"}
+            If IO.File.Exists(f) Then IO.File.Delete(f)
+        Next
+    End Sub
+
+    ''' <summary>The simulator's state lines "key=value" (record=, name=, alarm=, device=, counter=, clock=).</summary>
+    Function Wand(key As String) As List(Of String)
+        Return IO.File.ReadAllLines(WandState).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToList()
+    End Function
+
     ''' <summary>One value of the database, through the program's own connection.</summary>
     Function Scalar(sql As String) As Object
         Dim rs As New ADODB.Recordset

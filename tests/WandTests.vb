@@ -5,45 +5,12 @@ Imports System.IO
 Public Class WandTests
     Implements IDisposable
 
-    Private ReadOnly root As String = FindRoot()
-    Private ReadOnly state As String = Path.Combine(Path.GetTempPath(), "quadano-wand-" & Process.GetCurrentProcess().Id & ".state")
-
-    Private Shared Function FindRoot() As String
-        Dim d = Application.StartupPath
-        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d, "stubs/wand/start.sh"))
-            d = Path.GetDirectoryName(d)
-        End While
-        Return d
-    End Function
-
-    ''' <summary>Starts the simulator (start.sh) holding the given records ("yyyy-MM-dd HH:mm:ss CARD").</summary>
-    Private Sub StartWand(records As String(), ParamArray args As String())
-        Assert.True(CStr(Environment.GetEnvironmentVariable("LD_PRELOAD")).Contains("ptyshim"), "run the tests with stubs/wand's ptyshim.so in LD_PRELOAD")
-        Dim recs = state & ".rcd"
-        File.WriteAllLines(recs, records)
-        Dim all = {"stubs/wand/start.sh", "--records", recs, "--state", state}.Concat(args)
-        Assert.Equal(0, Shell(String.Join(" ", all)))
-    End Sub
-
-    Private Function Shell(cmd As String) As Integer
-        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & " >/dev/null 2>&1""") With {.WorkingDirectory = root, .UseShellExecute = False})
-        p.WaitForExit()
-        Return p.ExitCode
-    End Function
-
-    ''' <summary>The simulator's lines "key=value" (record=, alarm=, device=, counter=, clock=).</summary>
-    Private Function Wand(key As String) As List(Of String)
-        Return File.ReadAllLines(state).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToList()
-    End Function
 
     Private main As FrmMain
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If main IsNot Nothing Then main.Dispose()
-        Shell("stubs/wand/start.sh stop")
-        For Each f In {state, state & ".rcd"}
-            If File.Exists(f) Then File.Delete(f)
-        Next
+        StopWand()
     End Sub
 
     ''' <summary>Starts FrmMain as Admin on a fresh database with staff button 00A10001 (张三) and address buttons 00B20001-3.</summary>
@@ -127,7 +94,7 @@ Public Class WandTests
         WithDownData(Sub(d)
                                Raise(d, "Button1_Click")
                                first = Rows(d)
-                               File.WriteAllLines(state & ".add", {"2024-05-07 09:00:00 00A10001", "2024-05-07 09:01:00 00B20003"})
+                               File.WriteAllLines(WandState & ".add", {"2024-05-07 09:00:00 00A10001", "2024-05-07 09:01:00 00B20003"})
                                Threading.Thread.Sleep(300)
                                Raise(d, "Button1_Click")
                                second = Rows(d)
