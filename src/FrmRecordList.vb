@@ -134,7 +134,9 @@ Public Class FrmRecordList
 
         rst.Close()
         ' Clearing the six placeholder columns added in Load lets the bound DataTable columns take
-        ' their place.
+        ' their place. Mono drops a row of the new binding while the current cell sits on the new
+        ' row, so the current cell is cleared first.
+        DataGridView2.CurrentCell = Nothing
         DataGridView2.Columns.Clear()
 
         sqlcom = New OleDb.OleDbCommand
@@ -565,8 +567,12 @@ l0:
             End If
 
             conn.Execute(Mystr)
-            ' The remaining rows keep their old numbers in column 0.
-            MyDataGridView.Rows.RemoveAt(mySelRow0)
+            ' The remaining rows keep their old numbers in column 0. Mono's RemoveAt leaves a bound
+            ' row's data in the table, so the bound row itself is deleted, with no current cell
+            ' for Mono to move onto the new row.
+            Dim delRow As Object = MyDataGridView.Rows(mySelRow0).DataBoundItem
+            MyDataGridView.CurrentCell = Nothing
+            delRow.Delete()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")

@@ -198,8 +198,10 @@ Partial Public Class FrmXCjgCx
                 End If
         End Select
 cont:
-        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first,
+        ' and it drops a row of the new binding while the current cell sits on the new row.
         DataGridView2.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+        DataGridView2.CurrentCell = Nothing
         ' Clearing the columns first stops widths, read-only flags and headers from a previous
         ' result being carried onto the new binding.
         DataGridView2.Columns.Clear()

@@ -184,8 +184,10 @@ Partial Public Class FrmXCjgCx
         End If
 
         rs.Close()
-        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
+        ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first,
+        ' and it drops a row of the new binding while the current cell sits on the new row.
         DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+        DataGridView1.CurrentCell = Nothing
         ' Columns are cleared so the grid rebuilds its columns from each new result.
         DataGridView1.Columns.Clear()
 

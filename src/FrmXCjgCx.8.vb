@@ -204,8 +204,11 @@ Partial Public Class FrmXCjgCx
             cmd.Parameters.Append(cmd.CreateParameter("PatrolTime", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , .Rows(mySelRow0).Cells(4).Value))
             cmd.Execute()
             ' The grid row is removed only after Execute returns. If the command throws, the row
-            ' stays on screen.
-            .Rows.RemoveAt(mySelRow0)
+            ' stays on screen. Mono's RemoveAt leaves a bound row's data in the table, so the
+            ' bound row itself is deleted, with no current cell for Mono to move onto the new row.
+            Dim delRow As Object = .Rows(mySelRow0).DataBoundItem
+            .CurrentCell = Nothing
+            delRow.Delete()
         End With
     End Sub
     Private Sub DataGridView1_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged

@@ -53,7 +53,7 @@ Module TestSupport
         Return main
     End Function
 
-    ''' <summary>Runs action; each modal form it opens is handed once to answer, which fills or closes it.</summary>
+    ''' <summary>Runs action; each modal form seen meanwhile is handed once to answer, which fills or closes it, and disposed at the end.</summary>
     Sub WithModal(action As Action, answer As Action(Of Form))
         Dim seen As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
