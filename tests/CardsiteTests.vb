@@ -259,15 +259,7 @@ Public Class CardsiteTests
         If IO.File.Exists(file) Then IO.File.Delete(file)
         WithModal(Sub() f.ToolStripButton16.PerformClick(),
                   Sub(d)
-                      Dim dialog = d.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance) _
-                                    .Select(Function(x) x.GetValue(d)).OfType(Of FileDialog).FirstOrDefault()
-                      If dialog Is Nothing Then
-                          d.Close()
-                      Else
-                          Dim field = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                          DirectCast(field("fileNameComboBox"), ComboBox).Text = file
-                          DirectCast(field("openSaveButton"), Button).PerformClick()
-                      End If
+                      If Not ChooseFile(d, file) Then d.Close()
                   End Sub)
         Assert.Contains("仓库", IO.File.ReadAllText(file))
         Assert.DoesNotContain("车间", IO.File.ReadAllText(file))

@@ -71,11 +71,8 @@ Public Class PlanTests
 
     ''' <summary>Answers an InputBox with text, a message box with OK, a save dialog with file.</summary>
     Private Shared Sub Answer(d As Form, Optional text As String = Nothing, Optional file As String = Nothing)
-        Dim dialog = d.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Select(Function(x) x.GetValue(d)).OfType(Of FileDialog).FirstOrDefault()
-        If dialog IsNot Nothing Then
-            Dim field = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-            DirectCast(field("fileNameComboBox"), ComboBox).Text = file
-            DirectCast(field("openSaveButton"), Button).PerformClick()
+        If ChooseFile(d, file) Then
+            Return
         ElseIf text IsNot Nothing AndAlso d.Controls.OfType(Of TextBox).Any() Then
             d.Controls.OfType(Of TextBox).First().Text = text
             d.DialogResult = DialogResult.OK

@@ -61,18 +61,6 @@ Public Class PmanDeviceTests
         Return texts
     End Function
 
-    ''' <summary>Types a path into Mono's file dialog and presses its accept button.</summary>
-    Private Shared Sub ChooseFile(f As Form, file As String)
-        Dim all As New List(Of Control)
-        Dim walk As Action(Of Control) = Sub(c)
-                                             all.Add(c)
-                                             For Each k As Control In c.Controls : walk(k) : Next
-                                         End Sub
-        walk(f)
-        all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-        all.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.None AndAlso (b.Text.Contains("Save") OrElse b.Text.Contains("Open"))).PerformClick()
-    End Sub
-
     Private Shared Function Column(grid As DataGridView, i As Integer) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(i).Value)).ToArray()
     End Function

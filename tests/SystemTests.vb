@@ -199,14 +199,9 @@ Public Class SystemTests
         Dim msgs As New List(Of String)
         WithModal(Sub() f.BtnAccessSelect.PerformClick(),
                   Sub(d)
-                      Dim dialog = d.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Select(Function(x) x.GetValue(d)).OfType(Of FileDialog).FirstOrDefault()
-                      If dialog Is Nothing Then
+                      If Not ChooseFile(d, file) Then
                           msgs.Add(MessageText(d))
                           d.DialogResult = DialogResult.OK
-                      Else
-                          Dim field = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                          DirectCast(field("fileNameComboBox"), ComboBox).Text = file
-                          DirectCast(field("openSaveButton"), Button).PerformClick()
                       End If
                   End Sub)
         Return msgs

@@ -92,6 +92,16 @@ Module TestSupport
         Return If(fld Is Nothing, f.Text, CStr(fld.GetValue(f)))
     End Function
 
+    ''' <summary>Answers Mono's open or save file dialog d with file; False when d is no file dialog.</summary>
+    Function ChooseFile(d As Form, file As String) As Boolean
+        Dim dialog = d.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Select(Function(x) x.GetValue(d)).OfType(Of FileDialog).FirstOrDefault()
+        If dialog Is Nothing Then Return False
+        Dim field = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+        DirectCast(field("fileNameComboBox"), ComboBox).Text = file
+        DirectCast(field("openSaveButton"), Button).PerformClick()
+        Return True
+    End Function
+
     ''' <summary>A string of the program's resources, as its forms read them.</summary>
     Function Res(baseName As String, key As String) As String
         Return New Resources.ResourceManager(baseName, GetType(FrmMain).Assembly).GetString(key)

@@ -147,19 +147,6 @@ Public Class WandTests
         Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=3")))
     End Sub
 
-    ''' <summary>Types a path into Mono's file dialog and presses its open button.</summary>
-    Private Shared Sub ChooseFile(f As Form, file As String)
-        Dim all = New List(Of Control)
-        Dim walk As Action(Of Control) = Sub(c)
-                                             all.Add(c)
-                                             For Each k As Control In c.Controls : walk(k) : Next
-                                         End Sub
-        walk(f)
-        Dim name = all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-        name.Text = file
-        all.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.None AndAlso b.Text.Contains("Open")).PerformClick()
-    End Sub
-
     <Fact>
     Sub J17_PrintAndGridTools()
         StartMain()
