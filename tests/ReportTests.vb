@@ -126,6 +126,27 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Sub SummaryReportExportsItsCurrentTabToExcel()
+        Seed()
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), "quadano-summary.xls")
+        If IO.File.Exists(xls) Then IO.File.Delete(xls)
+        Dim m = StartMain()
+        WithModal(Sub() m.ToolStripButton5.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmSummaryreport Then Return
+                      Dim f = DirectCast(d, FrmSummaryreport)
+                      f.DTPStime.Value = Today.AddDays(-7)
+                      f.ToolStripButton1.PerformClick()
+                      ' The nested answer saves, closes the message and, when done, disposes f too.
+                      WithModal(Sub() f.ToolStripButton2.PerformClick(),
+                                Sub(x)
+                                    If Not ChooseFile(x, xls) AndAlso x IsNot f Then x.Close()
+                                End Sub)
+                  End Sub)
+        Assert.Contains(">16<", IO.File.ReadAllText(xls))
+    End Sub
+
+    <Fact>
     Sub RecordListPrintsTheRecords()
         Seed()
         Dim shown As Shown = Nothing, titles As String() = Nothing
