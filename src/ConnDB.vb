@@ -150,6 +150,21 @@ Exit_P:
         Chan = Chan
     End Function
 
+    ''' <summary>Runs one statement with its values bound to the ? marks in order.</summary>
+    Public Sub RunSql(ByVal sql As String, ByVal ParamArray values() As Object)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = conn
+        cmd.CommandText = sql
+        For Each v As Object In values
+            If TypeOf v Is Integer Then
+                cmd.Parameters.Append(cmd.CreateParameter("p", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, v))
+            Else
+                cmd.Parameters.Append(cmd.CreateParameter("p", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(v)), v))
+            End If
+        Next
+        cmd.Execute()
+    End Sub
+
     Public Function GetConfigInfo(ByVal aSection As String, ByVal aKey As String, ByVal aValue As String, ByVal aFileName As String) As String
         If aSection = "" Then Return ""
         If aFileName = "" Then Return ""

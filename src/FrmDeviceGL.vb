@@ -57,21 +57,6 @@ Public Class FrmDeviceGL
         rs.Close()
     End Sub
 
-    ''' <summary>Runs one statement with its values bound to the ? marks in order.</summary>
-    Private Sub RunSql(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = conn
-        cmd.CommandText = sql
-        For Each v As Object In values
-            If TypeOf v Is Integer Then
-                cmd.Parameters.Append(cmd.CreateParameter("p", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, v))
-            Else
-                cmd.Parameters.Append(cmd.CreateParameter("p", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Len(v)), v))
-            End If
-        Next
-        cmd.Execute()
-    End Sub
-
     ''' <summary>
     ''' True when name, a whole number and a route are given and no other wand (id other than
     ''' exceptId) has that number; a download finds a wand by its number alone.

@@ -70,21 +70,6 @@ Public Class FrmPmanSet
         mySelRow = 0
     End Sub
 
-    ''' <summary>Runs one statement with its values bound to the ? marks in order.</summary>
-    Private Sub RunSql(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = conn
-        cmd.CommandText = sql
-        For Each v As Object In values
-            If TypeOf v Is Integer Then
-                cmd.Parameters.Append(cmd.CreateParameter("p", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, v))
-            Else
-                cmd.Parameters.Append(cmd.CreateParameter("p", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Len(v)), v))
-            End If
-        Next
-        cmd.Execute()
-    End Sub
-
     Private Function InputOK() As Boolean
         If Trim(TxtCardName.Text) = "" Or Trim(TxtCardNumber.Text) = "" Then
             MsgBox(rm.getstring("str9"), 48, rm.getstring("str24"))

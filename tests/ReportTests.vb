@@ -38,15 +38,6 @@ Public Class ReportTests
         Return result
     End Function
 
-    Private Shared Sub Exec(sql As String, ParamArray values As Object())
-        Dim cmd As New ADODB.Command With {.ActiveConnection = ConnDB.conn, .CommandText = sql}
-        For Each v In values
-            Dim t = If(TypeOf v Is Date, ADODB.DataTypeEnum.adDate, If(TypeOf v Is String, ADODB.DataTypeEnum.adVarWChar, ADODB.DataTypeEnum.adInteger))
-            cmd.Parameters.Append(cmd.CreateParameter("", t, ADODB.ParameterDirectionEnum.adParamInput, 0, v))
-        Next
-        cmd.Execute()
-    End Sub
-
     ''' <summary>The default route with checkpoints 门口 and 后院, staff 张三 with a daily plan
     ''' 08:00-09:00 and wand 1; 张三 read 门口 at 08:30 yesterday.</summary>
     Private Shared Sub Seed()

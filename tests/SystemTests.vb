@@ -43,15 +43,6 @@ Public Class SystemTests
         Return texts
     End Function
 
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Dim cmd As New ADODB.Command With {.ActiveConnection = ConnDB.conn, .CommandText = sql}
-        For Each v In values
-            Dim t = If(TypeOf v Is Date, ADODB.DataTypeEnum.adDate, If(TypeOf v Is String, ADODB.DataTypeEnum.adVarWChar, ADODB.DataTypeEnum.adInteger))
-            cmd.Parameters.Append(cmd.CreateParameter("", t, ADODB.ParameterDirectionEnum.adParamInput, 0, v))
-        Next
-        cmd.Execute()
-    End Sub
-
     Private Shared Sub NewRead(at As Date)
         Exec("insert into PatrolTime (PatrolTime,AddCardId,Pmanid,AddCardNum,PmanName,MachineNumber,Routeid) values (?,0,0,'0001','Wang',1,0)", at)
     End Sub

@@ -147,6 +147,16 @@ Module TestSupport
         Return IO.File.ReadAllLines(WandState).Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).ToList()
     End Function
 
+    ''' <summary>Runs one statement of test data with its values (dates, texts, numbers) bound to the ? marks.</summary>
+    Sub Exec(sql As String, ParamArray values As Object())
+        Dim cmd As New ADODB.Command With {.ActiveConnection = ConnDB.conn, .CommandText = sql}
+        For Each v In values
+            Dim t = If(TypeOf v Is Date, ADODB.DataTypeEnum.adDate, If(TypeOf v Is String, ADODB.DataTypeEnum.adVarWChar, ADODB.DataTypeEnum.adInteger))
+            cmd.Parameters.Append(cmd.CreateParameter("", t, ADODB.ParameterDirectionEnum.adParamInput, 0, v))
+        Next
+        cmd.Execute()
+    End Sub
+
     ''' <summary>One value of the database, through the program's own connection.</summary>
     Function Scalar(sql As String) As Object
         Dim rs As New ADODB.Recordset
