@@ -18,7 +18,7 @@ Public Class FrmDropRecord
     End Sub
 
     ''' <summary>
-    ''' Lists the drop/impact records of DropInfo from the start day 00:00:00 up to the end of the
+    ''' Lists the drop/impact records of the drop table from the start day 00:00:00 up to the end of the
     ''' end day, oldest first, with the wand name from MachineInfo.
     ''' </summary>
     Public Sub LoadDropRecords()
@@ -26,8 +26,10 @@ Public Class FrmDropRecord
         Dim rs As New ADODB.Recordset
         Dim i As Integer
         cmd.ActiveConnection = conn
-        cmd.CommandText = "select DropInfo.DropTime, DropInfo.machinenumber, MachineInfo.MachineName from DropInfo left join MachineInfo on DropInfo.machinenumber = MachineInfo.MachineNumber" &
-            " where DropInfo.DropTime >= ? and DropInfo.DropTime < ? order by DropInfo.DropTime"
+        ' The SQL Server schema (FrmDbSet) holds the drop table as DropInfo1 only.
+        Dim t As String = IIf(ConnDB.MySql = "SQL", "DropInfo1", "DropInfo")
+        cmd.CommandText = "select " & t & ".DropTime, " & t & ".machinenumber, MachineInfo.MachineName from " & t & " left join MachineInfo on " & t & ".machinenumber = MachineInfo.MachineNumber" &
+            " where " & t & ".DropTime >= ? and " & t & ".DropTime < ? order by " & t & ".DropTime"
         cmd.Parameters.Append(cmd.CreateParameter("Stime", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , DTPStime.Value.Date))
         cmd.Parameters.Append(cmd.CreateParameter("Etime", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, , DTPEtime.Value.Date.AddDays(1)))
         rs.Open(cmd, Type.Missing, 1, 1)

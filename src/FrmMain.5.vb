@@ -35,7 +35,6 @@ Partial Public Class FrmMain
         For Each frm In Me.MdiChildren
             frm.Close()
         Next
-        Me.Dispose(True)
         Me.Close()
     End Sub
 

@@ -112,6 +112,7 @@ Partial Public Class FrmMain
         Try
             Dim sf As String = ConnDB.GetConfigInfo("system", "BackgroundImageFilePath", myfile, "myconfig.xml")
             If sf <> "" Then
+                Me.BackgroundImage = Image.FromFile(sf)
             End If
         Catch ex As Exception
 

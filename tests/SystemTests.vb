@@ -89,6 +89,9 @@ Public Class SystemTests
 
     <Fact>
     Sub J8_SettingsAreSavedAndReadBack()
+        Using b As New Bitmap(3, 2)
+            b.Save("/tmp/bg.bmp", Imaging.ImageFormat.Bmp)
+        End Using
         Dim main = StartMain()
         Dim f = Open(Of FrmSysTemset)(main.系统设置ToolStripMenuItem)
         f.txtGuestLtd.Text = "ACME"
@@ -100,6 +103,9 @@ Public Class SystemTests
         f = Open(Of FrmSysTemset)(main.系统设置ToolStripMenuItem)
         Assert.Equal({"ACME", "3", "/tmp/bg.bmp", "/tmp/rec"}, {f.txtGuestLtd.Text, f.cmbDay.Text, f.txtBmpFilePath.Text, f.txtSaveFilePath.Text})
         f.Close()
+        ' the next start shows the chosen picture behind the main window
+        main = StartMain()
+        Assert.Equal(New Size(3, 2), main.BackgroundImage.Size)
         main.Dispose()
     End Sub
 
@@ -152,6 +158,16 @@ Public Class SystemTests
         Dim msgs = Answered(Sub() main.Close())
         Assert.Equal(If(due, 1, 0), Backups().Length)
         Assert.Equal(If(due, 1, 0), msgs.Count)
+        Assert.Equal(0, ConnDB.conn.State)
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Sub J2_ExitMenuBacksUpWhenDueAndDisconnects()
+        ConnDB.WriteConfigInfo("system", "Backuptime", Now.AddDays(-10).ToString, "myconfig.xml")
+        Dim main = StartMain()
+        Answered(Sub() main.退出本系统ToolStripMenuItem.PerformClick())
+        Assert.Single(Backups())
         Assert.Equal(0, ConnDB.conn.State)
         main.Dispose()
     End Sub
@@ -271,6 +287,17 @@ Public Class SystemTests
         Dim users = Open(Of FrmUserGL)(main.登陆用户设置ToolStripMenuItem)
         Assert.Equal("Admin", users.DataGridView1.Rows(0).Cells(1).Value)
         users.Close()
+        ' drop records: the SQL Server schema holds them in DropInfo1
+        Exec("insert into DropInfo1 (DropTime,machinenumber) values (?,1)", Today.AddHours(9))
+        Dim drops As Integer = -1
+        WithModal(Sub() main.跌落撞击查询ToolStripMenuItem1.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmDropRecord Then Return
+                      DirectCast(d, FrmDropRecord).btnQuery.PerformClick()
+                      drops = DirectCast(d, FrmDropRecord).DataGridView1.Rows.Count
+                      d.Close()
+                  End Sub)
+        Assert.Equal(1, drops)
         ' back to Access
         f = DbSet(main)
         PickAccessFile(f, IO.Path.Combine(Bin, "data", "Mydata.mdb"))
