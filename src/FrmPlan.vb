@@ -7,6 +7,8 @@ Public Class FrmPlan
 
     Dim rm = New ResourceManager("quadano.FrmPlan", System.Reflection.Assembly.GetExecutingAssembly())
     Private mySelRow As Integer, mySelCol As Integer, mySelRow0 As Integer, mySelCol0 As Integer
+    ' The table tab 0's grid was read from (loadPlan_D): "plan" or "sequencePlan".
+    Private Planfor As String
     Public EditCell As DataGridViewTextBoxEditingControl
 
     Sub New()
@@ -210,7 +212,6 @@ err:
         Dim sql As String
         Dim i As Int32
         Dim j As Int32
-        Dim Planfor As String
         Dim qqqNextday As String '加次日
         Dim forTypeNum As Integer
         Dim stime As String
@@ -565,7 +566,7 @@ lineA:
                     DataGridView1.Rows(mySelRow0).Cells(3).Value = (e.ClickedItem.Text)
                     id = DataGridView1.Rows(mySelRow0).Cells(6).Value
                     L0 = e.ClickedItem.Tag
-                    planid = "update [plan] set  [plan].pmanid= " + L0 + "  where   [plan].id=" & CStr(id) + ""
+                    planid = "update [" & Planfor & "] set  [" & Planfor & "].pmanid= " + L0 + "  where   [" & Planfor & "].id=" & CStr(id) + ""
                     conn.Execute(planid)
                 End If
             Case 1
@@ -592,14 +593,14 @@ lineA:
         Select Case TabControl1.SelectedIndex
             Case 0
                 If mySelRow0 = 0 Then Exit Sub
-                i = " delete  from [plan] where id=" & DataGridView1.Rows(mySelRow0).Cells(6).Value
+                i = " delete  from [" & Planfor & "] where id=" & DataGridView1.Rows(mySelRow0).Cells(6).Value
                 conn.Execute(i)
                 DataGridView1.Rows.RemoveAt(mySelRow0)
             Case 1
                 If mySelRow = 0 Then Exit Sub
                 i = " delete  from [plan] where id=" & DataGridView2.Rows(mySelRow).Cells(6).Value
                 conn.Execute(i)
-                DataGridView2.Rows.RemoveAt(mySelRow)
+                CType(DataGridView2.Rows(mySelRow).DataBoundItem, DataRowView).Delete()
         End Select
 
     End Sub
@@ -617,7 +618,7 @@ lineA:
                 ' indexes unchanged. Only the rows now in the grid are deleted, which on the
                 ' weekly tab means only the shown weekday.
                 For i = DataGridView1.Rows.Count - 1 To 0 Step -1
-                    j = " delete  from [plan] where id=" & DataGridView1.Rows(i).Cells(6).Value
+                    j = " delete  from [" & Planfor & "] where id=" & DataGridView1.Rows(i).Cells(6).Value
                     conn.Execute(j)
                     DataGridView1.Rows.RemoveAt(i)
                 Next i
@@ -626,7 +627,7 @@ lineA:
                 For i = DataGridView2.Rows.Count - 1 To 0 Step -1
                     j = " delete  from [plan] where id=" & DataGridView2.Rows(i).Cells(6).Value
                     conn.Execute(j)
-                    DataGridView2.Rows.RemoveAt(i)
+                    CType(DataGridView2.Rows(i).DataBoundItem, DataRowView).Delete()
                 Next i
         End Select
 
@@ -659,15 +660,15 @@ lineA:
                     Exit Sub
                 End If
                 fieldname = "Stime" '开始时间
-                sql = "update [plan] set " & fieldname & "='" & Replace(shiyanxi, "'", "''") & "' where id=" & id
+                sql = "update [" & Planfor & "] set " & fieldname & "='" & Replace(shiyanxi, "'", "''") & "' where id=" & id
                 conn.Execute(sql)
             Case 2 '结束时间
                 If Len(shiyanxi) <> 5 Then
-                    MessageBox.Show(rm.getstring("str21"), rm.getstring("str21"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(rm.getstring("str29"), rm.getstring("str21"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
                 fieldname = "Etime" '结束时间
-                sql = "update [plan] set " & fieldname & "='" & Replace(shiyanxi, "'", "''") & "' where id=" & id
+                sql = "update [" & Planfor & "] set " & fieldname & "='" & Replace(shiyanxi, "'", "''") & "' where id=" & id
                 conn.Execute(sql)
             Case 3 '负责人
 

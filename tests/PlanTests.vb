@@ -148,6 +148,7 @@ Public Class PlanTests
         NewPlan(daily, 1, "23:00", "01:00", nextDay:=1)
         NewPlan(weekly, 1, "07:00", "07:30", "W", 2)
         NewPlan(weekly, 1, "19:00", "19:30", "W", 4)
+        NewPlan(weekly, 1, "21:00", "21:30", "W", 4)
 
         Dim f = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
         f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(1)
@@ -161,6 +162,9 @@ Public Class PlanTests
         Handle(f, "DataGridView1_CellEndEdit", New DataGridViewCellEventArgs(1, 1))
         Dim id1 = CInt(g.Rows(1).Cells(6).Value)
         Assert.Equal("10:30", Format(Values("select stime from [plan] where id=?", id1).Single(), "HH:mm"))
+        g.CurrentCell = g.Rows(1).Cells(2)
+        g.Rows(1).Cells(2).Value = "11"
+        Assert.Equal({Res("quadano.FrmPlan", "str29")}, MessagesOf(Sub() Handle(f, "DataGridView1_CellEndEdit", New DataGridViewCellEventArgs(2, 1))))
 
         g.CurrentCell = g.Rows(1).Cells(3)
         Dim item = f.ctmsPman.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Li")
@@ -188,12 +192,42 @@ Public Class PlanTests
         Assert.Equal(1, f.TabControl1.SelectedIndex)
         Assert.Equal({"1"}, Column(f.DataGridView2, 0))
         f.btnweek3.PerformClick()
-        Assert.Equal({"19:00"}, Column(f.DataGridView2, 1))
+        Assert.Equal({"19:00", "21:00"}, Column(f.DataGridView2, 1))
         f.btnAll.PerformClick()
-        Assert.Equal({"1", "3"}, Column(f.DataGridView2, 0))
+        Assert.Equal({"1", "3", "3"}, Column(f.DataGridView2, 0))
+        f.DataGridView2.CurrentCell = f.DataGridView2.Rows(1).Cells(0)
+        WithModal(Sub() f.ToolStripButton3.PerformClick(), Sub(d) Answer(d))
+        Assert.Equal({"07:00", "21:00"}, Column(f.DataGridView2, 1))
+        Assert.Equal(2, CInt(Scalar("select count(*) from [plan] where routeid=" & weekly)))
         WithModal(Sub() f.ToolStripButton4.PerformClick(), Sub(d) Answer(d))
         Assert.Equal(0, CInt(Scalar("select count(*) from [plan] where routeid=" & weekly)))
         Assert.Equal(2, CInt(Scalar("select count(*) from [plan] where routeid=" & daily)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub J28_SequenceViewWritesSequencePlansOnly()
+        FreshDatabase()
+        Dim route = NewRoute("East")
+        Dim li = NewStaff("0P01", "Li")
+        For Each t In {"08:00", "10:00", "12:00"}
+            NewPlan(route, 1, t, t)
+            Exec("insert into sequencePlan (Stime,PmanId,RouteId,ForType,ForTypeNum,NextDay) values (?,1,?,'D',0,0)", TimeOfDay(t), route)
+        Next
+        Dim sequence = Function() Values("select pmanid from sequencePlan order by id").Select(Function(v) CInt(v)).ToArray()
+        Dim f = Open(Of FrmPlan)(Function(m) m.tsBtnPlanGL)
+        f.TreeViewRoute.SelectedNode = f.TreeViewRoute.Nodes(1)
+        f.ChkShunxu.Checked = True
+        Dim g = f.DataGridView1
+        g.CurrentCell = g.Rows(1).Cells(3)
+        Handle(f, "ctmsPman_ItemClicked", New ToolStripItemClickedEventArgs(f.ctmsPman.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Li")))
+        Assert.Equal({1, li, 1}, sequence())
+        g.CurrentCell = g.Rows(2).Cells(0)
+        WithModal(Sub() f.ToolStripButton3.PerformClick(), Sub(d) Answer(d))
+        Assert.Equal({1, li}, sequence())
+        WithModal(Sub() f.ToolStripButton4.PerformClick(), Sub(d) Answer(d))
+        Assert.Empty(sequence())
+        Assert.Equal({1, 1, 1}, Values("select pmanid from [plan] order by id").Select(Function(v) CInt(v)))
         f.Close()
     End Sub
 
