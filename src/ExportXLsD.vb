@@ -35,8 +35,8 @@ Module ExportXLsD
             ' VB array bounds are upper indexes, so this is Rows.Count by Columns.Count, the same
             ' size as the Resize target below.
             Dim daSet(x.Rows.Count - 1, x.Columns.Count - 1) As Object
-            ' The last grid row is never copied; its row in daSet stays empty.
-            For ir = 1 To x.Rows.Count - 1
+            ' The grid's new-row line, where it has one, is not copied; its row in daSet stays empty.
+            For ir = 1 To x.Rows.Count - IIf(x.AllowUserToAddRows, 1, 0)
                 For ic = 1 To x.Columns.Count
                     ' A cell holding Nothing throws on GetType, which ends the export in the error
                     ' box.
@@ -50,8 +50,8 @@ Module ExportXLsD
             Next
 
             With xlbok.Worksheets(1)
-                ' After the loops ir = Rows.Count and ic = Columns.Count + 1. For example, 10 rows
-                ' and 5 columns give A1:E12.
+                ' After the loops ir = copied rows + 1 and ic = Columns.Count + 1. For example, 9
+                ' copied rows and 5 columns give A1:E12.
                 Dim _ranged As Object = .Range(.Cells(1, 1), .Cells(ir + 2, ic - 1))
                 _ranged.Borders.LineStyle = 1
                 Dim _rangeh As Object = .Range(.Cells(1, 1), .Cells(ir + 2, ic - 1))

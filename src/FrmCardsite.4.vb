@@ -152,7 +152,7 @@ Partial Public Class FrmCardsite
 
     '搜索地点  1
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-        Dim d, strSql, strSqlDb As String
+        Dim d, strSql, strSqlDb, strtxb As String
         Dim mySqlRout As DataTable
         Dim adp As OleDbDataAdapter
         Dim cmd As OleDbCommand
@@ -179,16 +179,22 @@ Partial Public Class FrmCardsite
                                & "cardname as [" & rm.getstring("str17") & "],CardNum as [" & rm.getstring("str18") & "],(CASE  WHEN grid>0 THEN '" & rm.getstring("str19") & "' " _
                                     & " when grid=0 then '" & rm.getstring("str20") & "' END) [" & rm.getstring("str21") & "] ,cardaddms as [" & rm.getstring("str22") & "],cardid " _
                                   & "FROM cardinfo  as t1  " & strSql & "  order by cardID"
+            strtxb = " SELECT  (Select count(cardid) from cardinfo AS T2 where T2.cardid<= T1.cardid) as [sn]," _
+                             & "cardname as [cname],CardNum as [cNum],(CASE  WHEN grid>0 THEN '已用' " _
+                             & " when grid=0 then '空闲' END) [yn] ,cardaddms as [bz],cardid FROM cardinfo  as t1   " _
+                             & " " & strSql & "  order by cardID"
         Else
             strSqlDb = "SELECT (Select count(cardid) from cardinfo AS T2 where T2.cardid<= T1.cardid   ) as [" _
                            & rm.getstring("str16") & "], cardname as [" & rm.getstring("str17") & "] ,CardNum  as [" & rm.getstring("str18") & "]," _
                            & "iif(grid>0,'" & rm.getstring("str19") & "'  ,iif(grid=0,'" & rm.getstring("str20") & "' ))  as [" & rm.getstring("str21") & "],cardaddms as [" & rm.getstring("str22") & "],cardid " _
                             & "FROM cardinfo as t1 " & strSql & "  order by cardID"
+            strtxb = "SELECT (Select count(cardid) from cardinfo AS T2 where T2.cardid<= T1.cardid   ) as [sn], cardname as [cname] ,CardNum  as [CNum]," & _
+                     "iif(grid>0,'已用'  ,iif(grid=0,'空闲' ))  as [yn],cardaddms as [bz],cardid " & _
+                     "FROM cardinfo as t1   " & strSql & "  order by cardID"
         End If
         cmd.CommandText = strSqlDb
         cmd.Connection = conn1
-        ' Unlike loadRouteAdd, the text box here gets the query that actually ran.
-        TextBox1.Text = strSqlDb
+        TextBox1.Text = strtxb
         adp = New OleDbDataAdapter(cmd)
         mySqlRout = New DataTable
         adp.Fill(mySqlRout)

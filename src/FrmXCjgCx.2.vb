@@ -215,11 +215,12 @@ Partial Public Class FrmXCjgCx
 
         Dim Nnpmaninfo As Long
         Dim Qloadpmaninfo As Long
-        Allnbase = 0
         Qloadpmaninfo = 0
-        Nnpmaninfo = 0
         For i = 0 To TreeViewRoute.Nodes.Item(0).Nodes.Count - 1
             If TreeViewRoute.Nodes.Item(0).Nodes(i).Checked Then
+                ' each checkpoint's counts start from 0
+                Allnbase = 0
+                Nnpmaninfo = 0
                 path = TreeViewRoute.Nodes.Item(0).Nodes(i).Tag
                 sql = "select addname from linshi1 where AddCardNum='" & Replace(path, "'", "''") & "'"
                 strTest.Open(sql, conn, 1, 1)

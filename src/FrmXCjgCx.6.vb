@@ -94,7 +94,7 @@ Partial Public Class FrmXCjgCx
 
                 Exit Sub
             Else
-                temp = " and PatrolTime.Pmanid=pmaninfo.cardid and pmaninfo.cardname= '" & Replace(ComboPman.Text, "'", "''") & "'"
+                temp = " and PatrolTime.PmanName= '" & Replace(ComboPman.Text, "'", "''") & "'"
             End If
 
         ElseIf Chkhege.Checked = True And ChkAddress.Checked = True And ChkPman.Checked = False Then
@@ -105,7 +105,7 @@ Partial Public Class FrmXCjgCx
 
                 Exit Sub
             Else
-                temp = " and PatrolTime.StatusNameId=1 and PatrolTime.Pmanid=pmaninfo.cardid and pmaninfo.cardname= '" & Replace(ComboPman.Text, "'", "''") & "'"
+                temp = " and PatrolTime.StatusNameId=1 and PatrolTime.PmanName= '" & Replace(ComboPman.Text, "'", "''") & "'"
             End If
 
         ElseIf Chkhege.Checked = True And ChkAddress.Checked = True And ChkPman.Checked = True Then
@@ -114,7 +114,7 @@ Partial Public Class FrmXCjgCx
 
                 Exit Sub
             Else
-                temp = " and (PatrolTime.StatusNameId=1 or  PatrolTime.StatusNameId=2) and PatrolTime.Pmanid=pmaninfo.cardid and pmaninfo.cardname= '" & Replace(ComboPman.Text, "'", "''") & "'"
+                temp = " and (PatrolTime.StatusNameId=1 or  PatrolTime.StatusNameId=2) and PatrolTime.PmanName= '" & Replace(ComboPman.Text, "'", "''") & "'"
             End If
 
         ElseIf Chkhege.Checked = False And ChkAddress.Checked = True And ChkPman.Checked = True Then
@@ -123,7 +123,7 @@ Partial Public Class FrmXCjgCx
 
                 Exit Sub
             Else
-                temp = " and  PatrolTime.StatusNameId=2 and PatrolTime.Pmanid=pmaninfo.cardid and pmaninfo.cardname= '" & Replace(ComboPman.Text, "'", "''") & "'"
+                temp = " and  PatrolTime.StatusNameId=2 and PatrolTime.PmanName= '" & Replace(ComboPman.Text, "'", "''") & "'"
             End If
 
         End If

@@ -263,6 +263,16 @@ Public Class CardsiteTests
                   End Sub)
         Assert.Contains("仓库", IO.File.ReadAllText(file))
         Assert.DoesNotContain("车间", IO.File.ReadAllText(file))
+        ' after a search the preview shows the cards found
+        f.ToolStripTextBox1.Text = "车间"
+        f.ToolStripButton2.PerformClick()
+        WithModal(Sub() f.tbtnPrint.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmReport_Cardinfo Then Return
+                      shown = DirectCast(DirectCast(d, FrmReport_Cardinfo).ReportViewer1.LocalReport.DataSources(0).Value, DataTable)
+                      d.Close()
+                  End Sub)
+        Assert.Equal({"车间"}, shown.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cname"))).ToArray())
     End Sub
 
     <Fact>

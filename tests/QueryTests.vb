@@ -87,6 +87,14 @@ Public Class QueryTests
             Assert.Equal(f.TabControl1.TabPages(0).Text & "[" & f.CmbRoute.Text & "]", cells(2, 0).Value)
             Assert.Equal(Stamp(Today.AddDays(-1).AddHours(8)), cells(4, 3).Value)
             xl.Close()
+            Assert.True(f.Button1.Visible)
+
+            ' a person's records, by the name stored with each read
+            NewRead(Today.AddHours(10), person:="李四")
+            f.ComboPman.SelectedIndex = f.ComboPman.FindStringExact("李四")
+            Assert.Empty(MessagesOf(Sub() f.ChkPman.Checked = True))
+            Assert.Empty(MessagesOf(Sub() f.Button5.PerformClick()))
+            Assert.Equal({Stamp(Today.AddHours(10))}, Column(f.DataGridView1, 4))
         Finally
             f.Close()
         End Try
@@ -96,6 +104,10 @@ Public Class QueryTests
     Sub J31_PlanTabsHoldEveryPlannedVisitOfTheRange()
         Seed()
         NewRead(Today.AddDays(-1).AddHours(8.5))
+        ' 后院 is read in every window of the range: none missed
+        For i = -7 To 0
+            NewRead(Today.AddDays(i).AddHours(8.7), "00A2")
+        Next
         ' The wizard panel's button (hidden when another test hid the panel).
         Dim f = OpenQuery(Sub(m) Raise(m, "Button2_Click"))
         Try
@@ -105,13 +117,20 @@ Public Class QueryTests
             ' Hbcel_W shows a day's window once, on its first checkpoint's row.
             Assert.Equal(16, Column(f.DataGridView2, 4).Length)
             Assert.Equal(Enumerable.Range(-7, 8).Select(Function(i) Format(Today.AddDays(i), "yyyy-MM-dd 08:00")), Column(f.DataGridView2, 1).Where(Function(t) t <> ""))
-            Assert.Equal(1, Column(f.DataGridView2, 5).Count(Function(t) t <> ""))
+            Assert.Equal(9, Column(f.DataGridView2, 5).Count(Function(t) t <> ""))
 
             f.TabControl1.SelectedIndex = 2
             Assert.Empty(MessagesOf(Sub() f.Button5.PerformClick()))
-            Assert.Equal({"16", "1", "15"}, Rows(f.DataGridView5).Single().Split(" "c).Skip(1))
-            Assert.Equal({"默认线路 张三 16 1 15"}, Rows(f.DataGridView6).Take(1))
-            Assert.Equal({"默认线路 门口 8 1 7", "默认线路 后院 8 0 8"}, Rows(f.DataGridView7))
+            Assert.Equal({"16", "9", "7"}, Rows(f.DataGridView5).Single().Split(" "c).Skip(1))
+            Assert.Equal({"默认线路 张三 16 9 7"}, Rows(f.DataGridView6).Take(1))
+            Assert.Equal({"默认线路 门口 8 1 7", "默认线路 后院 8 8 0"}, Rows(f.DataGridView7))
+            ' the export holds every row of the tab's grid
+            f.btnExportExcel.PerformClick()
+            Dim xl = Application.OpenForms.Cast(Of Form).Last(Function(w) w.Text.StartsWith("Excel"))
+            Dim cells = DirectCast(xl.Controls("Cells"), DataGridView)
+            Dim last = f.DataGridView6.Rows.Count - 1
+            Assert.Equal(f.DataGridView6.Rows(last).Cells(1).Value, cells(1, 3 + last).Value)
+            xl.Close()
         Finally
             f.Close()
         End Try
@@ -169,7 +188,7 @@ Public Class QueryTests
         Seed()
         NewRead(Today.AddDays(-1).AddHours(8.5))
         NewRead(Today.AddHours(8.2), "00A2", "李四", 2)
-        Dim first As String() = Nothing, second As String() = Nothing
+        Dim first As String() = Nothing, second As String() = Nothing, headings As String() = Nothing
         WithModal(Sub() StartMain().ToolStripButton5.PerformClick(),
                   Sub(d)
                       If Not TypeOf d Is FrmSummaryreport Then Return
@@ -177,6 +196,7 @@ Public Class QueryTests
                       f.DTPStime.Value = Today.AddDays(-2)
                       Assert.Empty(MessagesOf(Sub() f.ToolStripButton1.PerformClick()))
                       first = Rows(f.DataGridView5).Concat(Rows(f.DataGridView6)).Concat(Rows(f.DataGridView7)).ToArray()
+                      headings = {f.DataGridView5, f.DataGridView7}.SelectMany(Function(g) g.Columns.Cast(Of DataGridViewColumn).Take(3)).Select(Function(c) c.HeaderText).ToArray()
                       f.DTPStime.Value = Today
                       f.ToolStripButton1.PerformClick()
                       second = Rows(f.DataGridView7)
@@ -185,6 +205,7 @@ Public Class QueryTests
         Dim range = Format(Today.AddDays(-2), "yyyy-MM-dd") & " " & Format(Today, "yyyy-MM-dd")
         Assert.Equal({"默认线路 " & range & " 6 2 4", "默认线路 张三 6 1 4", "默认线路 李四 0 1 0", "默认线路 门口 3 1 2", "默认线路 后院 3 1 2"}, first)
         Assert.Equal({"默认线路 门口 1 0 1", "默认线路 后院 1 1 0"}, second)
+        Assert.Equal({"线路", "开始日期", "结束日期", "线路", "地点", "应巡次数"}, headings)
     End Sub
 
     <Fact>
@@ -193,7 +214,7 @@ Public Class QueryTests
         NewRead(Today.AddHours(8))
         NewRead(Today.AddHours(9), "00A2", "李四", 2)
         NewRead(Today.AddHours(10), "00A1", "李四", 1)
-        Dim all, byPerson, byWand, byCheckpoint, byName, left, requeried As String()
+        Dim all, byPerson, byWand, byCheckpoint, byName, left, requeried, exports As String()
         Dim asked As New List(Of String)
         WithModal(Sub() StartMain().ToolStripButton3.PerformClick(),
                   Sub(d)
@@ -204,6 +225,7 @@ Public Class QueryTests
                                     f.DTPStime.Value = Today
                                     f.ToolStripButton1.PerformClick()
                                     all = Column(f.DataGridView2, 2)
+                                    exports = {f.ToolStripButton2.Text, f.ToolStripButton5.Text}
                                     f.chkPerson.Checked = True
                                     f.ComboPman.Text = "李四"
                                     f.ToolStripButton1.PerformClick()
@@ -236,6 +258,8 @@ Public Class QueryTests
                   End Sub)
         Dim at = Function(h As Integer) Stamp(Today.AddHours(h))
         Assert.Equal({at(8), at(9), at(10)}, all)
+        ' ToolStripButton2 exports the PDF, ToolStripButton5 the Excel file
+        Assert.Equal({"导出PDF", "导出Excel"}, exports)
         Assert.Equal({at(9), at(10)}, byPerson)
         Assert.Equal({at(9)}, byWand)
         Assert.Equal({at(8), at(10)}, byCheckpoint)
