@@ -425,6 +425,7 @@ Partial Public Class FrmDownData
         If Not String.IsNullOrEmpty(strFilesavePath) Then
 
             Dim sw As New System.IO.StreamWriter(strFilesavePath, True)
+            sw.NewLine = vbCrLf
             Dim i As Long
             sw.WriteLine(Chan(sn, True))
 

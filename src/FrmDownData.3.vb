@@ -283,6 +283,7 @@ Partial Public Class FrmDownData
 
         Me.ProgressBar1.Maximum = UBound(rcdtime, 2) - 1
         Me.ProgressBar1.Visible = True
+        SaveTxtV3(GetDeviceNO)
         Me.Label7.Text = rm.getstring("str48")
         Me.Label7.Top = Me.ProgressBar1.Top
         Me.Label7.Left = ProgressBar1.Width / 2 + Me.GroupBox1.Width - Me.Label7.Width / 2

@@ -184,6 +184,7 @@ Partial Public Class FrmDownData
         strPathson = strPathson & "\R" & Format(Now, "yyMMddHHmmss") & ".rcd"
         If Not String.IsNullOrEmpty(strPathson) Then
             Dim DestFile1 As New System.IO.StreamWriter(strPathson, True)
+            DestFile1.NewLine = vbCrLf
             ' Writes Jla(0) through Jla(Flog-1), each encoded with Chan. The unused slots 2 and 3
             ' become empty lines.
             For ii = 0 To Flog - 1

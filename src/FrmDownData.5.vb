@@ -137,7 +137,7 @@ Partial Public Class FrmDownData
             If rd.RecordCount = 0 Then
                 stCardID = strSaveInf
                 stCardName = ""
-                stBooth = ""
+                stBooth = "0"
                 CardType = 1
 
                 If Strings.Len(strSaveInf) <> 8 Or strSaveInf = "00000000" Then

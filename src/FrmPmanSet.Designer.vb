@@ -22,7 +22,6 @@ Partial Class FrmPmanSet
         Me.components = New System.ComponentModel.Container()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.tsbtnAll = New System.Windows.Forms.ToolStripButton()
-        Me.tsbtnRead = New System.Windows.Forms.ToolStripButton()
         Me.tsbtnPrint = New System.Windows.Forms.ToolStripButton()
         Me.tsbtnExcel = New System.Windows.Forms.ToolStripButton()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
@@ -42,10 +41,9 @@ Partial Class FrmPmanSet
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbtnAll, Me.tsbtnRead, Me.tsbtnPrint, Me.tsbtnExcel})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbtnAll, Me.tsbtnPrint, Me.tsbtnExcel})
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.tsbtnAll.Name = "tsbtnAll"
-        Me.tsbtnRead.Name = "tsbtnRead"
         Me.tsbtnPrint.Name = "tsbtnPrint"
         Me.tsbtnExcel.Name = "tsbtnExcel"
         '
@@ -132,7 +130,6 @@ Partial Class FrmPmanSet
     End Sub
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents tsbtnAll As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tsbtnRead As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnPrint As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnExcel As System.Windows.Forms.ToolStripButton
     Public WithEvents DataGridView1 As System.Windows.Forms.DataGridView

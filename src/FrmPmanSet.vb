@@ -1,4 +1,3 @@
-Imports ADODB
 Imports System.Globalization
 ''' <summary>
 ''' 人员钮管理: the staff buttons, table pmaninfo with CardType 2. The Admin row stays and is not
@@ -22,7 +21,6 @@ Public Class FrmPmanSet
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(strLanguage)
         Me.Text = rm.getstring("str0")
         tsbtnAll.Text = rm.getstring("str1")
-        tsbtnRead.Text = rm.getstring("str2")
         tsbtnPrint.Text = rm.getstring("str3")
         tsbtnExcel.Text = rm.getstring("str4")
         GroupBox1.Text = rm.getstring("str5")
@@ -33,7 +31,6 @@ Public Class FrmPmanSet
         btnDel.Text = rm.getstring("str8")
         ' Editing follows the same right as the address buttons.
         GroupBox1.Enabled = mycardset
-        tsbtnRead.Enabled = mycardset
         LoadPman()
     End Sub
 
@@ -132,51 +129,6 @@ Public Class FrmPmanSet
 
     Private Sub tsbtnAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnAll.Click
         LoadPman()
-    End Sub
-
-    ''' <summary>
-    ''' Reads the wand's records as FrmCardsite does for address buttons and registers each card
-    ''' that is in neither cardinfo nor pmaninfo as a staff button named str19 plus a counter.
-    ''' </summary>
-    Private Sub tsbtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnRead.Click
-        Dim sp1 As New System.IO.Ports.SerialPort
-        Dim myPort As String
-        Dim rs As New ADODB.Recordset
-        Dim cardn As String
-        Dim n As Integer = 0
-        Dim f1 As Integer
-
-        Me.Enabled = False
-        Try
-            myPort = GetDevicePort(sp1)
-            If myPort = "" Then
-                MessageBox.Show(rm.getstring("str27"), rm.getstring("str24"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
-            If Not downLogFromDevice(sp1, myPort) Then Exit Sub
-            For f1 = 1 To Val(JLm(0))
-                ' Record f1 is JLm(f1 + 3): 19 characters of time, then the card number.
-                cardn = Mid(JLm(f1 + 3), 20)
-                If Len(cardn) = 8 And cardn <> "00000000" Then
-                    Dim cmd As New ADODB.Command
-                    cmd.ActiveConnection = conn
-                    cmd.CommandText = "select CardNum from cardinfo where cardnum=? union select CardNum from pmaninfo where cardnum=?"
-                    cmd.Parameters.Append(cmd.CreateParameter("c1", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 24, cardn))
-                    cmd.Parameters.Append(cmd.CreateParameter("c2", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 24, cardn))
-                    rs.Open(cmd, , CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
-                    Dim known As Boolean = rs.RecordCount > 0
-                    rs.Close()
-                    If Not known Then
-                        n += 1
-                        RunSql("insert into pmaninfo ([CardNum],[CardName],[CardType]) values (?,?,2)", cardn, rm.getstring("str19") & n)
-                    End If
-                End If
-            Next
-            LoadPman()
-            MsgBox(rm.getstring("str14") & n & rm.getstring("str15"), MsgBoxStyle.Information, rm.getstring("str24"))
-        Finally
-            Me.Enabled = True
-        End Try
     End Sub
 
     Private Sub tsbtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnPrint.Click

@@ -182,7 +182,8 @@ Public Class CardsiteTests
     <Fact>
     Sub J21_RegistersTheButtonsAnOlderWandReadAndClearsItsLog()
         Seed()
-        ConnDB.WriteConfigInfo("system", "USBPort", "", "myconfig.xml")
+        ' the port as 测试设备连接状态 saves it (WandTests.J12)
+        ConnDB.WriteConfigInfo("system", "USBPort", "v/ttyUSB0", "myconfig.xml")
         StartWand("--old")
         Dim f = Open()
         Confirmed(Sub() f.ToolStripMenuItem4.PerformClick())

@@ -90,17 +90,6 @@ Public Class PmanDeviceTests
     End Sub
 
     <Fact>
-    Sub J25_StaffButtonsReadByTheWandAreRegistered()
-        Dim p = OpenPman(StartMain())
-        StartWand("--old")
-        Dim texts = Run(Sub() p.tsbtnRead.PerformClick())
-        Assert.Equal(Res("quadano.FrmPmanset", "str14") & "2" & Res("quadano.FrmPmanset", "str15"), texts.Last())
-        Dim staff = Res("quadano.FrmPmanset", "str19")
-        Assert.Equal({"张三", staff & "1", staff & "2"}, Column(p.DataGridView1, 1))
-        Assert.Equal({"00A10001", "00C30001", "00C30002"}, Column(p.DataGridView1, 2))
-    End Sub
-
-    <Fact>
     Sub J25_StaffListIsPrintedAndExported()
         Dim p = OpenPman(StartMain())
         Dim shown As DataTable = Nothing

@@ -131,20 +131,26 @@ Public Class WandTests
         Assert.Empty(Wand("record"))
     End Sub
 
-    <Fact>
-    Sub J16_ImportReadsARecordFile()
+    <Theory, InlineData("--old"), InlineData("--v3")>
+    Sub J16_TheFileADownloadSavedImportsEveryRecord(wand As String)
         StartMain()
-        Dim file = Path.Combine(Application.StartupPath, "R240506.rcd")
-        Dim shift = Function(s As String) New String(s.Select(Function(c) ChrW(AscW(c) + 2)).ToArray())
-        IO.File.WriteAllText(file, String.Join(vbCrLf, {"4", "0003"}.Concat(records.Select(Function(r) r.Substring(0, 19) & r.Substring(20))).Select(shift)) & vbCrLf)
-        Dim rows As List(Of String) = Nothing
+        StartWand(records.Append("2024-05-06 08:11:00 00C30009").ToArray(), wand, "--device", "7")
+        Dim dataDir = Path.Combine(Application.StartupPath, "data")
+        WithDownData(Sub(d) Raise(d, "Button1_Click"))
+        ' three address buttons and the unregistered 00C30009
+        Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime")))
+        Dim file = Path.Combine(Path.GetTempPath(), "quadano-import" & wand & ".rcd")
+        IO.File.Copy(Directory.GetFiles(dataDir, "R*.rcd").Single(), file, True)
+        StartMain()
         chosenFile = file
-        WithDownData(Sub(d)
-                               Raise(d, "Button3_Click")
-                               rows = WandTests.Rows(d)
-                           End Sub)
-        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, rows)
-        Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=3")))
+        Dim rows As List(Of String) = Nothing
+        Dim texts = WithDownData(Sub(d)
+                                     Raise(d, "Button3_Click")
+                                     rows = WandTests.Rows(d)
+                                 End Sub)
+        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三", "|00C30009|张三"}, rows)
+        Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=7")))
+        Assert.EndsWith(":4", texts.Last())
     End Sub
 
     <Fact>

@@ -3,11 +3,17 @@
  * pseudo-terminal refuses (ENOTTY/EINVAL), so Open fails on the simulator's pty. Loaded with
  * LD_PRELOAD, this ioctl answers those four requests on a pty (Unix98 slave, major 136-143)
  * from a per-process copy of the lines and passes every other call to libc unchanged.
+ * It also stands in for the Windows port naming the program keeps: it saves a detected port as
+ * its name from the fourth character on and opens "COM" & that later, so on Linux /dev/ttyUSB0
+ * is saved as v/ttyUSB0 and opened as COMv/ttyUSB0; open() maps "COMv/..." back to "/dev/...".
  * Build: gcc -shared -fPIC -O2 -o ptyshim.so ptyshim.c -ldl */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <fcntl.h>
 #include <stdarg.h>
+#include <stdio.h>
+#include <string.h>
 #include <sys/ioctl.h>
 #include <sys/stat.h>
 #include <sys/sysmacros.h>
@@ -47,5 +53,48 @@ int ioctl(int fd, unsigned long request, ...)
         }
     }
     errno = saved;
+    return r;
+}
+
+/* "COMv/ttyUSB0" -> "/dev/ttyUSB0"; any other path is passed as it is. */
+static const char *port_path(const char *path, char *buf, size_t n)
+{
+    if (path && strncmp(path, "COMv/", 5) == 0) {
+        snprintf(buf, n, "/de%s", path + 3);
+        return buf;
+    }
+    return path;
+}
+
+typedef int (*open_fn)(const char *, int, ...);
+
+static int open_port(open_fn *real, const char *name, const char *path, int flags, va_list ap)
+{
+    mode_t mode = (flags & (O_CREAT | O_TMPFILE)) ? va_arg(ap, mode_t) : 0;
+    char buf[4096];
+    if (!*real)
+        *real = (open_fn)dlsym(RTLD_NEXT, name);
+    return (*real)(port_path(path, buf, sizeof buf), flags, mode);
+}
+
+int open(const char *path, int flags, ...)
+{
+    static open_fn real;
+    va_list ap;
+    int r;
+    va_start(ap, flags);
+    r = open_port(&real, "open", path, flags, ap);
+    va_end(ap);
+    return r;
+}
+
+int open64(const char *path, int flags, ...)
+{
+    static open_fn real;
+    va_list ap;
+    int r;
+    va_start(ap, flags);
+    r = open_port(&real, "open64", path, flags, ap);
+    va_end(ap);
     return r;
 }
