@@ -68,33 +68,21 @@ static const char *port_path(const char *path, char *buf, size_t n)
 
 typedef int (*open_fn)(const char *, int, ...);
 
-static int open_port(open_fn *real, const char *name, const char *path, int flags, va_list ap)
-{
-    mode_t mode = (flags & (O_CREAT | O_TMPFILE)) ? va_arg(ap, mode_t) : 0;
-    char buf[4096];
-    if (!*real)
-        *real = (open_fn)dlsym(RTLD_NEXT, name);
-    return (*real)(port_path(path, buf, sizeof buf), flags, mode);
-}
-
 int open(const char *path, int flags, ...)
 {
     static open_fn real;
+    char buf[4096];
+    mode_t mode = 0;
     va_list ap;
-    int r;
-    va_start(ap, flags);
-    r = open_port(&real, "open", path, flags, ap);
-    va_end(ap);
-    return r;
+    if (flags & (O_CREAT | O_TMPFILE)) {
+        va_start(ap, flags);
+        mode = va_arg(ap, mode_t);
+        va_end(ap);
+    }
+    if (!real)
+        real = (open_fn)dlsym(RTLD_NEXT, "open");
+    return real(port_path(path, buf, sizeof buf), flags, mode);
 }
 
-int open64(const char *path, int flags, ...)
-{
-    static open_fn real;
-    va_list ap;
-    int r;
-    va_start(ap, flags);
-    r = open_port(&real, "open64", path, flags, ap);
-    va_end(ap);
-    return r;
-}
+/* the same call under its large-file name (one function on 64-bit Linux) */
+int open64(const char *path, int flags, ...) __attribute__((alias("open")));
