@@ -2,8 +2,8 @@ Module CreatAccessDB
     Dim CpnFlePah As String
     Dim rm As Object = New System.Resources.ResourceManager("quadano.FrmDbSet", System.Reflection.Assembly.GetExecutingAssembly())
     Function Creattable() As Boolean
-        ' Any failed statement jumps to ErrHandler and leaves the partly built Mydata.mdb on disk.
-        ' A later call then stops at the file-exists check.
+        ' Any failed statement jumps to ErrHandler, which closes the connection and removes the
+        ' partly built Mydata.mdb so a later call can create it again.
         On Error GoTo ErrHandler
         Dim strState As String = ""
         ' The UI culture set here decides which language rm.GetString returns, so the default
@@ -13,6 +13,7 @@ Module CreatAccessDB
         Dim cultureInfos As System.Globalization.CultureInfo = New System.Globalization.CultureInfo(strState)
         System.Threading.Thread.CurrentThread.CurrentUICulture = cultureInfos
         Dim cnName As String
+        Dim created As Boolean = False
 
         If Dir(Application.StartupPath & "\data", FileAttribute.Directory) = "" Then
             MkDir(Application.StartupPath & "\data")
@@ -33,6 +34,7 @@ Module CreatAccessDB
         Dim myCatalog = New ADOX.Catalog
         ' Engine Type 5 creates a Jet 4.0 format file.
         myCatalog.Create("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Engine Type=5;Data Source= " & cnName & "")
+        created = True
         myCatalog = Nothing
 
         ' ADO refuses to open a connection that is already open, so any earlier database is closed
@@ -103,7 +105,7 @@ Module CreatAccessDB
         ' Every permission bit defaults to -1 (Jet true), so this account gets all rights.
         conn.Execute("insert into UserInfo (UserAccount,UserName,UserPassWord,Jibie) values('Admin','Admin','','A')")
 
-        conn.Execute("insert into sysinfo (backupdate,ImagePath) values (7,' & App.Path & \jpg\32.bmp')")
+        conn.Execute("insert into sysinfo (backupdate,ImagePath) values (7,'" & Replace(Application.StartupPath, "'", "''") & "\jpg\32.bmp')")
         conn.Execute("CREATE INDEX PatrolTime_index ON PatrolTime (PatrolTime)")
 
         ' The config is written only after every table and row exists, so it never points to a
@@ -119,6 +121,13 @@ Module CreatAccessDB
 ErrHandler:
         MessageBox.Show(Err.Description, rm.GetString("str16"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Creattable = False
+        Resume CleanUp
+CleanUp:
+        On Error Resume Next
+        If created Then
+            conn.Close()
+            Kill(cnName)
+        End If
         Exit Function
 
     End Function
@@ -131,15 +140,16 @@ ErrHandler:
         Try
             Dim rs As New ADODB.Recordset
             Dim strSelect As String = ""
+            Dim backedUp As Boolean = False
 
             strSelect = "select cardnum from cardinfo where len(cardnum)=8"
             ' Cursor type 1 (keyset) and lock type 1 (read-only) are needed so RecordCount returns
             ' a real count. A forward-only cursor reports -1 and would skip the update.
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
-                ' The backup runs before any update, and only when cardinfo has 8-character
-                ' numbers.
+                ' The backup runs once, before the first update in any of the three tables.
                 mybackupDB()
+                backedUp = True
                 ' SQL Server uses SUBSTRING and Jet uses Mid. Both count from 1, so the same
                 ' positions apply.
                 If ConnDB.MySql = "SQL" Then
@@ -158,6 +168,10 @@ ErrHandler:
             strSelect = "select cardnum from pmaninfo where len(cardnum)=8"
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
+                If Not backedUp Then
+                    mybackupDB()
+                    backedUp = True
+                End If
 
                 If ConnDB.MySql = "SQL" Then
                     strSelect = "update  pmaninfo set cardnum=  '000' + SUBSTRING(cardnum,7,2)+  SUBSTRING(cardnum,5,2)+ SUBSTRING(cardnum,3,2)+ SUBSTRING(cardnum,1,2)+'0' where len(cardnum)=8"
@@ -172,6 +186,10 @@ ErrHandler:
             strSelect = "select AddCardNum from  PatrolTime where len(AddCardNum)=8"
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
+                If Not backedUp Then
+                    mybackupDB()
+                    backedUp = True
+                End If
 
                 If ConnDB.MySql = "SQL" Then
                     strSelect = "update   PatrolTime set AddCardNum='000' + SUBSTRING(AddCardNum,7,2)+ SUBSTRING(AddCardNum,5,2)+SUBSTRING(AddCardNum,3,2)+SUBSTRING(AddCardNum,1,2) +'0' where len(AddCardNum)=8"
@@ -196,16 +214,18 @@ ErrHandler:
         Try
             Dim rs As New ADODB.Recordset
             Dim strSelect As String = ""
+            Dim backedUp As Boolean = False
 
             strSelect = "select cardnum from cardinfo where len(cardnum)=12"
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
+                mybackupDB()
+                backedUp = True
                 If ConnDB.MySql = "SQL" Then
 
                     strSelect = "update  cardinfo set cardnum= SUBSTRING(cardnum,10,2)+  SUBSTRING(cardnum,8,2)+ SUBSTRING(cardnum,6,2)+ SUBSTRING(cardnum,4,2) where len(cardnum)=12"
                 Else
 
-                    mybackupDB()
                     ' This reverses the 8-to-12 conversion. For 000785634120, Mid at 10, 8, 6 and
                     ' 4 gives 12, 34, 56 and 78, so the result is 12345678 again. Only positions 4
                     ' to 11 are kept.
@@ -218,6 +238,10 @@ ErrHandler:
             strSelect = "select cardnum from pmaninfo where len(cardnum)=12"
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
+                If Not backedUp Then
+                    mybackupDB()
+                    backedUp = True
+                End If
 
                 If ConnDB.MySql = "SQL" Then
                     strSelect = "update  pmaninfo set cardnum= SUBSTRING(cardnum,10,2)+  SUBSTRING(cardnum,8,2)+ SUBSTRING(cardnum,6,2)+ SUBSTRING(cardnum,4,2) where len(cardnum)=12"
@@ -233,6 +257,10 @@ ErrHandler:
             strSelect = "select AddCardNum from  PatrolTime where len(AddCardNum)=12"
             rs.Open(strSelect, conn, 1, 1)
             If rs.RecordCount > 0 Then
+                If Not backedUp Then
+                    mybackupDB()
+                    backedUp = True
+                End If
                 If ConnDB.MySql = "SQL" Then
                     strSelect = "update   PatrolTime set AddCardNum=SUBSTRING(AddCardNum,10,2)+ SUBSTRING(AddCardNum,8,2)+SUBSTRING(AddCardNum,6,2)+SUBSTRING(AddCardNum,4,2) where len(AddCardNum)=12"
                 Else

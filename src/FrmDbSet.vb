@@ -223,7 +223,7 @@ err_handle:
         CnT.Execute("insert into Route(RouteName) values('" & rm.getstring("str34").Replace("'", "''") & "')")
         ' The seeded Admin account has an empty password.
         CnT.Execute("insert into UserInfo (UserAccount,UserName,UserPassWord,Jibie) values('Admin','Admin','','A')")
-        CnT.Execute("insert into sysinfo (backupdate,ImagePath) values (7,' & App.Path & \jpg\32.bmp')")
+        CnT.Execute("insert into sysinfo (backupdate,ImagePath) values (7,'" & Replace(Application.StartupPath, "'", "''") & "\jpg\32.bmp')")
         CnT.Close()
         CnT = Nothing
         Rst = Nothing
