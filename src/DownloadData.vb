@@ -164,6 +164,10 @@ Module DownloadData
             Return -2 'RF_GetInfoRC：检验和不正确
 
         Catch ex As Exception
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
             Return -1
         End Try
 
@@ -521,6 +525,8 @@ L0:
                 SerialPort1.Close()
                 Return CStr(MSBDino)
             Else
+                SerialPort1.DiscardInBuffer()
+                SerialPort1.Close()
                 Return "0"
             End If
         End If
@@ -651,10 +657,9 @@ L0:
                 Return "-1"
             End If
 
-            ' DateDiff gives device time minus PC time. The result fails only when the device is 5
-            ' or more seconds ahead; a device behind the PC gives a negative difference and
-            ' passes.
-            If DateDiff("s", CDate(Sys_Times), CDate(Crd_Time)) < 5 Then '如果时间误差在5秒钟内，则保存时间误差
+            ' DateDiff gives device time minus PC time. The result fails when the device is 5
+            ' or more seconds ahead or behind.
+            If Math.Abs(DateDiff("s", CDate(Sys_Times), CDate(Crd_Time))) < 5 Then '如果时间误差在5秒钟内，则保存时间误差
                 SerialPort1.DiscardInBuffer()
                 SerialPort1.Close()
                 Return Crd_Time
@@ -726,7 +731,8 @@ L0:
             Dim divce As String = VerC1(recb)  '获取设备版本号
 
             ' On success the port stays open at 9600 baud, and the caller must write &HED and
-            ' close it. Every failure path here writes &HED and closes the port itself.
+            ' close it. Every failure path here closes the port itself; the checked ones also
+            ' write &HED first.
             If divce = "668899" Or divce = "668898" Then '密锁准备就绪
                 Return True
             End If
@@ -739,6 +745,10 @@ L0:
             Return False   '不属于规定密码锁
 
         Catch ex As Exception
+            Try
+                If SerialPort1.IsOpen Then SerialPort1.Close()
+            Catch
+            End Try
             Return False
         End Try
     End Function
@@ -809,6 +819,7 @@ L0:
             temp(0) = &H20
             SerialPort1.Write(temp, 0, 1)
             TimeDelay(100.0)
+            geszcd = 0
             geszcd = SerialPort1.BytesToRead
             If geszcd < 2 Then
                 MessageBox.Show(rm.GetString("str27"), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
