@@ -13,6 +13,13 @@ Partial Public Class FrmAlarmClock
         Dim stime As Date
         Dim routeID As Integer
 
+        Dim minutes As Integer
+        Try
+            minutes = CInt(TextBox1.Text)
+        Catch ex As Exception
+            MsgBox("请输入有效的分钟数.", MsgBoxStyle.Exclamation, "提示")
+            Exit Sub
+        End Try
         routeID = 0
         sql = "select RouteId from route where RouteName='" + Replace(CmbRoute.Text, "'", "''") + "'"
         ' A keyset cursor gives a real RecordCount; a forward-only cursor would report -1.
@@ -30,9 +37,12 @@ Partial Public Class FrmAlarmClock
         End If
         ' Row i fills the i-th checkbox and picker, so both lists must hold at least as many
         ' entries as there are plan rows.
+        For Each chk As Object In mChk
+            chk.Checked = False
+        Next
         For i As Integer = 0 To rs.RecordCount - 1
             ' A departure at 08:30 with "15" entered gives 08:15.
-            stime = DateAdd("n", -CInt(TextBox1.Text), CDate(rs.Fields("stime").Value))
+            stime = DateAdd("n", -minutes, CDate(rs.Fields("stime").Value))
             mChk(i).Checked = True
             mDtp(i).text = Format(stime, "HH:mm")
             rs.MoveNext()
