@@ -390,6 +390,10 @@ Partial Public Class FrmCardsite
                     ' A reply code of 0219 confirms the reader took the command.
                     If SearchTerm = "0219" Then
                         openM = openM + 1
+                        Me.Enabled = True
+                        serialPort1.DiscardInBuffer()
+                        serialPort1.Close()
+                        Return True
                     Else
                         MsgBox("操作设备失败.", MsgBoxStyle.Exclamation, "错误")
                         Me.Enabled = True
