@@ -22,6 +22,7 @@ Partial Public Class FrmCardsite
         Dim ds As New DataSet
         Dim dc As New System.Data.OleDb.OleDbConnection(constr)
         dc.Open()
+        Try
         ' A MySql value of "SQL" selects T-SQL with CASE; any other value gets the Access form
         ' with iif.
         If MySql = "SQL" Then
@@ -69,7 +70,9 @@ Partial Public Class FrmCardsite
 
         DataGridView1.Columns(0).ReadOnly = True
 
-        dc.Close()
+        Finally
+            dc.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -82,6 +85,7 @@ Partial Public Class FrmCardsite
         Dim dc As New System.Data.OleDb.OleDbConnection(constr)
 
         dc.Open()
+        Try
         Dim SQLStr As String
         If MySql = "SQL" Then
             ' The Grid>0 filter is repeated inside the subquery so numbering runs 1..n over the
@@ -117,7 +121,9 @@ Partial Public Class FrmCardsite
 
         DataGridView1.Columns(0).ReadOnly = True
 
-        dc.Close()
+        Finally
+            dc.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -130,6 +136,7 @@ Partial Public Class FrmCardsite
         Dim dc As New System.Data.OleDb.OleDbConnection(constr)
 
         dc.Open()
+        Try
         Dim SQLStr As String
         If MySql = "SQL" Then
             ' The Grid=0 filter is repeated inside the subquery for the same reason, so free cards
@@ -165,7 +172,9 @@ Partial Public Class FrmCardsite
 
         DataGridView1.Columns(0).ReadOnly = True
 
-        dc.Close()
+        Finally
+            dc.Close()
+        End Try
     End Sub
 
 
