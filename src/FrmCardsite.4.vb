@@ -8,11 +8,11 @@ Partial Public Class FrmCardsite
 
     Public Sub loadRouteAdd()
         If TreeViewRoute.Nodes.Count = 0 Then Exit Sub
+        Dim conn1 As OleDbConnection = Nothing 'conn连接oleDb源，数据串
         Try
             Dim mySqlRout As DataTable 'dt用于接收dataGridView1的数据源，实体化一个表
             Dim adp As OleDbDataAdapter 'adp用于接收选择的sql命令串行
             Dim cmd As OleDbCommand 'Command对象，用来选择数据库执行sql命令用的
-            Dim conn1 As OleDbConnection 'conn连接oleDb源，数据串
             Dim ds As DataSet 'ds用来存放数据
             Dim strss, strSqlDb As String
             Dim tssql As String
@@ -86,6 +86,8 @@ Partial Public Class FrmCardsite
             mySqlRout = Nothing
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If conn1 IsNot Nothing Then conn1.Close()
         End Try
     End Sub
 
@@ -132,6 +134,8 @@ Partial Public Class FrmCardsite
                 DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
                 DataGridView1.CurrentCell = DataGridView1.Rows(DataGridView1.RowCount - 1).Cells(4)
             End If
+        Else
+            rsXm.Close()
         End If
     End Sub
 
