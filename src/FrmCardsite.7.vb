@@ -49,14 +49,17 @@ Partial Public Class FrmCardsite
         Dim m As String
         Dim gh As String
         bValue8 = New Byte() {0}
-        ' Only "V3" firmware gets frames; otherwise nothing is sent, yet the completion message
-        ' still shows.
+        ' Only "V3" firmware gets frames; otherwise nothing is sent and no completion message
+        ' shows.
         If firmware = "V3" Then
             Timer1.Enabled = False
             Label1.Text = 0
             If OpenPortV3(mySerialPort, devport) = False Then
                 MessageBox.Show(rm.getstring("str27"), rm.getstring("str11"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Enabled = True
+                Exit Sub
             End If
+            Try
             For cc = 0 To DataGridView1.Rows.Count - 1
                 ' Every row needs values in columns 1 and 2.
                 idcardno = DataGridView1.Rows(cc).Cells(1).Value.ToString
@@ -144,7 +147,12 @@ Partial Public Class FrmCardsite
 
             mySerialPort.DiscardInBuffer() '清空串口当前的数据
             mySerialPort.Close()
+            Finally
+                If mySerialPort.IsOpen Then mySerialPort.Close()
+            End Try
         Else
+            Me.Enabled = True
+            Exit Sub
         End If
 
 
@@ -226,6 +234,7 @@ Partial Public Class FrmCardsite
                         ' "0219" matches bytes 1..2 of the command sent.
                         If backstr = "0219" Then
                             iii = iii + 1
+                            isdel = True
                         Else
                             MsgBox("地点卡信息删除失败")
 
