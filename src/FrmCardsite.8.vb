@@ -79,6 +79,7 @@ Partial Public Class FrmCardsite
             listStatus.SelectedIndex = listStatus.Items.Count - 1
 
 
+            Try
             For j = 0 To DataGridView1.Rows.Count - 1
                 '地点， 编号
                 m_CodeStr = DataGridView1.Rows(j).Cells(1).Value.ToString
@@ -212,6 +213,13 @@ Partial Public Class FrmCardsite
 
             sp1.DiscardInBuffer()
             sp1.Close()
+            Catch ex As Exception
+                listStatus.Items.Add(ex.Message)
+                listStatus.SelectedIndex = listStatus.Items.Count - 1
+            Finally
+                If sp1.IsOpen Then sp1.Close()
+                Enabled = True
+            End Try
 
         End If
 
