@@ -192,6 +192,7 @@ Partial Public Class FrmCardsite
 
         Exit Sub
 ErrHandle:
+        If myRS IsNot Nothing AndAlso (myRS.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then myRS.Close()
         MsgBox(Err.Description, MsgBoxStyle.Critical, rm.getstring("str8"))
 
     End Sub
