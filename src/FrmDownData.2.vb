@@ -84,6 +84,7 @@ Partial Public Class FrmDownData
             Exit Sub
         End If
 
+        Try
 
         Label7.Text = CStr(0)
 
@@ -232,10 +233,11 @@ Partial Public Class FrmDownData
                 Str(tempTime1 + m) = Hex(b(m))
             Next
 
-            ' Bytes 1 and 2 as two-digit hex. Only "0201" replies are parsed as records.
+            ' Bytes 1 and 2 as two-digit hex. Only "0201" replies with a matching CRC and a
+            ' record-aligned length are parsed as records; other replies are requested again.
             Cx = IIf(Len(Hex(b(1))) > 1, Hex(b(1)), "0" & Hex(b(1))) & IIf(Len(Hex(b(2))) > 1, Hex(b(2)), "0" & Hex(b(2)))
 
-            If Cx = "0201" Then
+            If Cx = "0201" And rev > 14 And (rev - 14) Mod 8 = 0 And Hex(Check_L) = Hex(b(rev - 2)) And Hex(Check_H) = Hex(b(rev - 1)) Then
                 ' Records start at byte 12 and take 8 bytes each: 4 bytes of card number, then 4
                 ' bytes of time.
                 tempTime = 12
@@ -267,6 +269,10 @@ Partial Public Class FrmDownData
 
                 Label7.Text = CDbl(Label7.Text) + I3
             Else
+                ' The same packet is requested again.
+                I2 += 1
+                k -= 1
+                i1 = i1 - I3
             End If
         Loop Until k >= intCount Or I2 = 5 Or i = 15
 
@@ -387,9 +393,8 @@ Partial Public Class FrmDownData
                     Exit Sub
                 End If
 
-                ' The device time is shown only if it is less than 5 s after strNow. A device time
-                ' earlier than strNow also passes.
-                If DateDiff("s", CDate(strNow), CDate(tempTime3)) < 5 Then
+                ' The device time is shown only if it is within 5 s of strNow.
+                If Math.Abs(DateDiff("s", CDate(strNow), CDate(tempTime3))) < 5 Then
                     Label5.Text = tempTime3
                 Else
                     Label5.Text = rm.getstring("str28") '显示失败
@@ -408,11 +413,15 @@ Partial Public Class FrmDownData
 
             Return
         End If
+        Finally
+            If scp.IsOpen Then scp.Close()
+        End Try
 
     End Sub
     '保存R文件
     Private Sub SaveTxtV3(ByVal sn As String)
         Dim strFilesavePath As String = ""
+        Dim sw As System.IO.StreamWriter = Nothing
         On Error GoTo e
         strFilesavePath = GetConfigInfo("system", "DownloadDataFileSavePath", "", "myconfig.xml")
         ' An empty setting also matches Nothing here, so it falls back to the data folder under
@@ -424,7 +433,7 @@ Partial Public Class FrmDownData
         strFilesavePath = strFilesavePath & "\R" & Format(Now(), "yyMMddHHmmss") & ".rcd"
         If Not String.IsNullOrEmpty(strFilesavePath) Then
 
-            Dim sw As New System.IO.StreamWriter(strFilesavePath, True)
+            sw = New System.IO.StreamWriter(strFilesavePath, True)
             sw.NewLine = vbCrLf
             Dim i As Long
             sw.WriteLine(Chan(sn, True))
@@ -444,6 +453,7 @@ Partial Public Class FrmDownData
         End If
         Exit Sub
 e:
+        If sw IsNot Nothing Then sw.Close()
         MessageBox.Show(Err.Description, rm.getstring("str15"), MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
@@ -481,6 +491,7 @@ e:
     Public Function getCardInfo(ByVal cardNum As String, ByRef cardName As String, ByRef Cardtype As String, ByRef cardid As String) As Integer
         Dim i As Integer = 0
         Dim t As Integer = 0
+        If CardInfors Is Nothing Then Return 0
         t = UBound(CardInfors, 1)
         If (t = 0) Then
             Return 0
