@@ -831,8 +831,8 @@ L0:
             SerialPort1.Read(Recerve, 0, geszcd)
 
             ' Bar1 characters 5 and 6 are byte 3, the same byte Rec1 reads as the month. Records
-            ' where it is FF are skipped and not counted.
-            If Mid(Bar1(Recerve), 5, 2) <> "FF" Then
+            ' where it is FF, and the 3D end reply, are skipped and not counted.
+            If Mid(Bar1(Recerve), 5, 2) <> "FF" And Bar1(Recerve) <> "3D" Then
                 JLm(Card_Num) = Rec1(Recerve)
                 Card_Num += 1
                 cslng += 1

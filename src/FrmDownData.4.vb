@@ -107,6 +107,7 @@ Partial Public Class FrmDownData
                 strCardIn = ""
                 strcardId = ""
                 maxNum = 1
+                intGRID = 0
 
                 ' An unmatched card number that is not 8 characters long, or is all zeros, gets
                 ' type 3 and is left out of the grid.
@@ -297,6 +298,7 @@ err_Program:
                 strCardIn = ""
                 strcardId = ""
                 maxNum = 1
+                intGridInt = 0
 
                 ' This screen expects 12-character card numbers. Numbers of any other length, or
                 ' all zeros, are left out when unmatched.
@@ -449,9 +451,9 @@ err_Program:
 
             ReDim Responses(lnginput - 1)
             SerialPort1.Read(Responses, 0, lnginput)
-            ' Replies with "FF" at characters 5–6 are empty slots. They are not stored and do not
-            ' advance NJ.
-            If Not Mid(Bar1(Responses), 5, 2) = "FF" Then ' 1 2 3  0D 0A FF ,FF开头为空记录
+            ' Replies with "FF" at characters 5–6 are empty slots. They, and the "3D" end reply,
+            ' are not stored and do not advance NJ.
+            If Not Mid(Bar1(Responses), 5, 2) = "FF" And Not Bar1(Responses) = "3D" Then ' 1 2 3  0D 0A FF ,FF开头为空记录
                 Jla(NJ) = Rec1(Responses)
                 NJ = NJ + 1
             End If

@@ -141,6 +141,8 @@ Public Class WandTests
         Assert.Equal(4, CInt(Scalar("select count(*) from PatrolTime")))
         Dim file = Path.Combine(Path.GetTempPath(), "quadano-import" & wand & ".rcd")
         IO.File.Copy(Directory.GetFiles(dataDir, "R*.rcd").Single(), file, True)
+        ' the file ends with the last record, not with the wand's end reply
+        Assert.NotEmpty(IO.File.ReadAllLines(file).Last())
         StartMain()
         chosenFile = file
         Dim rows As List(Of String) = Nothing
