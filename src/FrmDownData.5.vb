@@ -40,6 +40,7 @@ Partial Public Class FrmDownData
 
         Dim read As New StreamReader(s)
         Dim Text As String = read.ReadToEnd()
+        read.Close()
         Dim DBARR() As String = Split(Text, vbCrLf)
         j1 = UBound(DBARR)
         Dim rd As New Recordset
@@ -210,7 +211,7 @@ Partial Public Class FrmDownData
         Dim id As String = ""
         Dim i As Long
         ' A failing statement is skipped and the loop goes on with the next row. rds counts every
-        ' insert that was attempted.
+        ' insert that succeeded.
         On Error Resume Next
         Dim state As String
         Dim CardNumber, Cardname, stcardid, updName As String
@@ -236,6 +237,7 @@ Partial Public Class FrmDownData
             Dim lngCreateTime As Double = 0
             TimeDelay(lngCreateTime)
             ProgressBar1.Value = i
+            Err.Clear()
             CardNumber = DataGridView1.Rows(i).Cells(2).Value
             CardTime = DataGridView1.Rows(i).Cells(3).Value
             Cardname = DataGridView1.Rows(i).Cells(4).Value
@@ -248,11 +250,11 @@ Partial Public Class FrmDownData
             state = DataGridView1.Rows(i).Cells(6).Value
             If stcardid <> "" Then
                 Dim State2 As Integer = 1
-                sqltext = "insert into patroltime ([patroltime],[addcardNum],[PmanName],[MachineNumber],[Addcardid],[Pmanid],StatusNameId,Routeid) values(' " & CardTime & "','" & Replace(CardNumber, "'", "''") & "','" & Replace(Cardname, "'", "''") & "'," & DeviceNameee & "," & stcardid & _
+                sqltext = "insert into patroltime ([patroltime],[addcardNum],[PmanName],[MachineNumber],[Addcardid],[Pmanid],StatusNameId,Routeid) values('" & Format(CardTime, "yyyy-MM-dd HH:mm:ss") & "','" & Replace(CardNumber, "'", "''") & "','" & Replace(Cardname, "'", "''") & "'," & DeviceNameee & "," & stcardid & _
                     "," & Grid & "," & _
                                              State2 & "," & state & ")"
-                conn.Execute(sqltext)
-                rds += 1
+                If Err.Number = 0 Then conn.Execute(sqltext)
+                If Err.Number = 0 Then rds += 1
             End If
         Next
         ProgressBar1.Visible = False
