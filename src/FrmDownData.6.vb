@@ -34,12 +34,12 @@ Partial Public Class FrmDownData
     End Sub
 
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
+        Dim rs As New ADODB.Recordset
         Try
             Dim sql As String
 
             sql = "select * from patroltime where   machinenumber =" & CLng(TextBox4.Text) & " and patroltime BETWEEN #2020-03-01 00:01# and   #" & CDate(TextBox1.Text) & "#"
 
-            Dim rs As New ADODB.Recordset
             Dim icount As Integer = 0
             rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
@@ -66,6 +66,8 @@ Partial Public Class FrmDownData
             MsgBox("更新完成")
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         End Try
     End Sub
 End Class
