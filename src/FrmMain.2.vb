@@ -31,7 +31,7 @@ BackupDay = "" : myerror = "" : Backuptime = ""
 ' Whole calendar days since the last backup: a Backuptime ten days back with BackupDay "7" gives
 ' 10, which triggers a backup. If CDate fails, dtmCloseTime keeps its default of 0.
 dtmCloseTime = DateDiff(Microsoft.VisualBasic.DateInterval.Day, CDate(Backuptime), Now)
-If dtmCloseTime >= CLng(BackupDay) Then
+If IsNumeric(BackupDay) AndAlso dtmCloseTime >= CLng(BackupDay) Then
     backupDB()
 End If
 ' Runs whether or not a backup ran. The End statement after Close stops the whole process.
