@@ -271,6 +271,8 @@ Partial Public Class FrmMain
         Dim path As String
         Dim constr1 As String
         Dim constr2 As String
+        Dim compacted As Boolean = False
+        Dim compactError As String = ""
         ' Only the Access backend can be compacted here; any other ConnDB.MySql value only shows
         ' str97.
         If ConnDB.MySql = "ACCESS" Then
@@ -294,6 +296,7 @@ Partial Public Class FrmMain
             strengen = New JRO.JetEngineClass  ''实例化一个Jet组件对象; 
             constr1 = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & myDb & " "
             constr2 = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & " "
+            Err.Clear()
             strengen.CompactDatabase(constr1, constr2)   ''调用CompactDatabase方法; 
             ' The original is deleted only if the compacted copy was written; otherwise the copy
             ' below fails and the original stays.
@@ -301,6 +304,8 @@ Partial Public Class FrmMain
                 IO.File.Delete(myDb)
             End If
             System.IO.File.Copy(path, myDb)
+            compacted = (Err.Number = 0)
+            compactError = Err.Description
             ' The temporary copy is removed only once the original path exists again, so one of
             ' the two files is always kept.
             If System.IO.File.Exists(myDb) Then
@@ -310,6 +315,8 @@ Partial Public Class FrmMain
             ' it succeeded.
             If ConnDB.connMyDb() = False Then
                 MessageBox.Show(rm.getstring("str94"), rm.getstring("str37"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ElseIf compacted = False Then
+                MessageBox.Show(compactError, rm.getstring("str37"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show(rm.getstring("str95"), rm.getstring("str37"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
