@@ -115,6 +115,7 @@ Public Class FrmPlanCheck
 
         ' DPlan and linshi1 are scratch tables shared by every run, so both are emptied before
         ' rebuilding. Their contents then belong to the latest check only.
+        On Error GoTo StartErr
         conn.Execute("delete from  [linshi1]")
         conn.Execute("delete from  [DPlan]")
         ' The form is disabled while the tables are rebuilt, so no second run can start.
@@ -179,6 +180,13 @@ Public Class FrmPlanCheck
         If Err.Number <> 0 Then
             MsgBox(Err.Description, vbInformation, "Error")
         End If
+        Exit Sub
+
+StartErr:
+        ProgressBar1.Visible = False
+        ProgressBar1.Value = 0
+        Me.Enabled = True
+        MsgBox(Err.Description, vbInformation, "Error")
     End Sub
     '路线检查---周排班-----------------------------------
     Public Sub cXjsAccessYh_W()
@@ -383,6 +391,7 @@ Public Class FrmPlanCheck
         Exit Sub
 
 StartErr:
+        If conn2 IsNot Nothing Then conn2.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Error")
 
     End Sub
@@ -457,6 +466,7 @@ StartErr:
         Dim mCountNum As Integer
         Dim allcount As String
         Dim vSTime, vETime, vEndTime1 As Date
+        On Error GoTo StartErr
         Dim countdate As Integer
         Dim rs, rs2, Rs3 As New ADODB.Recordset
         Dim cmdText, sqlText As String
@@ -530,6 +540,12 @@ StartErr:
         If Err.Number <> 0 Then
             MsgBox(Err.Description, vbInformation, "Error")
         End If
+        Exit Sub
+
+StartErr:
+        Label8.Visible = False
+        Me.Enabled = True
+        MsgBox(Err.Description, vbInformation, "Error")
     End Sub
 
     'LoadRouteName
