@@ -150,9 +150,9 @@ Public Class FrmPlanCheck_report
             End Using
             bytes = Me.ReportViewer1.LocalReport.Render("Excel", Nothing, _
                                                         mimeType, encoding, extension, streamIds, warnings)
-            Dim fs = New FileStream(SaveFilePath, FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New FileStream(SaveFilePath, FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             ' The confirmation text is resource str99.
             MessageBox.Show(rm1.getstring("str99"), "Info")
         Catch ex As Exception
@@ -182,9 +182,9 @@ Public Class FrmPlanCheck_report
             End Using
             bytes = Me.ReportViewer1.LocalReport.Render("pdf", Nothing, _
                                                         mimeType, encoding, extension, streamIds, warnings)
-            Dim fs = New FileStream(SaveFilePath, FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New FileStream(SaveFilePath, FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             MessageBox.Show("Export successfully", "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
