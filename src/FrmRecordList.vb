@@ -27,9 +27,9 @@ Public Class FrmRecordList
         Dim i As Integer
 
         ' Both ends are widened to whole days: a start of 2014-03-20 15:21 becomes 2014-03-20
-        ' 00:00:01, and the end date becomes 23:59:59 of its day, so BETWEEN covers every picked
+        ' 00:00:00, and the end date becomes 23:59:59 of its day, so BETWEEN covers every picked
         ' day.
-        stime = Format(DTPStime.Value, "yyyy-MM-dd 00:00:01")    '将时间设置为当天的00点
+        stime = Format(DTPStime.Value, "yyyy-MM-dd 00:00:00")    '将时间设置为当天的00点
         etime = Format(DTPEtime.Value, "yyyy-MM-dd 23:59:59")
 
         strFilter = ""
@@ -90,7 +90,7 @@ Public Class FrmRecordList
             Case rm.GetString("str15")
                 orderBySQL = "order by cardinfo.cardname  "
             Case rm.GetString("str16")
-                orderBySQL = "order by machineinfo.machinenumber  "
+                orderBySQL = "order by machineinfo.machinename  "
             Case rm.GetString("str17")
                 orderBySQL = "order by patroltime.PmanName  "
         End Select
@@ -106,7 +106,7 @@ Public Class FrmRecordList
              " From cardinfo,pmaninfo, patroltime, Route,status ,machineinfo " & _
              " where  route.routename='" & Replace(CmbRoute.Text, "'", "''") & "' and status.id=patroltime.statusnameid and cardinfo.grid=route.routeid " & _
              " and  patroltime.addcardnum=cardinfo.cardnum  " & _
-             " and patroltime.patroltime  BETWEEN   '" & stime & "'   AND   '" & etime & "' " & _
+             " and patroltime.patroltime  BETWEEN   '" & stime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'   AND   '" & etime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' " & _
             " and patroltime.machinenumber= machineinfo.machinenumber" & strWhere & "    " & strFilter & "  order by Convert(varchar,patroltime.patroltime, 120)"
         Else
 
@@ -115,7 +115,7 @@ Public Class FrmRecordList
             " From cardinfo,pmaninfo, patroltime, Route,status,machineinfo " & _
              " where  route.routename='" & Replace(CmbRoute.Text, "'", "''") & "' and status.id=patroltime.statusnameid and cardinfo.grid=route.routeid " & _
             " and  patroltime.addcardnum=cardinfo.cardnum " & _
-             " and    patroltime.patroltime  BETWEEN   #" & stime & "#   AND   #" & etime & "# " & _
+             " and    patroltime.patroltime  BETWEEN   #" & stime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#   AND   #" & etime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# " & _
              " and patroltime.machinenumber= machineinfo.machinenumber" & strWhere & "    " & strFilter & "    " & orderBySQL & " " & OrderStr
 
             If chkReaderNum.Checked = True Then
@@ -551,9 +551,10 @@ l0:
             CardNum = ""
 
             RS = New ADODB.Recordset
-            ' The grid holds card names only, so the card number is looked up by name, and the
-            ' first matching row is taken.
-            sql = "select * from CardInfo where CardName='" & Replace(MyDataGridView.Rows(mySelRow0).Cells(1).Value & "", "'", "''") & "'"
+            ' The grid holds card names only, so the card number is looked up by name within the
+            ' selected route.
+            sql = "select * from CardInfo where CardName='" & Replace(MyDataGridView.Rows(mySelRow0).Cells(1).Value & "", "'", "''") & "'" & _
+                " and Grid in (select RouteId from route where RouteName='" & Replace(CmbRoute.Text, "'", "''") & "')"
             RS.Open(sql, conn, 1, 1)
             CardNum = RS.Fields("CardNum").Value.ToString
             RS.Close()

@@ -289,7 +289,32 @@ Public Class QueryTests
                       listed = Column(f.DataGridView2, 2)
                       f.Close()
                   End Sub)
-        Assert.Equal({"2024-03-10 00:00:01", "2024-03-11 23:59:59"}, listed)
+        Assert.Equal({"2024-03-10 00:00:00", "2024-03-10 00:00:01", "2024-03-11 23:59:59"}, listed)
+    End Sub
+
+    <Fact>
+    Sub Rule_ADeletedRecordIsTheListedRoutesReadOfANameTwoRoutesShare()
+        Seed()
+        ConnDB.conn.Execute("insert into route (routename,rid) values ('北线',0)")
+        ConnDB.conn.Execute("insert into cardinfo (cardnum,cardname,grid,[order]) values ('00B1','门口'," & Scalar("select max(routeid) from route") & ",1)")
+        NewRead(Today.AddHours(8))
+        NewRead(Today.AddHours(8), "00B1")
+        WithModal(Sub() StartMain().ToolStripButton3.PerformClick(),
+                  Sub(d)
+                      If Not TypeOf d Is FrmRecordList Then Return
+                      Dim f = DirectCast(d, FrmRecordList)
+                      WithModal(Sub()
+                                    f.CmbRoute.SelectedIndex = f.CmbRoute.FindStringExact("北线")
+                                    f.DTPStime.Value = Today
+                                    f.ToolStripButton1.PerformClick()
+                                    f.DataGridView2.CurrentCell = f.DataGridView2.Rows(0).Cells(1)
+                                    f.DeleteRecordToolStripMenuItem.PerformClick()
+                                End Sub,
+                                Sub(m)
+                                    If m IsNot f Then m.DialogResult = DialogResult.OK
+                                End Sub)
+                  End Sub)
+        Assert.Equal({1, 0}, {CInt(Scalar("select count(*) from patroltime where AddCardNum='00A1'")), CInt(Scalar("select count(*) from patroltime where AddCardNum='00B1'"))})
     End Sub
 
     <Fact>
