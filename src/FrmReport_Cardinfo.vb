@@ -37,9 +37,12 @@ Public Class FrmReport_Cardinfo
 
             Dim myDs As New DataSet
 
-            myConn.Open()
-            myDap.Fill(myDs)
-            myConn.Close()
+            Try
+                myConn.Open()
+                myDap.Fill(myDs)
+            Finally
+                myConn.Close()
+            End Try
             ReportViewer1.ProcessingMode = ProcessingMode.Local
             Dim reportPath As String = "Reports/Rpt_cardinfo.rdlc"
             Dim reportDSName As String = "DataSet_cardinfo"
@@ -66,7 +69,7 @@ Public Class FrmReport_Cardinfo
             If ex.Message = "An error occurred during local report processing." Then
                 If MsgBox(rm1.GetString("str91").ToString() _
                     + "‘Microsoft .NET Framework v2.0 SP1’，" + rm1.GetString("str92").ToString(), _
-                    MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, "") = MsgBoxResult.Ok Then
+                    MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, "") = MsgBoxResult.Ok Then
                     Call Process.Start("https://downloads.example/netfx20sp1")
                 End If
             Else
@@ -107,8 +110,11 @@ Public Class FrmReport_Cardinfo
             FileStr = New FileStream(FileName, FileMode.Create)
 
             'Write The File And Close It 
-            FileStr.Write(bytes, 0, bytes.Length)
-            FileStr.Close()
+            Try
+                FileStr.Write(bytes, 0, bytes.Length)
+            Finally
+                FileStr.Close()
+            End Try
             System.Windows.Forms.MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "Info")
