@@ -92,7 +92,7 @@ Public Class FrmReport_DownData
             ' Only this exact message text offers the download. Any other error just shows its
             ' message.
             If ex.Message = "An error occurred during local report processing." Then
-                If MsgBox(rm1.GetString("str91").ToString & "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.GetString("str92").ToString, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "") = MsgBoxResult.Ok Then
+                If MsgBox(rm1.GetString("str91").ToString & "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.GetString("str92").ToString, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Ok Then
                     Process.Start("http://pan.baidu.com/s/17B0To")
                 End If
             Else
@@ -133,9 +133,9 @@ Public Class FrmReport_DownData
             ' Rendering happens before the file is opened, so a failed render never truncates an
             ' existing file. FileMode.Create overwrites it.
             Dim bytes As Byte() = ReportViewer1.LocalReport.Render("Excel", Nothing, strMimeType, strEncoding, mstrFileExtension, streamIds, rpWarnings)
-            Dim fs As New System.IO.FileStream(mstrPath_strRowCirculMS, System.IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New System.IO.FileStream(mstrPath_strRowCirculMS, System.IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")

@@ -99,7 +99,7 @@ Public Class FrmReport_Records
                 ' This matches the exact English message text, so any other wording falls through
                 ' to the plain message box.
                 If ex.Message = "An error occurred during local report processing." Then
-                    If MsgBox(rm1.getstring("str91").ToString + "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.getstring("str92").ToString, vbOKCancel + vbCritical + vbQuestion + vbDefaultButton1 + vbApplicationModal, "") = vbOK Then
+                    If MsgBox(rm1.getstring("str91").ToString + "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.getstring("str92").ToString, vbOKCancel + vbCritical + vbDefaultButton1 + vbApplicationModal, "") = vbOK Then
                         Process.Start("http://downloads.example/dotnetfx")
                     End If
                 Else
