@@ -87,7 +87,7 @@ Public Class FrmReport_Drop
             ' Only this exact message leads to the runtime prompt; any other error shows its own
             ' message.
             If ex.Message = "An error occurred during local report processing." Then
-                If MsgBox(rm1.GetString("str91").ToString + "‘Microsoft .NET Framework v2.0 SP1’，" + rm1.GetString("str92").ToString, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "") = MsgBoxResult.Ok Then
+                If MsgBox(rm1.GetString("str91").ToString + "‘Microsoft .NET Framework v2.0 SP1’，" + rm1.GetString("str92").ToString, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel, "") = MsgBoxResult.Ok Then
                     System.Diagnostics.Process.Start("http://pan.baidu.com/s/17B0To")
                 End If
             Else
@@ -118,9 +118,9 @@ Public Class FrmReport_Drop
             End Try
             Dim bytes As [Byte]() = Me.ReportViewer1.LocalReport.Render("Excel", Nothing, mimeType, encoding, extension, streamids, warnings)
             ' FileMode.Create overwrites any existing file at the chosen path.
-            Dim fs As New FileStream(exportDir, FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New FileStream(exportDir, FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             MessageBox.Show(rm1.GetString("str99"), "")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "")
