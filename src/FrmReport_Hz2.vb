@@ -84,7 +84,7 @@ Public Class FrmReport_Hz2
         Catch ex As Exception
             ' The exact English message is compared, so any other wording gets the generic box.
             If ex.Message = "An error occurred during local report processing." Then
-                If MsgBox(rm1.getstring("str91").ToString & "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.getstring("str92").ToString, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, "") = MsgBoxResult.Ok Then
+                If MsgBox(rm1.getstring("str91").ToString & "‘Microsoft .NET Framework v2.0 SP1’，" & rm1.getstring("str92").ToString, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Ok Then
                     System.Diagnostics.Process.Start("http://files.example/s/dotnet-fx")
                 End If
             Else
