@@ -159,8 +159,11 @@ Public Class FrmRecordlist_report
             '输出文件
             file = New FileStream(outFileName, FileMode.Create)
             ' FileMode.Create replaces an existing file of the same name.
-            file.Write(bytes, 0, bytes.Length)
-            file.Close()
+            Try
+                file.Write(bytes, 0, bytes.Length)
+            Finally
+                file.Close()
+            End Try
             MessageBox.Show(rm1.getstring("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -200,8 +203,11 @@ Public Class FrmRecordlist_report
             '输出文件
 
             file = New FileStream(outFileName, FileMode.Create)
-            file.Write(bytes, 0, bytes.Length)
-            file.Close()
+            Try
+                file.Write(bytes, 0, bytes.Length)
+            Finally
+                file.Close()
+            End Try
             MessageBox.Show("Export successfully", "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")

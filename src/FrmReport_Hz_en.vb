@@ -68,8 +68,11 @@ Public Class FrmReport_Hz_en
             m_Bytes = ReportViewer1.LocalReport.Render("Excel", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             ' FileMode.Create overwrites an existing file at the chosen path without asking again.
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -96,8 +99,11 @@ Public Class FrmReport_Hz_en
             End Using
             m_Bytes = ReportViewer2.LocalReport.Render("Excel", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -123,8 +129,11 @@ Public Class FrmReport_Hz_en
             End Using
             m_Bytes = ReportViewer3.LocalReport.Render("Excel", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -153,8 +162,11 @@ Public Class FrmReport_Hz_en
             ' made after load is included.
             m_Bytes = ReportViewer1.LocalReport.Render("pdf", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -181,8 +193,11 @@ Public Class FrmReport_Hz_en
             End Using
             m_Bytes = ReportViewer2.LocalReport.Render("pdf", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -209,8 +224,11 @@ Public Class FrmReport_Hz_en
             End Using
             m_Bytes = ReportViewer3.LocalReport.Render("pdf", Nothing, mimeType, encoding, fileNameExtension, streamids, warnings)
             fstream = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
-            fstream.Write(m_Bytes, 0, m_Bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(m_Bytes, 0, m_Bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.GetString("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")

@@ -148,8 +148,11 @@ Public Class FrmReport_PlanD
             Bytes = Me.ReportViewer1.LocalReport.Render("Excel", Nothing, mimeType, encoding, extension, streamIDs, warnings)
             ' FileMode.Create overwrites an existing file.
             objFileStream = New FileStream(exlPath, FileMode.Create)
-            objFileStream.Write(Bytes, 0, Bytes.Length)
-            objFileStream.Close()
+            Try
+                objFileStream.Write(Bytes, 0, Bytes.Length)
+            Finally
+                objFileStream.Close()
+            End Try
 
             MessageBox.Show(rm1.getstring("str99"), "Info")
         Catch ex As Exception
