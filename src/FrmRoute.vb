@@ -220,7 +220,7 @@ err1:
         conn.Execute(tempsql)
         ' The insert does not return the generated RouteId, so the new row is read back by name to
         ' get it.
-        tempsql = "select * from route where routename='" & Replace(input1, "'", "''") & "'"
+        tempsql = "select * from route where routename='" & Replace(input1, "'", "''") & "' order by routeid desc"
         myrs.Open(tempsql, conn, 1, 1)
         TreeViewRoute.Nodes.Add(input1)
         TreeViewRoute.Nodes(TreeViewRoute.Nodes.Count - 1).ToolTipText = myrs.Fields("RouteId").Value
@@ -237,6 +237,7 @@ err1:
         Dim input1 As String
         Dim tempsql As String
         If TreeViewRoute.Nodes.Count = 0 Then Exit Sub
+        If TreeViewRoute.SelectedNode.ToolTipText = "" Then Exit Sub
         input1 = InputBox(rm.getstring("str10"), rm.getstring("str8"), TreeViewRoute.SelectedNode.Text)
         If Trim(input1) = "" Then Exit Sub
         tempsql = "update route set routename='" & Replace(input1, "'", "''") & "' where routeid=" & TreeViewRoute.SelectedNode.ToolTipText
@@ -434,6 +435,7 @@ err1:
         '取出后一个的内容
         currentavixid = TreeViewAddr.SelectedNode.ToolTipText
         currentthisid = TreeViewAddr.SelectedNode.Text
+        If currentavixid = "" Then Exit Sub
         nodeid = TreeViewAddr.SelectedNode.Index
         ' The last card cannot move down.
         If nodeid = TreeViewAddr.Nodes(0).Nodes.Count - 1 Then Exit Sub

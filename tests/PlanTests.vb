@@ -115,6 +115,9 @@ Public Class PlanTests
         f.btnDown.PerformClick()
         f.TreeViewAddr.SelectedNode = f.TreeViewAddr.Nodes(0).Nodes(2)
         f.btnUp.PerformClick()
+        ' the route's own node has no card to move
+        f.TreeViewAddr.SelectedNode = f.TreeViewAddr.Nodes(0)
+        f.btnDown.PerformClick()
         Assert.Equal({b, c, a}, orders())
         Assert.Equal({"Store", "Yard", "Gate"}, f.TreeViewAddr.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
 
