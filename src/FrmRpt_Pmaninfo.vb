@@ -38,9 +38,12 @@ Public Class FrmRpt_Pmaninfo
             Dim adp As New System.Data.OleDb.OleDbDataAdapter(CommandText, connection)
             Dim newDS As New System.Data.DataSet()
 
-            connection.Open()
-            adp.Fill(newDS)
-            connection.Close()
+            Try
+                connection.Open()
+                adp.Fill(newDS)
+            Finally
+                connection.Close()
+            End Try
             Dim RDLCFile As String = "Reports/Rpt_pmaninfo.rdlc"
             Dim ReportDS As String = "DataSet1"
             Me.ReportViewer1.ProcessingMode = ProcessingMode.Local
@@ -67,7 +70,7 @@ Public Class FrmRpt_Pmaninfo
                 If MsgBox(rm1.getstring("str91").ToString _
                     & "‘Microsoft .NET Framework v2.0 SP1’，" _
                     & rm1.getstring("str92").ToString, MsgBoxStyle.Critical _
-                    + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, rm.getstring("str24").ToString) _
+                    + MsgBoxStyle.OkCancel, rm.getstring("str24").ToString) _
                     = MsgBoxResult.Ok Then
                     Process.Start("http://downloads.example/s/framework")
                 End If
@@ -99,8 +102,11 @@ Public Class FrmRpt_Pmaninfo
             End Using
             bytes = ReportViewer1.LocalReport.Render("Excel", Nothing, mimeType, encoding, extension, streamids, warnings)
             fstream = New FileStream(filename, FileMode.Create)
-            fstream.Write(bytes, 0, bytes.Length)
-            fstream.Close()
+            Try
+                fstream.Write(bytes, 0, bytes.Length)
+            Finally
+                fstream.Close()
+            End Try
             MessageBox.Show(rm1.getstring("str99"), "Info")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
