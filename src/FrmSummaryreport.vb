@@ -23,6 +23,7 @@ Public Class FrmSummaryreport
                 myrs.MoveNext()
             Next
         Else
+            myrs.Close()
             Exit Sub
         End If
         myitem = Me.CmbRoute.Items(0)
@@ -153,7 +154,7 @@ wrong:
         myrs.Close()
         myrs = Nothing
         myrs2 = Nothing
-        Me.TreeViewRoute.SelectedNode = Me.TreeViewRoute.Nodes(0)
+        If Me.TreeViewRoute.Nodes.Count > 0 Then Me.TreeViewRoute.SelectedNode = Me.TreeViewRoute.Nodes(0)
         Me.TreeViewRoute.ExpandAll()
     End Sub
 
@@ -320,9 +321,9 @@ wrong:
                 ' literal.
                 sql = "  insert into DPlan (PlanSTime,PlanETime,AddName,Status,PlanManId,RouteId,AddCardNum) " _
                 & "select " _
-                & "iif([plan].stime<[plan].etime and [plan].nextday=1 ,(#" & DateAdd("d", 1, onedate) & " #    + [plan].stime)  ,  " _
-                & "iif([plan].stime<[plan].etime and [plan].nextday=0 ,(#" & onedate & " #  + [plan].stime),(#" & onedate & " #   + [plan].stime)))  as stime," _
-                & "iif(nextday=1,(#" & DateAdd("d", 1, onedate) & " #   + [plan].etime), iif(nextday=0,(#" & onedate & " #      + [plan].etime)) )as etime ,  " _
+                & "iif([plan].stime<[plan].etime and [plan].nextday=1 ,(#" & AccessDate(DateAdd("d", 1, onedate)) & " #    + [plan].stime)  ,  " _
+                & "iif([plan].stime<[plan].etime and [plan].nextday=0 ,(#" & AccessDate(onedate) & " #  + [plan].stime),(#" & AccessDate(onedate) & " #   + [plan].stime)))  as stime," _
+                & "iif(nextday=1,(#" & AccessDate(DateAdd("d", 1, onedate)) & " #   + [plan].etime), iif(nextday=0,(#" & AccessDate(onedate) & " #      + [plan].etime)) )as etime ,  " _
                  & "cardinfo.cardname ,0,[plan].pmanid ,route.routeid,cardinfo.cardnum " _
                  & "From [plan], cardinfo,route " _
                  & "where [plan].routeid=route.routeid and cardinfo.grid =route.routeid and route.routename='" & Replace(Me.CmbRoute.Text, "'", "''") & "' " _
@@ -414,6 +415,7 @@ wrong:
         Me.Enabled = False
         If Me.CmbRoute.Text = "" Then
             MsgBox(rm.getstring("str55"), MsgBoxStyle.MsgBoxHelp, rm.getstring("str30"))
+            Me.Enabled = True
             Exit Sub
         End If
 
@@ -439,7 +441,7 @@ wrong:
         ' The bar has 2 steps for clearing, one per day, then 3 more. After the loop, i is one
         ' past lngDateDiff, so the last value 4 + i equals Maximum. Example: for 3 days, Maximum
         ' is 7 and the bar goes 2, 3, 4, 6, 7.
-        Me.ProgressBar1.Maximum = 2 + lngDateDiff + 3
+        Me.ProgressBar1.Maximum = 2 + Math.Max(lngDateDiff, -1) + 3
 
 
 
@@ -538,12 +540,12 @@ wrong:
             ' weekday() are used. By default weekday() counts Sunday as 1.
             sql = "  insert into DPlan (PlanSTime,PlanETime,AddName,Status,PlanManId,RouteId,AddCardNum) " _
                 & "select " _
-                & "iif([plan].stime<[plan].etime and [plan].nextday=1 ,(#" & DateAdd("d", 1, onedate) & " #    + [plan].stime)  ,  " _
-                & "iif([plan].stime<[plan].etime and [plan].nextday=0 ,(#" & onedate & " #  + [plan].stime),(#" & onedate & " #   + [plan].stime)))  as stime," _
-                & "iif(nextday=1,(#" & DateAdd("d", 1, onedate) & " #   + [plan].etime), iif(nextday=0,(#" & onedate & " #      + [plan].etime)) )as etime ,  " _
+                & "iif([plan].stime<[plan].etime and [plan].nextday=1 ,(#" & AccessDate(DateAdd("d", 1, onedate)) & " #    + [plan].stime)  ,  " _
+                & "iif([plan].stime<[plan].etime and [plan].nextday=0 ,(#" & AccessDate(onedate) & " #  + [plan].stime),(#" & AccessDate(onedate) & " #   + [plan].stime)))  as stime," _
+                & "iif(nextday=1,(#" & AccessDate(DateAdd("d", 1, onedate)) & " #   + [plan].etime), iif(nextday=0,(#" & AccessDate(onedate) & " #      + [plan].etime)) )as etime ,  " _
                  & "cardinfo.cardname ,0,[plan].pmanid ,route.routeid,cardinfo.cardnum " _
                  & "From [plan], cardinfo,route " _
-                 & "where [plan].routeid=route.routeid and  [plan].ForTypeNum=weekday(#" & onedate & "#) and cardinfo.grid =route.routeid and route.routename='" & Replace(Me.CmbRoute.Text, "'", "''") & "' " _
+                 & "where [plan].routeid=route.routeid and  [plan].ForTypeNum=weekday(#" & AccessDate(onedate) & "#) and cardinfo.grid =route.routeid and route.routename='" & Replace(Me.CmbRoute.Text, "'", "''") & "' " _
                  & "order by [plan].id, cardinfo.[order] "
             conn.Execute(sql)
             System.Threading.Thread.Sleep(1)
@@ -580,6 +582,10 @@ wrong:
         End If
     End Sub
 
+
+    Private Function AccessDate(ByVal d As Date) As String
+        Return d.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
+    End Function
 
     Public Sub Tjhz_3()
         Dim i, j, rr As Integer
