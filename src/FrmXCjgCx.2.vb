@@ -230,6 +230,7 @@ Partial Public Class FrmXCjgCx
                     Allnbase = strTest.RecordCount
                     strTest.Close()
                 Else
+                    str1 = TreeViewRoute.Nodes.Item(0).Nodes(i).Text
                     strTest.Close()
                 End If
                 sql = "select addname from linshi1 where AddCardNum='" & Replace(path, "'", "''") & "' and PatrolTime  is null  "
@@ -304,7 +305,7 @@ Partial Public Class FrmXCjgCx
                 LLnum = DPlan - JZPlan
 
                 '第四步算出未开始巡更人员
-                sqls = "select addname  from linshi1 where status=1 " & AddCardNum & ""
+                sqls = "select addname  from linshi1 where status=1 and planmanid=" & Lid & "" & AddCardNum & ""
                 ADOrs.Open(sqls, conn, 1, 1)
                 WJZPlan = ADOrs.RecordCount
                 ADOrs.Close()
@@ -369,8 +370,10 @@ Partial Public Class FrmXCjgCx
         rs.Open(str, conn, 1, 1)
         ' When TJHZ is empty the grid keeps whatever it showed before.
         If rs.RecordCount = 0 Then
+            rs.Close()
             Exit Sub
         End If
+        rs.Close()
         ' Mono fails to rebind a grid left on DisplayedCells auto-sizing, so it is reset first.
         DataGridView3.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         DataGridView3.Columns.Clear()
@@ -432,6 +435,7 @@ L0:
         ' Rounds half away from zero to Number decimals by rounding the magnitude and then
         ' restoring the sign. For example, 0.12345 at 4 places gives Int(1234.5 + 0.5) / 10000 =
         ' 0.1235, and -0.12345 gives -0.1235.
+        If Double.IsNaN(MainNumber) Then Return 0
         CRound = (Math.Sign(MainNumber) * Int(Math.Sign(MainNumber) * MainNumber * 10 ^ Number + 0.5)) / 10 ^ Number
     End Function
 
