@@ -12,7 +12,7 @@ Partial Public Class FrmXCjgCx
         Dim tff As Boolean
 
         ' A single row has no neighbour to compare, so nothing is merged or coloured.
-        If DataGridView2.Rows.Count = 1 Then
+        If DataGridView2.Rows.Count <= 1 Then
             ProgressBar1.Visible = False
             Exit Sub
         End If
