@@ -261,6 +261,7 @@ cont:
 ' Any failure above, from either database call or a missing grid column, lands here and is shown
 ' with an exclamation icon (48).
 err1:
+        If conn2 IsNot Nothing Then conn2.Close()
         MsgBox(Err.Description, 48, rm.getstring("str30"))
     End Sub
 
