@@ -240,6 +240,8 @@ Partial Public Class FrmXCjgCx
         myconn.Close()
         Exit Sub
 err:
+        If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        If myconn IsNot Nothing Then myconn.Close()
         MsgBox(Err.Description, 48, rm.getstring("str30"))
     End Sub
 
