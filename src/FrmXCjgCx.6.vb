@@ -52,7 +52,7 @@ Partial Public Class FrmXCjgCx
     End Function
 
     Sub OldRecordCX_Cardinfo()
-        ' Any failure below jumps to wd_d and only shows the error text.
+        ' Any failure below jumps to wd_d, which closes the grid connection and shows the error text.
         On Error GoTo wd_d
         Dim Sqlstr As String
         Dim rs As New ADODB.Recordset
@@ -60,9 +60,9 @@ Partial Public Class FrmXCjgCx
         Dim addCondtion As String
 
         Dim dtatim As Date, daytime As Date
-        ' The whole start day through the end of the end day are queried, from 00:00:01 to
+        ' The whole start day through the end of the end day are queried, from 00:00:00 to
         ' 23:59:59.
-        dtatim = Format(DTPStime.Value, "yyyy-MM-dd 00:00:01")
+        dtatim = Format(DTPStime.Value, "yyyy-MM-dd 00:00:00")
         daytime = Format(DTPEtime.Value, "yyyy-MM-dd 23:59:59")
         If CmbRoute.Text = "" Then Exit Sub
 
@@ -140,8 +140,8 @@ Partial Public Class FrmXCjgCx
 
             Sqlstr = Sqlstr & " where  route.routename='" & Replace(CmbRoute.Text, "'", "''") & "' and status.id=patroltime.statusnameid and cardinfo.grid=route.routeid " & _
                     " and  patroltime.addcardnum=cardinfo.cardnum   and patroltime.patroltime  BETWEEN   " & _
-                    "'" & dtatim & "'   AND   " & _
-                    "'" & daytime & "' " & _
+                    "'" & dtatim.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'   AND   " & _
+                    "'" & daytime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' " & _
                     " and patroltime.machinenumber= machineinfo.machinenumber" & temp & _
                         "    " & addCondtion _
                         & "  order by Convert(varchar,patroltime.patroltime, 120)"
@@ -153,8 +153,8 @@ Partial Public Class FrmXCjgCx
 
             Sqlstr = Sqlstr & " where  route.routename='" & Replace(CmbRoute.Text, "'", "''") & "' and status.id=patroltime.statusnameid and cardinfo.grid=route.routeid " & _
                     " and  patroltime.addcardnum=cardinfo.cardnum  and    patroltime.patroltime  BETWEEN   " & _
-                    "#" & dtatim & "#   AND   " & _
-                    "#" & daytime & "# " & _
+                    "#" & dtatim.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#   AND   " & _
+                    "#" & daytime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# " & _
                     " and patroltime.machinenumber= machineinfo.machinenumber" & temp & _
                         "    " & addCondtion & " order by patroltime.id"
 
@@ -165,8 +165,8 @@ Partial Public Class FrmXCjgCx
 
             Sqlstr = Sqlstr & " where  route.routename='" & Replace(CmbRoute.Text, "'", "''") & "' and status.id=patroltime.statusnameid and cardinfo.grid=route.routeid " & _
                     " and  patroltime.addcardnum=cardinfo.cardnum  and    patroltime.patroltime  BETWEEN   " & _
-                    "#" & dtatim & "#   AND   " & _
-                    "#" & daytime & "# " & _
+                    "#" & dtatim.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#   AND   " & _
+                    "#" & daytime.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# " & _
                     " and patroltime.machinenumber= machineinfo.machinenumber" & temp & _
                         "    " & addCondtion & "   order by format(patroltime.patroltime,'yyyy-MM-dd HH:mm:ss')   "
         End If
@@ -248,6 +248,7 @@ Partial Public Class FrmXCjgCx
 
         Exit Sub
 wd_d:
+        If constr IsNot Nothing Then constr.Close()
         MsgBox(Err.Description)
     End Sub
 End Class
