@@ -187,7 +187,7 @@ Partial Public Class FrmXCjgCx
             ' row.
             If .Rows.Count = 1 Then Exit Sub
             ' A row with no card number has nothing to match in the delete, so it is skipped.
-            If IsDBNull(.Rows(mySelRow0).Cells(3).Value) Then
+            If .Rows(mySelRow0).IsNewRow OrElse IsDBNull(.Rows(mySelRow0).Cells(3).Value) OrElse .Rows(mySelRow0).Cells(3).Value Is Nothing Then
                 Exit Sub
             End If
             mybz = MessageBox.Show(rm.getstring("str76"), "", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
