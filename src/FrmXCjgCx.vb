@@ -131,7 +131,7 @@ Partial Public Class FrmXCjgCx
         End If
         ' After the loop i equals RecordCount, so 0 means the route table is empty and no default
         ' route is chosen.
-        If (i = 0) Then Exit Sub
+        If (i = 0) Then rec.Close() : Exit Sub
         itm = Me.CmbRoute.Items(0)
         If Not itm Is Nothing Then
             Me.CmbRoute.Text = itm.text
@@ -188,6 +188,7 @@ err_:
         rec = Nothing
         recCard = Nothing
 
+        If Me.TreeViewRoute.Nodes.Count = 0 Then Exit Sub
         Me.TreeViewRoute.SelectedNode = Me.TreeViewRoute.Nodes(0)
         Me.TreeViewRoute.ExpandAll()
     End Sub
@@ -222,9 +223,9 @@ err_:
         Me.Label7.Left = Me.Label6.Left
         Me.Label7.Top = Me.DataGridView6.Top + Me.DataGridView6.Height + 10
         Me.DataGridView7.Width = Me.DataGridView3.Width - 5
-        Me.DataGridView7.Height = Me.TabControl1.Height - Me.DataGridView7.Top - 30
         Me.DataGridView7.Left = 0
         Me.DataGridView7.Top = Me.Label7.Top + Me.Label7.Height + 5
+        Me.DataGridView7.Height = Me.TabControl1.Height - Me.DataGridView7.Top - 30
         Me.btnPrint1.Top = Me.Label5.Top - 5
         Me.btnPrint2.Top = Me.Label6.Top - 5
         Me.btnPrint3.Top = Me.Label7.Top - 5
