@@ -82,8 +82,8 @@ Partial Public Class FrmMain
                 For Each m In Me.MdiChildren
                     m.Close()
                 Next
-                Me.Dispose(True)
                 Me.Close()
+                Return
 
             End If
 
@@ -123,25 +123,29 @@ Partial Public Class FrmMain
 
     Sub Creatfiled()
         Try
-            ' Only Dbset is checked. If Dbset is missing but a later column already exists, its
-            ' ALTER throws, the Catch swallows it, and the remaining columns and updates are
-            ' skipped.
+            ' Each column is checked on its own, so columns that already exist are skipped and
+            ' only the missing ones are added.
+            ' A DEFAULT fills only rows inserted later, so existing users are granted the new
+            ' rights here. A bit set to -1 is stored as true, since any non-zero value
+            ' converts to true.
             If Not isColexisted("Dbset") Then
                 conn.Execute("ALTER   TABLE   userinfo   add  Dbset  bit DEFAULT -1  ")
-                conn.Execute("ALTER   TABLE   userinfo   add  ClearOldRecord  bit DEFAULT -1  ")
-
-                conn.Execute("ALTER   TABLE   userinfo   add  DelRecprd  bit DEFAULT -1  ")
-                conn.Execute("ALTER   TABLE   userinfo   add  ExportData  bit DEFAULT -1  ")
-                conn.Execute("ALTER   TABLE   userinfo   add  PlanDelorAdd  bit DEFAULT -1  ")
-
-
-                ' A DEFAULT fills only rows inserted later, so existing users are granted the new
-                ' rights here. A bit set to -1 is stored as true, since any non-zero value
-                ' converts to true.
                 conn.Execute("update userinfo set DBset= -1")
+            End If
+            If Not isColexisted("ClearOldRecord") Then
+                conn.Execute("ALTER   TABLE   userinfo   add  ClearOldRecord  bit DEFAULT -1  ")
                 conn.Execute("update userinfo set  ClearOldRecord= -1")
+            End If
+            If Not isColexisted("DelRecprd") Then
+                conn.Execute("ALTER   TABLE   userinfo   add  DelRecprd  bit DEFAULT -1  ")
                 conn.Execute("update userinfo set  DelRecprd = -1")
+            End If
+            If Not isColexisted("ExportData") Then
+                conn.Execute("ALTER   TABLE   userinfo   add  ExportData  bit DEFAULT -1  ")
                 conn.Execute("update userinfo set  ExportData = -1")
+            End If
+            If Not isColexisted("PlanDelorAdd") Then
+                conn.Execute("ALTER   TABLE   userinfo   add  PlanDelorAdd  bit DEFAULT -1  ")
                 conn.Execute("update userinfo set PlanDelorAdd = -1")
             End If
 
@@ -277,7 +281,7 @@ errhand:
         ' DateDiff by Day counts calendar-day boundaries, not 24-hour spans. With BackupDay "7"
         ' and the last backup 7 or more days back, closing the window starts a backup.
         Dim ooo As Long = DateDiff(DateInterval.Day, CDate(Backuptime), Now)
-        If ooo >= CLng(BackupDay) Then
+        If IsNumeric(BackupDay) AndAlso ooo >= CLng(BackupDay) Then
             backupDB()
         End If
         DisconnMyDB()
