@@ -53,8 +53,8 @@ Module TestSupport
         Return main
     End Function
 
-    ''' <summary>Runs action; each modal form seen meanwhile is handed once to answer, which fills or closes it, and disposed at the end.</summary>
-    Sub WithModal(action As Action, answer As Action(Of Form))
+    ''' <summary>Runs action; each modal form seen meanwhile is handed once to answer, which fills or closes it, and disposed at the end unless keep holds it.</summary>
+    Sub WithModal(action As Action, answer As Action(Of Form), Optional keep As List(Of Form) = Nothing)
         Dim seen As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -70,7 +70,7 @@ Module TestSupport
             t.Dispose()
             ' Mono disposes no dialog after ShowDialog; left to the finalizer, it crashes the run.
             For Each f In seen
-                If Not f.IsDisposed Then f.Dispose()
+                If Not f.IsDisposed AndAlso (keep Is Nothing OrElse Not keep.Contains(f)) Then f.Dispose()
             Next
         End Try
     End Sub
@@ -78,11 +78,13 @@ Module TestSupport
     ''' <summary>Runs action, closes every message box it shows and returns their texts.</summary>
     Function MessagesOf(action As Action) As List(Of String)
         Dim texts As New List(Of String)
+        ' a dialog that was open before the action stays open
+        Dim open = Application.OpenForms.Cast(Of Form).ToList()
         WithModal(action, Sub(f)
                               If f.GetType().Name <> "MessageBoxForm" Then Return
                               texts.Add(MessageText(f))
                               f.Close()
-                          End Sub)
+                          End Sub, open)
         Return texts
     End Function
 
