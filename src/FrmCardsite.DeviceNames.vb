@@ -60,93 +60,93 @@ Partial Public Class FrmCardsite
                 Exit Sub
             End If
             Try
-            For cc = 0 To DataGridView1.Rows.Count - 1
-                ' Every row needs values in columns 1 and 2.
-                idcardno = DataGridView1.Rows(cc).Cells(1).Value.ToString
+                For cc = 0 To DataGridView1.Rows.Count - 1
+                    ' Every row needs values in columns 1 and 2.
+                    idcardno = DataGridView1.Rows(cc).Cells(1).Value.ToString
 
-                gh = DataGridView1.Rows(cc).Cells(2).Value.ToString
-                'str8 地点名必需１６个字符32个字节
-                If Len(idcardno) > 16 Then
-                    idcardno = Mid(idcardno, 1, 16)
-                End If
-                ' GBK gives at most two bytes per character, so 16 characters fit the 32-byte name
-                ' field at bytes 4..35.
-                Dim nationBytes As Byte() = System.Text.Encoding.GetEncoding("gbk").GetBytes(idcardno)
-                Dim intA As Integer = UBound(nationBytes)
-                bValue8 = New Byte(39) {}
-                bValue8(0) = &HF0
-                bValue8(1) = &H1
-                bValue8(2) = &H17
-                bValue8(3) = &H24
-                For i = 0 To UBound(nationBytes)
-                    bValue8(4 + i) = CByte("&H" + Hex(nationBytes(i)))
-                Next
-                ' After the loop, i equals the name byte count, so this zero-fills up to byte 35.
-                ' A 5-byte name fills bytes 9..35; an empty name fills 4..35.
-                For kk = 0 To (32 - intA - 2)
-                    bValue8(4 + i + kk) = 0
-                Next kk
-                'gh
-                bValue8(36) = CByte("&H" + Mid(gh, 1, 2))
-                bValue8(37) = CByte("&H" + Mid(gh, 3, 2))
-                bValue8(38) = CByte("&H" + Mid(gh, 5, 2))
-                bValue8(39) = CByte("&H" + Mid(gh, 7, 2))
-                ' The checksum covers bytes 0..39 only. It is appended low byte first: 0x1A2B
-                ' gives byte 40 = 2B and byte 41 = 1A.
-                crc_val = CRC_CCITT(bValue8)
-                ii = ((crc_val And &HFF00) \ 256) And &HFF
-                crch_ccitt = crc_val And &HFF
-                ReDim Preserve bValue8(41)
-                bValue8(40) = CByte("&H" + Hex(crch_ccitt))
-                bValue8(41) = CByte("&H" + Hex(ii))
-
-                ' Clears old input so the bytes read next belong to this frame's reply.
-                mySerialPort.DiscardInBuffer() '清空串口当前的数据
-                mySerialPort.Write(bValue8, 0, 42)
-                TimeDelay(100)
-
-                backlen = mySerialPort.BytesToRead
-                ' A reply shorter than five bytes ends the whole run and closes the port; later
-                ' rows are not sent.
-                If backlen < 5 Then
-                    mySerialPort.DiscardInBuffer() '清空串口当前的数据
-                    mySerialPort.Close()
-                    MsgBox("通讯中断")
-                    Me.Enabled = True
-
-                    Exit Sub
-                End If
-
-                Dim recBuf(0 To backlen - 1) As Byte
-
-                mySerialPort.Read(recBuf, 0, backlen)
-                For kk = 0 To backlen - 1
-                    m = Hex(recBuf(kk))
-                    TextBox2.AppendText(IIf(Len(m) > 1, m, "0" & m) & " ")
-                Next
-                TextBox2.Text = TextBox2.Text + vbCrLf
-                Label1.Text = Label1.Text + 1
-                ' The reply's last two bytes carry its checksum, low byte first, the same order as
-                ' the frame sent.
-                crc_val = CRC_CCITT_YZ(recBuf)
-                ii = ((crc_val And &HFF00) \ 256) And &HFF
-                crch_ccitt = crc_val And &HFF
-
-                TextBox2.Text = TextBox2.Text + "::" + Hex(crch_ccitt) + "-" + Hex(recBuf(backlen - 2)) : TextBox2.Text = TextBox2.Text + vbCrLf
-                TextBox2.Text = TextBox2.Text + "::" + Hex(ii) + "-" + Hex(recBuf(backlen - 1))
-                TextBox2.Text = TextBox2.Text + vbCrLf
-                If Hex(crch_ccitt) = Hex(recBuf(backlen - 2)) And Hex(ii) = Hex(recBuf(backlen - 1)) Then
-                    ' Bytes 1 and 2 as two-digit hex; "0217" matches bytes 1..2 of the frame sent.
-                    linkstr = IIf(Len(Hex(recBuf(1))) > 1, Hex(recBuf(1)), "0" & Hex(recBuf(1))) & IIf(Len(Hex(recBuf(2))) > 1, Hex(recBuf(2)), "0" & Hex(recBuf(2)))
-                    If linkstr = "0217" Then
+                    gh = DataGridView1.Rows(cc).Cells(2).Value.ToString
+                    'str8 地点名必需１６个字符32个字节
+                    If Len(idcardno) > 16 Then
+                        idcardno = Mid(idcardno, 1, 16)
                     End If
-                Else
-                    MsgBox("校验码错误")
-                End If
-            Next cc
+                    ' GBK gives at most two bytes per character, so 16 characters fit the 32-byte name
+                    ' field at bytes 4..35.
+                    Dim nationBytes As Byte() = System.Text.Encoding.GetEncoding("gbk").GetBytes(idcardno)
+                    Dim intA As Integer = UBound(nationBytes)
+                    bValue8 = New Byte(39) {}
+                    bValue8(0) = &HF0
+                    bValue8(1) = &H1
+                    bValue8(2) = &H17
+                    bValue8(3) = &H24
+                    For i = 0 To UBound(nationBytes)
+                        bValue8(4 + i) = CByte("&H" + Hex(nationBytes(i)))
+                    Next
+                    ' After the loop, i equals the name byte count, so this zero-fills up to byte 35.
+                    ' A 5-byte name fills bytes 9..35; an empty name fills 4..35.
+                    For kk = 0 To (32 - intA - 2)
+                        bValue8(4 + i + kk) = 0
+                    Next kk
+                    'gh
+                    bValue8(36) = CByte("&H" + Mid(gh, 1, 2))
+                    bValue8(37) = CByte("&H" + Mid(gh, 3, 2))
+                    bValue8(38) = CByte("&H" + Mid(gh, 5, 2))
+                    bValue8(39) = CByte("&H" + Mid(gh, 7, 2))
+                    ' The checksum covers bytes 0..39 only. It is appended low byte first: 0x1A2B
+                    ' gives byte 40 = 2B and byte 41 = 1A.
+                    crc_val = CRC_CCITT(bValue8)
+                    ii = ((crc_val And &HFF00) \ 256) And &HFF
+                    crch_ccitt = crc_val And &HFF
+                    ReDim Preserve bValue8(41)
+                    bValue8(40) = CByte("&H" + Hex(crch_ccitt))
+                    bValue8(41) = CByte("&H" + Hex(ii))
 
-            mySerialPort.DiscardInBuffer() '清空串口当前的数据
-            mySerialPort.Close()
+                    ' Clears old input so the bytes read next belong to this frame's reply.
+                    mySerialPort.DiscardInBuffer() '清空串口当前的数据
+                    mySerialPort.Write(bValue8, 0, 42)
+                    TimeDelay(100)
+
+                    backlen = mySerialPort.BytesToRead
+                    ' A reply shorter than five bytes ends the whole run and closes the port; later
+                    ' rows are not sent.
+                    If backlen < 5 Then
+                        mySerialPort.DiscardInBuffer() '清空串口当前的数据
+                        mySerialPort.Close()
+                        MsgBox("通讯中断")
+                        Me.Enabled = True
+
+                        Exit Sub
+                    End If
+
+                    Dim recBuf(0 To backlen - 1) As Byte
+
+                    mySerialPort.Read(recBuf, 0, backlen)
+                    For kk = 0 To backlen - 1
+                        m = Hex(recBuf(kk))
+                        TextBox2.AppendText(IIf(Len(m) > 1, m, "0" & m) & " ")
+                    Next
+                    TextBox2.Text = TextBox2.Text + vbCrLf
+                    Label1.Text = Label1.Text + 1
+                    ' The reply's last two bytes carry its checksum, low byte first, the same order as
+                    ' the frame sent.
+                    crc_val = CRC_CCITT_YZ(recBuf)
+                    ii = ((crc_val And &HFF00) \ 256) And &HFF
+                    crch_ccitt = crc_val And &HFF
+
+                    TextBox2.Text = TextBox2.Text + "::" + Hex(crch_ccitt) + "-" + Hex(recBuf(backlen - 2)) : TextBox2.Text = TextBox2.Text + vbCrLf
+                    TextBox2.Text = TextBox2.Text + "::" + Hex(ii) + "-" + Hex(recBuf(backlen - 1))
+                    TextBox2.Text = TextBox2.Text + vbCrLf
+                    If Hex(crch_ccitt) = Hex(recBuf(backlen - 2)) And Hex(ii) = Hex(recBuf(backlen - 1)) Then
+                        ' Bytes 1 and 2 as two-digit hex; "0217" matches bytes 1..2 of the frame sent.
+                        linkstr = IIf(Len(Hex(recBuf(1))) > 1, Hex(recBuf(1)), "0" & Hex(recBuf(1))) & IIf(Len(Hex(recBuf(2))) > 1, Hex(recBuf(2)), "0" & Hex(recBuf(2)))
+                        If linkstr = "0217" Then
+                        End If
+                    Else
+                        MsgBox("校验码错误")
+                    End If
+                Next cc
+
+                mySerialPort.DiscardInBuffer() '清空串口当前的数据
+                mySerialPort.Close()
             Finally
                 If mySerialPort.IsOpen Then mySerialPort.Close()
             End Try

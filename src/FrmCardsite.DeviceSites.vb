@@ -80,139 +80,139 @@ Partial Public Class FrmCardsite
 
 
             Try
-            For j = 0 To DataGridView1.Rows.Count - 1
-                '地点， 编号
-                m_CodeStr = DataGridView1.Rows(j).Cells(1).Value.ToString
-                m_SiteStr = DataGridView1.Rows(j).Cells(2).Value.ToString
+                For j = 0 To DataGridView1.Rows.Count - 1
+                    '地点， 编号
+                    m_CodeStr = DataGridView1.Rows(j).Cells(1).Value.ToString
+                    m_SiteStr = DataGridView1.Rows(j).Cells(2).Value.ToString
 
-                ' Sixteen characters at most, because GBK uses one or two bytes per character and
-                ' the name field is 32 bytes.
-                If Len(m_CodeStr) > 16 Then
-                    m_CodeStr = Mid(m_CodeStr, 1, 16)
-                End If
-
-                Dim fscode As System.Text.Encoding
-                fscode = System.Text.Encoding.GetEncoding("gbk")
-
-
-                ByteCodes = fscode.GetBytes(m_CodeStr)
-
-                ' The header is at 0-3, the name at 4-35 and the site at 36-39, with the CRC
-                ' appended at 40-41. Cell 2 needs at least eight hex digits, and each pair becomes
-                ' one byte.
-                ReDim cmdByte(40 - 1)
-
-                cmdByte(0) = 240
-                cmdByte(1) = 1
-                cmdByte(2) = 23
-                ' 36 matches the payload that follows, 32 name bytes plus 4 site bytes. The clear
-                ' command sends 0 here and has no payload.
-                cmdByte(3) = 36
-
-                ' For a 5-byte name, sz1 = 4, so the data sits at 4-8 and i1 runs 0 to 26, zeroing
-                ' 9-35. A 32-byte name gets no padding.
-                Dim sz1 As Integer = UBound(ByteCodes)
-
-                For i = 0 To UBound(ByteCodes)
-                    cmdByte(4 + i) = CStr("&H" & Hex(ByteCodes(i)))
-                Next i
-
-                '保存32位的数据，不足的补0操作
-                For i1 = 0 To 32 - sz1 - 2
-                    cmdByte(4 + i + i1) = 0
-                Next i1
-
-                '保存设备号 4个字节
-                cmdByte(36) = CStr("&H" & Mid(m_SiteStr, 1, 2))
-                cmdByte(37) = CStr("&H" & Mid(m_SiteStr, 3, 2))
-
-                cmdByte(38) = CStr("&H" & Mid(m_SiteStr, 5, 2))
-                cmdByte(39) = CStr("&H" & Mid(m_SiteStr, 7, 2))
-
-
-                ' The CRC covers the 40 bytes before the array grows to 42.
-                crcVaules = CRC_CCITT(cmdByte)
-
-                ' A CRC of &H1A2B gives crcH = &H1A and crcL = &H2B. The low byte is sent first.
-                crcH = (crcVaules And &HFF00) \ &H100& And &HFF
-                crcL = crcVaules And &HFF
-
-                ReDim Preserve cmdByte(42 - 1)
-
-                ' The hex round trip stores the same byte value.
-                cmdByte(40) = CStr("&H" & Hex(crcL))
-                cmdByte(41) = CStr("&H" & Hex(crcH))
-
-                ' Stale input is dropped first, so the reply read next belongs to this command.
-                sp1.DiscardInBuffer()
-                sp1.Write(cmdByte, 0, 42)
-
-                TimeDelay(100)
-
-                ss = sp1.BytesToRead
-
-                '如果返回的值大于5则正常工作
-                If ss < 5 Then
-                    sp1.DiscardInBuffer()
-                    sp1.Close()
-
-                    listStatus.Items.Add(rm.getstring("str71"))
-                    MsgBox(rm.getstring("str71"), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, rm.getstring("str11"))
-
-                    Enabled = True
-
-                    Exit Sub
-                End If
-
-                Dim b1(ss - 1) As Byte
-                sp1.Read(b1, 0, ss)
-
-                For i = 0 To ss - 1
-                    str1 = Hex(b1(i))
-
-                    TextBox2.AppendText(IIf(Len(str1) > 1, str1, "0" + str1) & " ")
-
-                Next i
-
-                TextBox2.Text = TextBox2.Text & vbCrLf
-                Label1.Text = Label1.Text + 1
-
-                crcVaules = CRC_CCITT_YZ(b1)
-
-                crcH = (crcVaules And &HFF00) \ &H100& And &HFF
-                crcL = crcVaules And &HFF
-
-                TextBox2.Text = TextBox2.Text & "::" & Hex(crcL) & "-" & Hex(b1(ss - 2))
-                TextBox2.Text = TextBox2.Text & vbCrLf
-                TextBox2.Text = TextBox2.Text & "::" & Hex(crcH) & "-" & Hex(b1(ss - 1))
-                TextBox2.Text = TextBox2.Text & vbCrLf
-
-                ' Comparing hex text gives the same result as comparing the byte values.
-                If Hex(crcL) = Hex(b1(ss - 2)) And Hex(crcH) = Hex(b1(ss - 1)) Then
-
-                    str2 = IIf(Len(Hex(b1(1))) > 1, Hex(b1(1)), "0" + Hex(b1(1))) & IIf(Len(Hex(b1(2))) > 1, Hex(b1(2)), "0" + Hex(b1(2)))
-
-                    ' The reply echoes the command: bytes 1 and 2, as two-digit hex, must read 02
-                    ' 17, and 0x17 is the 23 sent in cmdByte(2). A reply with any other status is
-                    ' neither counted nor listed.
-                    If str2 = "0217" Then
-                        '操作成功
-                        listStatus.Items.Add(j + 1 & ":" & m_CodeStr & "-OK.")
-                        listStatus.SelectedIndex = listStatus.Items.Count - 1
-
-                        k = k + 1
+                    ' Sixteen characters at most, because GBK uses one or two bytes per character and
+                    ' the name field is 32 bytes.
+                    If Len(m_CodeStr) > 16 Then
+                        m_CodeStr = Mid(m_CodeStr, 1, 16)
                     End If
 
-                Else
-                    MsgBox("CRC error", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, rm.getstring("str11"))
-                End If
+                    Dim fscode As System.Text.Encoding
+                    fscode = System.Text.Encoding.GetEncoding("gbk")
 
-            Next j
 
-            sendED(sp1)
+                    ByteCodes = fscode.GetBytes(m_CodeStr)
 
-            sp1.DiscardInBuffer()
-            sp1.Close()
+                    ' The header is at 0-3, the name at 4-35 and the site at 36-39, with the CRC
+                    ' appended at 40-41. Cell 2 needs at least eight hex digits, and each pair becomes
+                    ' one byte.
+                    ReDim cmdByte(40 - 1)
+
+                    cmdByte(0) = 240
+                    cmdByte(1) = 1
+                    cmdByte(2) = 23
+                    ' 36 matches the payload that follows, 32 name bytes plus 4 site bytes. The clear
+                    ' command sends 0 here and has no payload.
+                    cmdByte(3) = 36
+
+                    ' For a 5-byte name, sz1 = 4, so the data sits at 4-8 and i1 runs 0 to 26, zeroing
+                    ' 9-35. A 32-byte name gets no padding.
+                    Dim sz1 As Integer = UBound(ByteCodes)
+
+                    For i = 0 To UBound(ByteCodes)
+                        cmdByte(4 + i) = CStr("&H" & Hex(ByteCodes(i)))
+                    Next i
+
+                    '保存32位的数据，不足的补0操作
+                    For i1 = 0 To 32 - sz1 - 2
+                        cmdByte(4 + i + i1) = 0
+                    Next i1
+
+                    '保存设备号 4个字节
+                    cmdByte(36) = CStr("&H" & Mid(m_SiteStr, 1, 2))
+                    cmdByte(37) = CStr("&H" & Mid(m_SiteStr, 3, 2))
+
+                    cmdByte(38) = CStr("&H" & Mid(m_SiteStr, 5, 2))
+                    cmdByte(39) = CStr("&H" & Mid(m_SiteStr, 7, 2))
+
+
+                    ' The CRC covers the 40 bytes before the array grows to 42.
+                    crcVaules = CRC_CCITT(cmdByte)
+
+                    ' A CRC of &H1A2B gives crcH = &H1A and crcL = &H2B. The low byte is sent first.
+                    crcH = (crcVaules And &HFF00) \ &H100& And &HFF
+                    crcL = crcVaules And &HFF
+
+                    ReDim Preserve cmdByte(42 - 1)
+
+                    ' The hex round trip stores the same byte value.
+                    cmdByte(40) = CStr("&H" & Hex(crcL))
+                    cmdByte(41) = CStr("&H" & Hex(crcH))
+
+                    ' Stale input is dropped first, so the reply read next belongs to this command.
+                    sp1.DiscardInBuffer()
+                    sp1.Write(cmdByte, 0, 42)
+
+                    TimeDelay(100)
+
+                    ss = sp1.BytesToRead
+
+                    '如果返回的值大于5则正常工作
+                    If ss < 5 Then
+                        sp1.DiscardInBuffer()
+                        sp1.Close()
+
+                        listStatus.Items.Add(rm.getstring("str71"))
+                        MsgBox(rm.getstring("str71"), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, rm.getstring("str11"))
+
+                        Enabled = True
+
+                        Exit Sub
+                    End If
+
+                    Dim b1(ss - 1) As Byte
+                    sp1.Read(b1, 0, ss)
+
+                    For i = 0 To ss - 1
+                        str1 = Hex(b1(i))
+
+                        TextBox2.AppendText(IIf(Len(str1) > 1, str1, "0" + str1) & " ")
+
+                    Next i
+
+                    TextBox2.Text = TextBox2.Text & vbCrLf
+                    Label1.Text = Label1.Text + 1
+
+                    crcVaules = CRC_CCITT_YZ(b1)
+
+                    crcH = (crcVaules And &HFF00) \ &H100& And &HFF
+                    crcL = crcVaules And &HFF
+
+                    TextBox2.Text = TextBox2.Text & "::" & Hex(crcL) & "-" & Hex(b1(ss - 2))
+                    TextBox2.Text = TextBox2.Text & vbCrLf
+                    TextBox2.Text = TextBox2.Text & "::" & Hex(crcH) & "-" & Hex(b1(ss - 1))
+                    TextBox2.Text = TextBox2.Text & vbCrLf
+
+                    ' Comparing hex text gives the same result as comparing the byte values.
+                    If Hex(crcL) = Hex(b1(ss - 2)) And Hex(crcH) = Hex(b1(ss - 1)) Then
+
+                        str2 = IIf(Len(Hex(b1(1))) > 1, Hex(b1(1)), "0" + Hex(b1(1))) & IIf(Len(Hex(b1(2))) > 1, Hex(b1(2)), "0" + Hex(b1(2)))
+
+                        ' The reply echoes the command: bytes 1 and 2, as two-digit hex, must read 02
+                        ' 17, and 0x17 is the 23 sent in cmdByte(2). A reply with any other status is
+                        ' neither counted nor listed.
+                        If str2 = "0217" Then
+                            '操作成功
+                            listStatus.Items.Add(j + 1 & ":" & m_CodeStr & "-OK.")
+                            listStatus.SelectedIndex = listStatus.Items.Count - 1
+
+                            k = k + 1
+                        End If
+
+                    Else
+                        MsgBox("CRC error", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, rm.getstring("str11"))
+                    End If
+
+                Next j
+
+                sendED(sp1)
+
+                sp1.DiscardInBuffer()
+                sp1.Close()
             Catch ex As Exception
                 listStatus.Items.Add(ex.Message)
                 listStatus.SelectedIndex = listStatus.Items.Count - 1
