@@ -22,7 +22,6 @@ Partial Public Class FrmCardsite
         Dim tmpUBound As Long, opencheck As Boolean
         Dim ss As Boolean
 
-        RFCount = RFCount
         ' A count of 0 or -1 reads nothing.
         If RFCount = 0 Then Exit Sub
         If RFCount = -1 Then Exit Sub
@@ -50,7 +49,6 @@ Partial Public Class FrmCardsite
             Dim CardData() As String
             Dim Gdata() As String, datalen As Long
 
-            RFCount = RFCount
             ReadLast = 0
             ' This is the number of block requests, rounded up. For example, RFCount 75 and start
             ' 0 give 75/30 = 2.5, so three requests are made.

@@ -463,7 +463,6 @@ err_Program:
         Loop Until Bar1(Responses) = "3D" '3D
         DFlag = NJ  'FLAG控制数量
         OneByte(0) = 237  '离线
-        OneByte(0) = 237
         ' Byte 237 is sent before the port closes.
         SerialPort1.Write(OneByte, 0, 1)
         SerialPort1.DiscardInBuffer()

@@ -60,7 +60,6 @@ Partial Public Class FrmDownData
         Dim ErrCount As Integer
         Dim speed As Boolean
 
-        RFCount = RFCount
 
         If RFCount = 0 Then
             Return
@@ -90,7 +89,6 @@ Partial Public Class FrmDownData
 
             Label7.Visible = True
             TextBox1.Text = ""
-            RFCount = RFCount
             Dim intCount As Int64 = 0
             ' Number of packets, rounded up. Example: RFCount 65 and start 0 give 65/30 = 2.17, so 3
             ' packets.
