@@ -541,8 +541,7 @@ l0:
             If MyDataGridView.Rows.Count = 1 Then Exit Sub
             If IsDBNull(MyDataGridView.Rows(mySelRow0).Cells(3).Value) Then Exit Sub
             af = MessageBox.Show(rm.GetString("str21"), "", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
-            ' 2 is the Cancel result.
-            If af = 2 Then
+            If af = DialogResult.Cancel Then
                 Exit Sub
             End If
             '选择删除的数据库命令

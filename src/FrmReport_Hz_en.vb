@@ -256,9 +256,9 @@ Public Class FrmReport_Hz_en
             rptdt.Columns.Add(New DataColumn("row6", GetType(String)))
             ' This holds the grid's row count. With zero rows the loop is skipped and the report
             ' shows only its headings.
-            Dim columncount = dgv.Rows.Count
+            Dim rowCount = dgv.Rows.Count
             Dim newrw As DataRow
-            For i = 0 To columncount - 1
+            For i = 0 To rowCount - 1
                 newrw = rptdt.NewRow()
                 newrw.Item(0) = dgv.Rows(i).Cells(0).Value
                 newrw.Item(1) = dgv.Rows(i).Cells(1).Value
@@ -326,9 +326,9 @@ Public Class FrmReport_Hz_en
             rptdt.Columns.Add(New DataColumn("row3", GetType(String)))
             rptdt.Columns.Add(New DataColumn("row4", GetType(String)))
             rptdt.Columns.Add(New DataColumn("row5", GetType(String)))
-            Dim columncount = dgv.Rows.Count
+            Dim rowCount = dgv.Rows.Count
             Dim newrw As DataRow
-            For i = 0 To columncount - 1
+            For i = 0 To rowCount - 1
                 newrw = rptdt.NewRow()
                 newrw.Item(0) = dgv.Rows(i).Cells(0).Value
                 newrw.Item(1) = dgv.Rows(i).Cells(1).Value
@@ -383,9 +383,9 @@ Public Class FrmReport_Hz_en
             rptdt.Columns.Add(New DataColumn("row3", GetType(String)))
             rptdt.Columns.Add(New DataColumn("row4", GetType(String)))
             rptdt.Columns.Add(New DataColumn("row5", GetType(String)))
-            Dim columncount = dgv.Rows.Count
+            Dim rowCount = dgv.Rows.Count
             Dim newrw As DataRow
-            For i = 0 To columncount - 1
+            For i = 0 To rowCount - 1
                 newrw = rptdt.NewRow()
                 newrw.Item(0) = dgv.Rows(i).Cells(0).Value
                 newrw.Item(1) = dgv.Rows(i).Cells(1).Value

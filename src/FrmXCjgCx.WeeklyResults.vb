@@ -259,10 +259,10 @@ cont:
         conn2.Close() '关闭连接
         Exit Sub
 ' Any failure above, from either database call or a missing grid column, lands here and is shown
-' with an exclamation icon (48).
+' with an exclamation icon.
 err1:
         If conn2 IsNot Nothing Then conn2.Close()
-        MsgBox(Err.Description, 48, rm.getstring("str30"))
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, rm.getstring("str30"))
     End Sub
 
 End Class
