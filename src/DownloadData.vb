@@ -819,6 +819,8 @@ L0:
             temp(0) = &H20
             SerialPort1.Write(temp, 0, 1)
             TimeDelay(100.0)
+            ' Reset first: when the port has failed, the read below is skipped and the reply
+            ' counts as too short instead of reusing the last length.
             geszcd = 0
             geszcd = SerialPort1.BytesToRead
             If geszcd < 2 Then
