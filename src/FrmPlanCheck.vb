@@ -177,9 +177,6 @@ Public Class FrmPlanCheck
         ProgressBar1.Visible = False
         ProgressBar1.Value = 0
         Me.Enabled = True
-        If Err.Number <> 0 Then
-            MsgBox(Err.Description, vbInformation, "Error")
-        End If
         Exit Sub
 
 StartErr:
@@ -537,9 +534,6 @@ StartErr:
         sqlText = "update linshi1 set status=0 where status is null"
         conn.Execute(sqlText)
         Me.Enabled = True
-        If Err.Number <> 0 Then
-            MsgBox(Err.Description, vbInformation, "Error")
-        End If
         Exit Sub
 
 StartErr:
