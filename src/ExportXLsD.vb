@@ -17,7 +17,7 @@ Module ExportXLsD
             Dim ir As Integer = 0
             Dim ic As Integer = 0
             With xlbok
-                .worksheets(1).cells(1, 3) = exceltitle & "[" & routename & "]"
+                .worksheets(1).cells(1, 2) = exceltitle & "[" & routename & "]"
                 .worksheets(1).cells(2, 1) = "Date:" & Now
                 ' B1 is the top-left cell of this merged title area, so the title formatting below
                 ' goes on B1.
@@ -38,9 +38,8 @@ Module ExportXLsD
             ' The grid's new-row line, where it has one, is not copied; its row in daSet stays empty.
             For ir = 1 To x.Rows.Count - IIf(x.AllowUserToAddRows, 1, 0)
                 For ic = 1 To x.Columns.Count
-                    ' A cell holding Nothing throws on GetType, which ends the export in the error
-                    ' box.
-                    If x.Item(ic - 1, ir - 1).Value.GetType.ToString <> "System.Guid" Then
+                    ' An empty cell (Nothing) stays empty.
+                    If TypeOf x.Item(ic - 1, ir - 1).Value IsNot Guid Then
                         daSet(ir - 1, ic - 1) = x.Item(ic - 1, ir - 1).Value
                     Else
                         ' Excel cannot hold a Guid, so it is written as text.
@@ -90,7 +89,7 @@ Module ExportXLsD
             Dim ir As Integer = 0
             Dim ic As Integer = 0
             With xlbok
-                .worksheets(1).cells(1, 3) = exceltitle & "[" & routename & "]"
+                .worksheets(1).cells(1, 2) = exceltitle & "[" & routename & "]"
                 .worksheets(1).cells(2, 1) = "Date:" & Now
                 .worksheets(1).Range("B1:c1:d1:e1").MergeCells = True
                 .worksheets(1).Range("A2:b2:c2").MergeCells = True
@@ -103,10 +102,10 @@ Module ExportXLsD
                 Next
             End With
             Dim daSet(x.Rows.Count - 1, x.Columns.Count - 1) As Object
-            For ir = 1 To x.Rows.Count - 1
+            For ir = 1 To x.Rows.Count - IIf(x.AllowUserToAddRows, 1, 0)
                 For ic = 1 To x.Columns.Count
                     ' Catches empty cells so that GetType below is never called on Nothing.
-                    If x.Item(ic - 1, ir - 1).Value = Nothing Then
+                    If x.Item(ic - 1, ir - 1).Value Is Nothing Then
                         daSet(ir - 1, ic - 1) = ""
                     ElseIf x.Item(ic - 1, ir - 1).Value.GetType.ToString <> "System.Guid" Then
                         daSet(ir - 1, ic - 1) = x.Item(ic - 1, ir - 1).Value

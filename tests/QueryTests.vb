@@ -84,7 +84,7 @@ Public Class QueryTests
             f.btnExportExcel.PerformClick()
             Dim xl = Application.OpenForms.Cast(Of Form).Last(Function(w) w.Text.StartsWith("Excel"))
             Dim cells = DirectCast(xl.Controls("Cells"), DataGridView)
-            Assert.Equal(f.TabControl1.TabPages(0).Text & "[" & f.CmbRoute.Text & "]", cells(2, 0).Value)
+            Assert.Equal(f.TabControl1.TabPages(0).Text & "[" & f.CmbRoute.Text & "]", cells(1, 0).Value)
             Assert.Equal(Stamp(Today.AddDays(-1).AddHours(8)), cells(4, 3).Value)
             xl.Close()
             Assert.True(f.Button1.Visible)
@@ -134,6 +134,22 @@ Public Class QueryTests
         Finally
             f.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Sub Rule_BothExportsKeepZeroFalseEmptyCellsAndTheLastRow()
+        Dim grid As New DataGridView With {.AllowUserToAddRows = False}
+        grid.Columns.Add("a", "a") : grid.Columns.Add("b", "b") : grid.Columns.Add("c", "c")
+        grid.Rows.Add(0, Nothing, False)
+        grid.Rows.Add("x", "y", "z")
+        For Each export As Func(Of DataGridView, String, String, Boolean) In New Func(Of DataGridView, String, String, Boolean)() {AddressOf ExportXLsD.myExportXLsD, AddressOf ExportXLsD.myExportXLsD_c}
+            Assert.Empty(MessagesOf(Sub() Assert.True(export(grid, "T", "R"))))
+            Dim xl = Application.OpenForms.Cast(Of Form).Last(Function(w) w.Text.StartsWith("Excel"))
+            Dim cells = DirectCast(xl.Controls("Cells"), DataGridView)
+            Assert.Equal({"0", "", "False"}, Enumerable.Range(0, 3).Select(Function(c) cells(c, 3).Value & ""))
+            Assert.Equal("z", cells(2, 4).Value)
+            xl.Close()
+        Next
     End Sub
 
     <Fact>
