@@ -859,6 +859,8 @@ err:
         selName = TreeView1.SelectedNode.Text
         index = TreeView1.SelectedNode.Index
 
+        ' The root carries no cardid and is not moved.
+        If selcardid = "" Then Exit Sub
         If index = TreeView1.Nodes(0).Nodes.Count - 1 Then Exit Sub
         addcardid = TreeView1.Nodes(0).Nodes(index + 1).ToolTipText
         addName = TreeView1.Nodes(0).Nodes(index + 1).Text

@@ -303,6 +303,10 @@ Public Class PlanTests
         add.ChkPman.Checked = True
         add.TreeViewKXcard.Nodes(0).Checked = True
         add.btnAddpan.PerformClick()
+        ' down with the root selected moves nothing
+        add.TreeView1.SelectedNode = add.TreeView1.Nodes(0)
+        add.btnDown.PerformClick()
+        Assert.Equal({"Li", "Wang"}, add.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         add.ChkAllAdd.Checked = False
         SetTimes(add, "07:00", "07:30")
         add.ABtnAddtime.PerformClick()
