@@ -271,26 +271,29 @@ err_handle:
         ' This runs first because compaction below opens the file in Exclusive mode.
         DisconnMyDB()
         Dim DB_LOCATION As String
+        Dim TEMP_LOCATION As String = ""
         Dim jroEngine As New JetEngine
         DB_LOCATION = txtDBpath.Text.Trim
         Try
             If DB_LOCATION <> "" Then
                 ' The file is compacted into a sibling copy with 1 before the extension, for
-                ' example data.accdb to data1.accdb, then copied back under the original name.
+                ' example Mydata.mdb to Mydata1.mdb, then copied back under the original name.
+                TEMP_LOCATION = DB_LOCATION.Insert(DB_LOCATION.Length - IO.Path.GetExtension(DB_LOCATION).Length, "1")
                 jroEngine.CompactDatabase("Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & DB_LOCATION, _
-                    "Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & DB_LOCATION.Replace(".accdb", "1.accdb") + ";Jet OLEDB:Engine Type=5")
+                    "Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & TEMP_LOCATION + ";Jet OLEDB:Engine Type=5")
                 ' The original is deleted before the second compaction; if that step fails, the
-                ' data exists only in the temporary copy.
+                ' copy is put back under the original name in the Catch below.
                 Kill(DB_LOCATION)
 
-                jroEngine.CompactDatabase("Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & DB_LOCATION.Replace(".accdb", "1.accdb"), _
+                jroEngine.CompactDatabase("Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & TEMP_LOCATION, _
                    "Provider=microsoft.ACE.OLEDB.12.0;Mode=share Exclusive;Data Source=" & DB_LOCATION + ";Jet OLEDB:Engine Type=5")
-                Kill(DB_LOCATION.Replace(".accdb", "1.accdb"))
+                Kill(TEMP_LOCATION)
                 MsgBox("压缩成功!!", MsgBoxStyle.OkOnly, "提示")
             Else
                 MsgBox("请选择相应的 Access 数据库文件！！")
             End If
         Catch
+            If Not IO.File.Exists(DB_LOCATION) AndAlso IO.File.Exists(TEMP_LOCATION) Then IO.File.Move(TEMP_LOCATION, DB_LOCATION)
             MsgBox("选择的 Access 数据库文件无法正常打开，请确认该文件是否存在！！")
         End Try
 

@@ -329,16 +329,14 @@ Public Class SystemTests
 
     <Fact>
     Sub J9_Button1CompactsTheAccessFileInPlace()
-        Dim accdb = IO.Path.Combine(Bin, "data", "Mydata.accdb")
+        Dim mdb = IO.Path.Combine(Bin, "data", "Mydata.mdb")
         NewRead(New Date(2024, 1, 8))
-        ConnDB.DisconnMyDB()
-        IO.File.Copy(IO.Path.Combine(Bin, "data", "Mydata.mdb"), accdb, True)
         Dim main = StartMain()
         Dim f = DbSet(main)
-        f.txtDBpath.Text = accdb
+        f.txtDBpath.Text = mdb
         Assert.Equal({"压缩成功!!"}, Answered(Sub() f.Button1.PerformClick()))
-        Assert.False(IO.File.Exists(accdb.Replace(".accdb", "1.accdb")))
-        ConnDB.conn.Open("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & accdb)
+        Assert.False(IO.File.Exists(IO.Path.Combine(Bin, "data", "Mydata1.mdb")))
+        ConnDB.conn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb)
         Assert.Equal(1, Count("PatrolTime"))
         ConnDB.DisconnMyDB()
         main.Dispose()
