@@ -331,14 +331,13 @@ Partial Public Class FrmDownData
             scp.DiscardInBuffer()
             scp.Write(sEnd, 0, 10)
 
-            ' This is a single check after 150 ms, with no polling. Fewer than 5 bytes closes the
-            ' port, and LoadMFV3_ is not reached.
+            ' This is a single check after 150 ms, with no polling. Fewer than 5 bytes skips the
+            ' clock check; the records are still saved below.
             TimeDelay(150)
 
             rev = scp.BytesToRead
             If rev < 5 Then
-                scp.DiscardInBuffer()
-                scp.Close()
+                GoTo SaveRecords
             Else
                 ReDim b(0 To rev - 1)
                 scp.Read(b, 0, rev)
@@ -368,9 +367,7 @@ Partial Public Class FrmDownData
                     TimeDelay(50)
                     rev = scp.BytesToRead
                     If rev < 5 Then
-                        scp.DiscardInBuffer()
-                        scp.Close()
-                        Exit Sub
+                        GoTo SaveRecords
                     End If
                     ReDim b(0 To rev - 1)
                     scp.Read(b, 0, rev)
@@ -386,9 +383,7 @@ Partial Public Class FrmDownData
                                     IIf(Len(Hex(b(7))) > 1, Hex(b(7)), "0" & Hex(b(7)))
                         tempTime3 = UTC_to_TRC(tempTime2)
                     Else
-                        scp.DiscardInBuffer()
-                        scp.Close()
-                        Exit Sub
+                        GoTo SaveRecords
                     End If
 
                     ' The device time is shown only if it is within 5 s of strNow.
@@ -401,6 +396,7 @@ Partial Public Class FrmDownData
                 End If
 
                 ' This runs whether or not the clock check passed.
+SaveRecords:
                 sendED(scp)
 
                 scp.DiscardInBuffer()

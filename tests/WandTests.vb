@@ -106,6 +106,21 @@ Public Class WandTests
         Assert.Equal("一号巡检器", Scalar("select MachineName from MachineInfo where MachineNumber=7"))
     End Sub
 
+    ' A late answer to setting (06) or reading (03) the clock skips the clock check only.
+    <Theory, InlineData("06"), InlineData("03")>
+    Sub J14_ALateClockAnswerStillSavesTheV3Download(late As String)
+        StartMain()
+        StartWand(records, "--v3", "--device", "7", "--late", late)
+        Dim first As List(Of String) = Nothing
+        WithDownData(Sub(d)
+                               Raise(d, "Button1_Click")
+                               first = Rows(d)
+                           End Sub)
+        Assert.Equal({"地点1|00B20001|张三", "地点2|00B20002|张三", "地点3|00B20003|张三"}, first)
+        Assert.Equal(3, CInt(Scalar("select count(*) from PatrolTime where MachineNumber=7")))
+        Assert.Equal("4", Wand("counter").Single())
+    End Sub
+
     <Fact>
     Sub J14_DownloadFromOlderWandNumbersItAndSetsItsClock()
         StartMain()

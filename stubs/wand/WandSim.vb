@@ -31,6 +31,7 @@ Module WandSim
     Dim inq As New List(Of Byte)
     Dim lastIn As Date = Now
     Dim gate As New Object
+    Dim lateCmd As Integer = -1       ' V3 command answered 300 ms late (--late)
 
     Sub Main(ByVal args() As String)
         Dim i As Integer = 0
@@ -44,8 +45,9 @@ Module WandSim
                 Case "--clock-offset" : i += 1 : clockOffset = CDbl(args(i))
                 Case "--records" : i += 1 : LoadRecords(args(i))
                 Case "--state" : i += 1 : statePath = args(i)
+                Case "--late" : i += 1 : lateCmd = Convert.ToInt32(args(i), 16)
                 Case Else
-                    Console.Error.WriteLine("usage: wandsim [--v3|--old] [--version 668899|668898] [--device N] [--records FILE] [--counter N] [--clock-offset S] [--state FILE]")
+                    Console.Error.WriteLine("usage: wandsim [--v3|--old] [--version 668899|668898] [--device N] [--records FILE] [--counter N] [--clock-offset S] [--state FILE] [--late CMD]")
                     Environment.Exit(2)
             End Select
             i += 1
@@ -126,6 +128,7 @@ Module WandSim
         Dim p As Byte() = New Byte(f(3) - 1) {}
         Array.Copy(f, 4, p, 0, p.Length)
         Log("V3 command " & cmd.ToString("X2"))
+        If cmd = lateCmd Then Thread.Sleep(300)
         Select Case cmd
             Case &H9 : ReplyV3(cmd, BE(records.Count))
             Case &H2 : ReplyV3(cmd, BE(deviceNo))

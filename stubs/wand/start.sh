@@ -5,6 +5,7 @@
 # shim preloaded, as printed at the end).
 #   start.sh [--v3|--old] [--version 668899|668898] [--device N] [--records FILE] [--counter N]
 #            [--clock-offset SECONDS] [--state FILE]      start (stops a running one first)
+#            [--late CMD]     answer V3 command CMD (hex, e.g. 06) 300 ms late
 #   start.sh stop                                         stop it
 #   start.sh build                                        only build; prints the shim's path
 # Env: WAND_PORT (default /dev/ttyUSB0), WAND_BUILD (default /tmp/quadano-wand).
